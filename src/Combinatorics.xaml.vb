@@ -1,0 +1,3 @@
+Partial Public Class PrefTest3
+    Inherits System.Windows.Controls.Page
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class DotProbe
+    Inherits Global.System.Windows.Controls.Page
+
+End Class

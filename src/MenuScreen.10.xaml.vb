@@ -1,0 +1,4 @@
+Partial Public Class MenuScreen
+    Inherits System.Windows.Controls.Page
+
+End Class

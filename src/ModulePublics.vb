@@ -1,0 +1,103 @@
+Imports System.Collections.ObjectModel
+
+''' <summary>
+''' Module members are shared process-wide and reachable unqualified from any file, so every window
+''' uses this one copy.
+''' </summary>
+Module ModulePublics
+    ''' <summary>
+    ''' Changes raise CollectionChanged so bound WPF lists update; change these on the UI thread.
+    ''' </summary>
+    Public participantlist As New ObservableCollection(Of String)
+    Public selectedparticipant As String
+    Public selectedrecipient As String
+    Public experimenterlist As New ObservableCollection(Of String)
+    Public selectedexperimenter As String
+    Public locationlist As New ObservableCollection(Of String)
+    Public selectedlocation As String
+    Public crowdsizelist As New ObservableCollection(Of String)
+    Public Selectedcrowdsize As String
+    Public Selectedweather As String
+    Public weatherlist As New ObservableCollection(Of String)
+    Public crowdactivitylist As New ObservableCollection(Of String)
+    ''' <summary>
+    ''' Without an As clause this field is Object and accepts any value.
+    ''' </summary>
+    Public Selectedcrowdactivity
+    ''' <summary>
+    ''' Read from settings once, when the module is first used; later settings changes are not seen
+    ''' unless this is reassigned.
+    ''' </summary>
+    Public SelectedTemperature As Integer = My.Settings.Temperature
+
+    Public currentlyselectedtask As String
+    Public currentlyselectedtrialnum As String
+    Public opencount As Integer = 0
+    Public QueSubject As String
+    Public Que1Name As String
+    Public Que2Name As String
+    Public Que3Name As String
+    Public Que4Name As String
+    Public Que5Name As String
+    Public Que6Name As String
+    Public QueueNameList As New ObservableCollection(Of String)
+    Public Que1TrialNum As String
+    Public Que2TrialNum As String
+    Public Que3TrialNum As String
+    Public Que4TrialNum As String
+    Public Que5TrialNum As String
+    Public Que6TrialNum As String
+    Public QueueTrialNumList As New ObservableCollection(Of String)
+    Public Que1Trials As Integer
+    Public Que2Trials As Integer
+    Public Que3Trials As Integer
+    Public Que4Trials As Integer
+    Public Que5Trials As Integer
+    Public Que6Trials As Integer
+    Public Que1TimeStamp As String
+    Public Que2TimeStamp As String
+    Public Que3TimeStamp As String
+    Public Que4TimeStamp As String
+    Public Que5TimeStamp As String
+    Public Que6TimeStamp As String
+    Public Que1RectName As Integer
+    Public Que2RectName As Integer
+    Public Que3RectName As Integer
+    Public Que4RectName As Integer
+    Public Que5RectName As Integer
+    Public Que6RectName As Integer
+    Public DVLeftToSave As Integer
+    Public QueCurrentTrial As String
+    Public CurrentQuePosition As Integer
+    Public CurrentQueTask As String
+    Public CurrentQueTrialNum As Integer
+    Public NextQueTask As String
+    Public OneDot_TrialSetting As Integer
+    Public OneDot_ITISetting As Integer
+    Public OneDot_DotSize As Integer
+    Public DotColor As String
+    Public SessionMode As String
+    Public JustFinished As Boolean
+    Public PIV_Experimenter As String
+    Public PIV_Location As String
+    Public PIV_Crowdsize As String
+    Public PIV_Weather As String
+    Public PIV_Temperature As String
+    Public PIV_CrowdActivity As String
+    ''' <summary>
+    ''' Also Object; it holds a boxed Boolean.
+    ''' </summary>
+    Public ClearBB = False
+
+    ''' <summary>
+    ''' Bounds in VB are inclusive, so each table is 101 by 101, indexed 0 to 100.
+    ''' </summary>
+    Public T1Data(100, 100) As String
+    Public T2Data(100, 100) As String
+    Public T3Data(100, 100) As String
+    Public T4Data(100, 100) As String
+    Public T5Data(100, 100) As String
+    Public T6Data(100, 100) As String
+    Public sndcnt As Integer = 0
+
+End Module

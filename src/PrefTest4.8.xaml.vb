@@ -1,0 +1,4 @@
+Partial Public Class PrefTest4
+    Inherits System.Windows.Controls.Page
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class c
+    Inherits System.Windows.Controls.Page
+
+End Class

@@ -1,0 +1,3 @@
+Partial Public Class TTT3
+    Inherits System.Windows.Controls.Page
+End Class
