@@ -67,6 +67,9 @@ Public Class MainWindow
         ' This interval sets the refresh rate of the whole panel to ten passes a second.
         grandtimer.Interval = 100
         grandtimer.Start()
+        ' Tasks ask for a reward or a buzz by setting Pelletgo or buzzgo; this poll answers them.
+        pellettimer.Interval = 50
+        pellettimer.Start()
         ' The thumbnail paints EndScreenRect live, scaled into 160x90, so it mirrors whatever
         ' image the large rectangle shows.
         EndScreenThumb.Fill = New VisualBrush(EndScreenRect)
@@ -446,7 +449,7 @@ Public Class MainWindow
                             Dim imgBrush As New ImageBrush()
                             ' A new BitmapImage is built from the file on every pass, ten times a
                             ' second, while the toggle is on.
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES1Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES1Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -454,7 +457,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES2Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES2Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES2Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES2Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -462,7 +465,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES3Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES3Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES3Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES3Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -471,7 +474,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES4Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES4Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES4Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES4Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -479,7 +482,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES5Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES5Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES5Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES5Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -488,7 +491,7 @@ Public Class MainWindow
                         If My.Computer.FileSystem.FileExists(My.Settings.ES6Path) = True Then
                             Dim imgBrush As New ImageBrush()
 
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES6Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES6Path, UriKind.Absolute))
 
                             EndScreenRect.Fill = imgBrush
                         End If
@@ -497,7 +500,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES7Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES7Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES7Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES7Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -505,7 +508,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES8Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES8Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES8Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES8Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -514,7 +517,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES9Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES9Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES9Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES9Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -522,7 +525,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES10Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES10Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES10Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES10Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -530,7 +533,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES11Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES11Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES11Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES11Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -538,7 +541,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES12Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES12Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES12Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES12Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -546,7 +549,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES13Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES13Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES13Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES13Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -554,7 +557,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES14Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES14Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES14Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES14Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -562,7 +565,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES15Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES15Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES15Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES15Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -570,7 +573,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES16Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES16Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES16Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES16Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -578,7 +581,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES17Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES17Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES17Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES17Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -586,7 +589,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES18Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES18Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES18Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES18Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -594,7 +597,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES19Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES19Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES19Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES19Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -602,7 +605,7 @@ Public Class MainWindow
                     If String.IsNullOrEmpty(My.Settings.ES20Path) = False Then
                         If My.Computer.FileSystem.FileExists(My.Settings.ES20Path) = True Then
                             Dim imgBrush As New ImageBrush()
-                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES20Path, UriKind.Relative))
+                            imgBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES20Path, UriKind.Absolute))
                             EndScreenRect.Fill = imgBrush
                         End If
                     End If
@@ -659,6 +662,13 @@ Public Class MainWindow
             bluetimer.Stop()
             bluetick = 0
         End If
+    End Sub
+    Private Sub pellettimer_tick(sender As Object, e As ElapsedEventArgs) Handles pellettimer.Elapsed
+        Application.Current.Dispatcher.BeginInvoke(New Action(AddressOf pelletpoll))
+    End Sub
+    Private Sub pelletpoll()
+        If My.Settings.Pelletgo = True Then feed10()
+        If My.Settings.buzzgo = True Then buzz10()
     End Sub
     Private Sub pellettest_Click(sender As Object, e As RoutedEventArgs) Handles pellettest.Click
         feed10()

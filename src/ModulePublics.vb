@@ -100,4 +100,16 @@ Module ModulePublics
     Public T6Data(100, 100) As String
     Public sndcnt As Integer = 0
 
+    ''' <summary>
+    ''' One generator for the whole program, so calls in quick succession do not repeat a seed.
+    ''' </summary>
+    Private ReadOnly RandomSource As New Random()
+
+    ''' <summary>
+    ''' A random whole number from min up to, but not including, maxExclusive.
+    ''' </summary>
+    Public Function GetRandom(min As Integer, maxExclusive As Integer) As Integer
+        Return RandomSource.Next(min, maxExclusive)
+    End Function
+
 End Module

@@ -3569,3 +3569,22 @@ Partial Friend NotInheritable Class MySettings
         End Set
     End Property
 End Class
+
+Namespace My
+
+    ''' <summary>
+    ''' Makes My.Settings resolve to the one shared MySettings instance.
+    ''' </summary>
+    <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute()>  _
+    Friend Module MySettingsProperty
+
+        <Global.System.ComponentModel.Design.HelpKeywordAttribute("My.Settings")>  _
+        Friend ReadOnly Property Settings() As Global.ApeTouch.MySettings
+            Get
+                Return Global.ApeTouch.MySettings.Default
+            End Get
+        End Property
+    End Module
+End Namespace
