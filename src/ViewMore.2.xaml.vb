@@ -41,8 +41,11 @@ Partial Public Class ViewMore
 
     Private Sub Window_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
 
-        dtable.Columns.Add("Tag", GetType(String))
-        dtable.Columns.Add("Filename", GetType(String))
+        ' Loaded runs again each time the page is shown, and the columns exist after the first.
+        If dtable.Columns.Count = 0 Then
+            dtable.Columns.Add("Tag", GetType(String))
+            dtable.Columns.Add("Filename", GetType(String))
+        End If
         DolData.MinColumnWidth = 40
         ' dtable has columns but no rows at this point, so this yields an empty array.
         StimTagArray = (From r In dtable Select r.Field(Of String)(0)).ToArray

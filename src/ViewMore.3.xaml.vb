@@ -154,11 +154,9 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "A"
-                ' Membership is an ordinal, case-sensitive search for the capital letter anywhere
-                ' in the file name, extension included. One file can therefore join several
-                ' groups: "B1.WAV" joins B from its name and A from its extension. A lowercase
-                ' name such as "a1.wav" joins no group.
-                Dim found As Boolean = line.Contains(search)
+                ' A file joins the group of its first letter, the letter setslides picks the group
+                ' by. The search is ordinal and case-sensitive, so "a1.wav" joins no group.
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbA.Text = tbA.Text & dtable.Rows(i).Item(1) & vbCrLf
                     AFlag = True
@@ -182,7 +180,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "B"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbB.Text = tbB.Text & dtable.Rows(i).Item(1) & vbCrLf
                     BFlag = True
@@ -197,7 +195,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "C"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbC.Text = tbC.Text & dtable.Rows(i).Item(1) & vbCrLf
                     CFlag = True
@@ -212,7 +210,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "D"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbD.Text = tbD.Text & dtable.Rows(i).Item(1) & vbCrLf
                     DFlag = True
@@ -227,7 +225,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "E"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbE.Text = tbE.Text & dtable.Rows(i).Item(1) & vbCrLf
                     EFlag = True
@@ -243,7 +241,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "F"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbF.Text = tbF.Text & dtable.Rows(i).Item(1) & vbCrLf
                     FFlag = True
@@ -258,7 +256,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "G"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbG.Text = tbG.Text & dtable.Rows(i).Item(1) & vbCrLf
                     GFlag = True
@@ -273,7 +271,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "H"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbH.Text = tbH.Text & dtable.Rows(i).Item(1) & vbCrLf
                     HFlag = True
@@ -288,7 +286,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "I"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbI.Text = tbI.Text & dtable.Rows(i).Item(1) & vbCrLf
                     IFlag = True
@@ -303,7 +301,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "J"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbJ.Text = tbJ.Text & dtable.Rows(i).Item(1) & vbCrLf
                     JFlag = True
@@ -318,7 +316,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "K"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbK.Text = tbK.Text & dtable.Rows(i).Item(1) & vbCrLf
                     KFlag = True
@@ -333,7 +331,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "L"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbL.Text = tbL.Text & dtable.Rows(i).Item(1) & vbCrLf
                     LFlag = True
@@ -348,7 +346,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "M"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbM.Text = tbM.Text & dtable.Rows(i).Item(1) & vbCrLf
                     MFlag = True
@@ -363,7 +361,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "N"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbN.Text = tbN.Text & dtable.Rows(i).Item(1) & vbCrLf
                     NFlag = True
@@ -378,7 +376,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "O"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbO.Text = tbO.Text & dtable.Rows(i).Item(1) & vbCrLf
                     OFlag = True
@@ -393,7 +391,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "P"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbP.Text = tbP.Text & dtable.Rows(i).Item(1) & vbCrLf
                     PFlag = True
@@ -408,7 +406,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "Q"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbQ.Text = tbQ.Text & dtable.Rows(i).Item(1) & vbCrLf
                     QFlag = True
@@ -423,7 +421,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "R"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbR.Text = tbR.Text & dtable.Rows(i).Item(1) & vbCrLf
                     RFlag = True
@@ -438,7 +436,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "S"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbS.Text = tbS.Text & dtable.Rows(i).Item(1) & vbCrLf
                     SFlag = True
@@ -453,7 +451,7 @@ Partial Public Class ViewMore
             For i = 0 To stimcount - 1
                 line = dtable.Rows(i).Item(1)
                 Dim search As String = "T"
-                Dim found As Boolean = line.Contains(search)
+                Dim found As Boolean = line.StartsWith(search)
                 If found = True Then
                     tbT.Text = tbT.Text & dtable.Rows(i).Item(1) & vbCrLf
                     TFlag = True

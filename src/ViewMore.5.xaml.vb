@@ -13,7 +13,7 @@ Partial Public Class ViewMore
     ''' Fills up to eight picture panels for the trial set whose letter starts lblchoice. The
     ''' checked Rb button decides how many panels are filled. For each panel k it takes line k of
     ''' that set's list, shows the whole line in lblslide k, builds the path from lblstimpath plus
-    ''' the first six characters, and paints RectS k with that image. Panels above the chosen count
+    ''' the file name on that line, and paints RectS k with that image. Panels above the chosen count
     ''' are not touched, so they keep whatever fill an earlier call gave them.
     ''' </summary>
     Private Sub setslides()
@@ -83,16 +83,11 @@ Partial Public Class ViewMore
                     lblslide1.Content = tbT_Mixed.Text.Split(vbLf)(1)
             End Select
 
-            ' Only the first six characters of the line form the file name, and anything after
-            ' them is dropped. For example, "a1.png extra" gives lblstimpath & "\a1.png", and
-            ' "a10.png" gives "\a10.pn". With CR LF line ends, the CR after a six-character name
-            ' falls outside the cut. The label itself still shows the full line.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
+            ' The whole line is the file name; Trim drops the CR that the Lf split leaves.
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
 
-            ' Because the Uri is built as relative, lblstimpath and the name must not form an
-            ' absolute URI. A string starting with a drive letter, for example, makes the Uri
-            ' constructor throw UriFormatException.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
+            ' The folder comes from the folder dialog, so the path is absolute.
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
 
             ' All images in a block are loaded before any rectangle is repainted. If a load
             ' throws, no panel shows a mix of old and new pictures, but the labels and Slide
@@ -171,12 +166,12 @@ Partial Public Class ViewMore
 
             ' Slide1 and Slide2 are not declared in this method, so the paths built here stay in
             ' place after the call returns.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
 
-            ' Each load uses the six-character name, not the whole label text.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
+            ' Each load uses the file name on the label's line.
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
 
             ' Rectangles 3 to 8 keep their previous fill when only two panels are chosen.
             RectS1.Fill = myBrushS1
@@ -269,15 +264,15 @@ Partial Public Class ViewMore
 
             ' Paths are built from the labels just written, not from the list text, so any label
             ' content left from an earlier call is what gets loaded.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
 
             ' Three images are loaded before any fill, so a load failure on the third still leaves
             ' RectS1 and RectS2 showing their old pictures.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
 
             ' RectS4 to RectS8 are not assigned in this block.
             RectS1.Fill = myBrushS1
@@ -290,8 +285,7 @@ Partial Public Class ViewMore
         If Rb4.IsChecked = True Then
             Select Case Mid(lblchoice.Content, 1, 1)
                 Case "A"
-                    ' Each label gets the whole line, including any text after the sixth character
-                    ' and any CR before the line feed.
+                    ' Each label gets the whole line, including any CR before the line feed.
                     lblslide1.Content = tbA_Mixed.Text.Split(vbLf)(1)
                     lblslide2.Content = tbA_Mixed.Text.Split(vbLf)(2)
                     lblslide3.Content = tbA_Mixed.Text.Split(vbLf)(3)
@@ -393,19 +387,18 @@ Partial Public Class ViewMore
                     lblslide4.Content = tbT_Mixed.Text.Split(vbLf)(4)
             End Select
 
-            ' Four paths, each made of the stimulus folder, a backslash and six characters of the
+            ' Four paths, each made of the stimulus folder, a backslash and the file name on the
             ' matching label.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
-            Slide4 = lblstimpath.Content & "\" & Mid(lblslide4.Content, 1, 6)
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
+            Slide4 = lblstimpath.Content & "\" & lblslide4.Content.Trim()
 
-            ' Every load here resolves relative to the application's base location, as with the
-            ' smaller counts.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
-            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Relative))
+            ' Every load here takes the absolute path, as with the smaller counts.
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
+            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Absolute))
 
             ' Four panels are painted, and RectS5 to RectS8 keep their earlier brushes.
             RectS1.Fill = myBrushS1
@@ -542,20 +535,19 @@ Partial Public Class ViewMore
                     lblslide5.Content = tbT_Mixed.Text.Split(vbLf)(5)
             End Select
 
-            ' Five paths are rebuilt from lblslide1 to lblslide5, with each name cut to six
-            ' characters.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
-            Slide4 = lblstimpath.Content & "\" & Mid(lblslide4.Content, 1, 6)
-            Slide5 = lblstimpath.Content & "\" & Mid(lblslide5.Content, 1, 6)
+            ' Five paths are rebuilt from lblslide1 to lblslide5.
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
+            Slide4 = lblstimpath.Content & "\" & lblslide4.Content.Trim()
+            Slide5 = lblstimpath.Content & "\" & lblslide5.Content.Trim()
 
             ' Five images are loaded in panel order before any rectangle changes.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
-            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Relative))
-            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Relative))
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
+            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Absolute))
+            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Absolute))
 
             ' RectS6 to RectS8 are left as they were.
             RectS1.Fill = myBrushS1
@@ -714,21 +706,21 @@ Partial Public Class ViewMore
                     lblslide6.Content = tbT_Mixed.Text.Split(vbLf)(6)
             End Select
 
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
-            Slide4 = lblstimpath.Content & "\" & Mid(lblslide4.Content, 1, 6)
-            Slide5 = lblstimpath.Content & "\" & Mid(lblslide5.Content, 1, 6)
-            Slide6 = lblstimpath.Content & "\" & Mid(lblslide6.Content, 1, 6)
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
+            Slide4 = lblstimpath.Content & "\" & lblslide4.Content.Trim()
+            Slide5 = lblstimpath.Content & "\" & lblslide5.Content.Trim()
+            Slide6 = lblstimpath.Content & "\" & lblslide6.Content.Trim()
 
             ' Six loads, all finished before the fills below, so a failing file leaves every
             ' rectangle on its old picture.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
-            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Relative))
-            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Relative))
-            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Relative))
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
+            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Absolute))
+            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Absolute))
+            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Absolute))
 
             ' RectS7 and RectS8 are not assigned in this block.
             RectS1.Fill = myBrushS1
@@ -908,22 +900,22 @@ Partial Public Class ViewMore
             End Select
 
             ' Seven paths are built from the label text.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
-            Slide4 = lblstimpath.Content & "\" & Mid(lblslide4.Content, 1, 6)
-            Slide5 = lblstimpath.Content & "\" & Mid(lblslide5.Content, 1, 6)
-            Slide6 = lblstimpath.Content & "\" & Mid(lblslide6.Content, 1, 6)
-            Slide7 = lblstimpath.Content & "\" & Mid(lblslide7.Content, 1, 6)
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
+            Slide4 = lblstimpath.Content & "\" & lblslide4.Content.Trim()
+            Slide5 = lblstimpath.Content & "\" & lblslide5.Content.Trim()
+            Slide6 = lblstimpath.Content & "\" & lblslide6.Content.Trim()
+            Slide7 = lblstimpath.Content & "\" & lblslide7.Content.Trim()
 
-            ' Seven relative-Uri loads, in panel order.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
-            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Relative))
-            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Relative))
-            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Relative))
-            myBrushS7.ImageSource = New BitmapImage(New Uri(Slide7, UriKind.Relative))
+            ' Seven absolute-Uri loads, in panel order.
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
+            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Absolute))
+            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Absolute))
+            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Absolute))
+            myBrushS7.ImageSource = New BitmapImage(New Uri(Slide7, UriKind.Absolute))
 
             ' Only RectS8 keeps its earlier fill when seven panels are chosen.
             RectS1.Fill = myBrushS1
@@ -1124,26 +1116,26 @@ Partial Public Class ViewMore
                     lblslide8.Content = tbT_Mixed.Text.Split(vbLf)(8)
             End Select
 
-            ' Eight paths, one per panel, using the same six-character cut as the smaller counts.
-            Slide1 = lblstimpath.Content & "\" & Mid(lblslide1.Content, 1, 6)
-            Slide2 = lblstimpath.Content & "\" & Mid(lblslide2.Content, 1, 6)
-            Slide3 = lblstimpath.Content & "\" & Mid(lblslide3.Content, 1, 6)
-            Slide4 = lblstimpath.Content & "\" & Mid(lblslide4.Content, 1, 6)
-            Slide5 = lblstimpath.Content & "\" & Mid(lblslide5.Content, 1, 6)
-            Slide6 = lblstimpath.Content & "\" & Mid(lblslide6.Content, 1, 6)
-            Slide7 = lblstimpath.Content & "\" & Mid(lblslide7.Content, 1, 6)
-            Slide8 = lblstimpath.Content & "\" & Mid(lblslide8.Content, 1, 6)
+            ' Eight paths, one per panel, built as for the smaller counts.
+            Slide1 = lblstimpath.Content & "\" & lblslide1.Content.Trim()
+            Slide2 = lblstimpath.Content & "\" & lblslide2.Content.Trim()
+            Slide3 = lblstimpath.Content & "\" & lblslide3.Content.Trim()
+            Slide4 = lblstimpath.Content & "\" & lblslide4.Content.Trim()
+            Slide5 = lblstimpath.Content & "\" & lblslide5.Content.Trim()
+            Slide6 = lblstimpath.Content & "\" & lblslide6.Content.Trim()
+            Slide7 = lblstimpath.Content & "\" & lblslide7.Content.Trim()
+            Slide8 = lblstimpath.Content & "\" & lblslide8.Content.Trim()
 
             ' All eight images are loaded before the fills, keeping the rectangles unchanged if
             ' any load throws.
-            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Relative))
-            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Relative))
-            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Relative))
-            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Relative))
-            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Relative))
-            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Relative))
-            myBrushS7.ImageSource = New BitmapImage(New Uri(Slide7, UriKind.Relative))
-            myBrushS8.ImageSource = New BitmapImage(New Uri(Slide8, UriKind.Relative))
+            myBrushS1.ImageSource = New BitmapImage(New Uri(Slide1, UriKind.Absolute))
+            myBrushS2.ImageSource = New BitmapImage(New Uri(Slide2, UriKind.Absolute))
+            myBrushS3.ImageSource = New BitmapImage(New Uri(Slide3, UriKind.Absolute))
+            myBrushS4.ImageSource = New BitmapImage(New Uri(Slide4, UriKind.Absolute))
+            myBrushS5.ImageSource = New BitmapImage(New Uri(Slide5, UriKind.Absolute))
+            myBrushS6.ImageSource = New BitmapImage(New Uri(Slide6, UriKind.Absolute))
+            myBrushS7.ImageSource = New BitmapImage(New Uri(Slide7, UriKind.Absolute))
+            myBrushS8.ImageSource = New BitmapImage(New Uri(Slide8, UriKind.Absolute))
 
 
             ' Every panel is repainted with a new brush, so no rectangle keeps a fill from a

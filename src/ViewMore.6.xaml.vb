@@ -19,8 +19,7 @@ Partial Public Class ViewMore
         Rect3.Visibility = Visibility.Hidden
         Rect4.Visibility = Visibility.Hidden
 
-        ' The choice recorded is the full stimulus entry, not only the six-character file name
-        ' used for the image.
+        ' The choice recorded is the full stimulus entry.
         lblchoice.Content = lblstim1.Content
 
         setslides()
@@ -152,6 +151,50 @@ Partial Public Class ViewMore
         slidecount = 8
         RunSlideDelay()
         sdwatch.Start()
+    End Sub
+
+    Private Async Function SlideDelay() As Task
+        Await Task.Delay(sdseconds)
+    End Function
+
+    Private Async Function ITIDelay() As Task
+        Await Task.Delay(itiseconds)
+    End Function
+
+    ''' <summary>
+    ''' Waits the slide delay after a slide is touched, then shows the next slide of the series.
+    ''' After the last one (lblslidetotal) the trial is recorded, the ITI runs and the next trial
+    ''' is set.
+    ''' </summary>
+    Public Async Sub RunSlideDelay()
+        Await SlideDelay()
+        sdwatch.Stop()
+        sdwatch.Reset()
+        If slidecount < lblslidetotal.Content Then
+            Select Case slidecount + 1
+                Case 2
+                    RectS2.Visibility = Visibility.Visible
+                Case 3
+                    RectS3.Visibility = Visibility.Visible
+                Case 4
+                    RectS4.Visibility = Visibility.Visible
+                Case 5
+                    RectS5.Visibility = Visibility.Visible
+                Case 6
+                    RectS6.Visibility = Visibility.Visible
+                Case 7
+                    RectS7.Visibility = Visibility.Visible
+                Case 8
+                    RectS8.Visibility = Visibility.Visible
+            End Select
+        Else
+            RecordData()
+            itiwatch.Start()
+            Await ITIDelay()
+            itiwatch.Stop()
+            itiwatch.Reset()
+            SetTrial()
+        End If
     End Sub
 
     ''' <summary>
@@ -381,17 +424,17 @@ Partial Public Class ViewMore
         lblstim4.Content = Stim4
 
         'Set Stimulus1
-        Dim ImagePath1 As String = lblstimpath.Content & "\" & Mid(lblstim1.Content, 1, 6)
-        Rect1.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath1, UriKind.Relative))}
+        Dim ImagePath1 As String = lblstimpath.Content & "\" & lblstim1.Content.Trim()
+        Rect1.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath1, UriKind.Absolute))}
         'Set Stimulus2
-        Dim ImagePath2 As String = lblstimpath.Content & "\" & Mid(lblstim2.Content, 1, 6)
-        Rect2.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath2, UriKind.Relative))}
+        Dim ImagePath2 As String = lblstimpath.Content & "\" & lblstim2.Content.Trim()
+        Rect2.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath2, UriKind.Absolute))}
         'Set Stimulus3
-        Dim ImagePath3 As String = lblstimpath.Content & "\" & Mid(lblstim3.Content, 1, 6)
-        Rect3.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath3, UriKind.Relative))}
+        Dim ImagePath3 As String = lblstimpath.Content & "\" & lblstim3.Content.Trim()
+        Rect3.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath3, UriKind.Absolute))}
         'Set Stimulus4
-        Dim ImagePath4 As String = lblstimpath.Content & "\" & Mid(lblstim4.Content, 1, 6)
-        Rect4.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath4, UriKind.Relative))}
+        Dim ImagePath4 As String = lblstimpath.Content & "\" & lblstim4.Content.Trim()
+        Rect4.Fill = New ImageBrush With {.ImageSource = New BitmapImage(New Uri(ImagePath4, UriKind.Absolute))}
         'show stimulus rectangles
         Rect1.Visibility = Visibility.Visible
         Rect2.Visibility = Visibility.Visible

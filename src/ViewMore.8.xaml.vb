@@ -213,8 +213,7 @@ Partial Public Class ViewMore
 
                         ' Each of the first four lines must exist or the indexing throws, which
                         ' lands in the inner Catch. Splitting on Lf alone can leave a trailing
-                        ' carriage return on each line, but only the first six characters are used
-                        ' below, so it is dropped.
+                        ' carriage return on each line, which Trim drops from the path below.
                         Dim getOnsetstim1 As String = tbMaster_Mixed.Text.Split(ControlChars.Lf)(0) 'Randomize selected stimuli
                         lblstim1.Content = getOnsetstim1                        'get line1 of text box
 
@@ -227,26 +226,25 @@ Partial Public Class ViewMore
                         Dim getOnsetstim4 As String = tbMaster_Mixed.Text.Split(ControlChars.Lf)(3)
                         lblstim4.Content = getOnsetstim4
 
-                        ' Only the first six characters of the line name the image file under
-                        ' lblstimpath.
-                        Dim stimpath1 As String = lblstimpath.Content & "\" & Mid(lblstim1.Content, 1, 6)
+                        ' The line names the image file under lblstimpath.
+                        Dim stimpath1 As String = lblstimpath.Content & "\" & lblstim1.Content.Trim()
                         Dim Image1 As New ImageBrush()
-                        Image1.ImageSource = New BitmapImage(New Uri(stimpath1, UriKind.Relative))
+                        Image1.ImageSource = New BitmapImage(New Uri(stimpath1, UriKind.Absolute))
                         Rect1.Fill = Image1
 
-                        Dim stimpath2 As String = lblstimpath.Content & "\" & Mid(lblstim2.Content, 1, 6)
+                        Dim stimpath2 As String = lblstimpath.Content & "\" & lblstim2.Content.Trim()
                         Dim Image2 As New ImageBrush()
-                        Image2.ImageSource = New BitmapImage(New Uri(stimpath2, UriKind.Relative))
+                        Image2.ImageSource = New BitmapImage(New Uri(stimpath2, UriKind.Absolute))
                         Rect2.Fill = Image2
 
-                        Dim stimpath3 As String = lblstimpath.Content & "\" & Mid(lblstim3.Content, 1, 6)
+                        Dim stimpath3 As String = lblstimpath.Content & "\" & lblstim3.Content.Trim()
                         Dim Image3 As New ImageBrush()
-                        Image3.ImageSource = New BitmapImage(New Uri(stimpath3, UriKind.Relative))
+                        Image3.ImageSource = New BitmapImage(New Uri(stimpath3, UriKind.Absolute))
                         Rect3.Fill = Image3
 
-                        Dim stimpath4 As String = lblstimpath.Content & "\" & Mid(lblstim4.Content, 1, 6)
+                        Dim stimpath4 As String = lblstimpath.Content & "\" & lblstim4.Content.Trim()
                         Dim Image4 As New ImageBrush()
-                        Image4.ImageSource = New BitmapImage(New Uri(stimpath4, UriKind.Relative))
+                        Image4.ImageSource = New BitmapImage(New Uri(stimpath4, UriKind.Absolute))
                         Rect4.Fill = Image4
 
                         ' The images are assigned before the rectangles are shown, so no empty
@@ -350,9 +348,9 @@ Partial Public Class ViewMore
         If MousePosition.X > 1920 Then
 
             ' Maps a point on the area right of 1920 into GridCH at 0.46 scale. For example, X
-            ' 2960 and Y 1050 give Left 460 and Top 460. The Double is rounded on assignment to
+            ' 2920 and Y 1050 give Left 460 and Top 460. The Double is rounded on assignment to
             ' Integer.
-            Dim blah As Integer = 0.46 * (MousePosition.X - 1960)
+            Dim blah As Integer = 0.46 * (MousePosition.X - 1920)
             Canvas.SetLeft(GridCH, blah)
             Dim blahy As Integer = 0.46 * (MousePosition.Y - 50)
             Canvas.SetTop(GridCH, blahy)
