@@ -19,6 +19,16 @@ Partial Public Class b
         ' Clears the flip and order sequence boxes so the new grid starts with an empty record.
         tb_flipseq.Text = ""
         tb_ordseq.Text = ""
+        ' Each trial ranks its first flips from 1 again.
+        OrderCount = 0
+        A1Ordflag = False
+        A2Ordflag = False
+        B1Ordflag = False
+        B2Ordflag = False
+        C1Ordflag = False
+        C2Ordflag = False
+        D1Ordflag = False
+        D2Ordflag = False
 
         ' Hides every slot first, both the flipper and its Rect. A slot left over from a larger
         ' earlier grid stays hidden unless a pair below lands on it again, e.g. going from eight

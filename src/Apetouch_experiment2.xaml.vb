@@ -1,53 +1,8 @@
 Imports System.Windows.Threading
 
-Partial Public Class ApeTouch_experiment2
+Partial Public Class b
     Inherits System.Windows.Controls.Page
 
-    Dim Contentarrayshuffle() As String
-    Dim count As Integer
-    Dim rtn As String
-    Dim Locationarrayshuffle() As String
-    Dim count2 As Integer
-    Dim rtn2 As String
-    Dim trial As Integer
-
-    Friend WithEvents cb_StimA As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimB As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimC As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimD As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimE As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimF As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimG As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_StimH As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_CardBack As System.Windows.Controls.ComboBox
-    Friend WithEvents tb_flipseq As System.Windows.Controls.TextBox
-    Friend WithEvents tb_ordseq As System.Windows.Controls.TextBox
-    Friend WithEvents lblA1Con As System.Windows.Controls.Label
-    Friend WithEvents lblA2Con As System.Windows.Controls.Label
-    Friend WithEvents lblB1Con As System.Windows.Controls.Label
-    Friend WithEvents lblB2Con As System.Windows.Controls.Label
-    Friend WithEvents lblC1Con As System.Windows.Controls.Label
-    Friend WithEvents lblC2Con As System.Windows.Controls.Label
-    Friend WithEvents lblD1Con As System.Windows.Controls.Label
-    Friend WithEvents lblD2Con As System.Windows.Controls.Label
-    Friend WithEvents lblA1Loc As System.Windows.Controls.Label
-    Friend WithEvents lblA2Loc As System.Windows.Controls.Label
-    Friend WithEvents lblB1Loc As System.Windows.Controls.Label
-    Friend WithEvents lblB2Loc As System.Windows.Controls.Label
-    Friend WithEvents lblC1Loc As System.Windows.Controls.Label
-    Friend WithEvents lblC2Loc As System.Windows.Controls.Label
-    Friend WithEvents lblD1Loc As System.Windows.Controls.Label
-    Friend WithEvents lblD2Loc As System.Windows.Controls.Label
-    Friend WithEvents lblSubject As System.Windows.Controls.Label
-    Friend WithEvents lblTask As System.Windows.Controls.Label
-    Friend WithEvents lblDateTimeString As System.Windows.Controls.Label
-    Friend WithEvents lblcompid As System.Windows.Controls.Label
-    Friend WithEvents lbltrialnum As System.Windows.Controls.Label
-    Friend WithEvents lblITI As System.Windows.Controls.Label
-    Friend WithEvents lblRT As System.Windows.Controls.Label
-    Friend WithEvents lblCardNum As System.Windows.Controls.Label
-    Friend WithEvents lblFlipCount As System.Windows.Controls.Label
-    Friend WithEvents DataBox As System.Windows.Controls.TextBox
 
     ''' <summary>
     ''' Stores the current trial's settings and results in the table for the current session
@@ -277,11 +232,10 @@ Partial Public Class ApeTouch_experiment2
             Dim temp As Object
             '' Shuffle the array
             ''
-            Dim rand As New Random()
             ' An empty array skips this loop, which leaves rtn empty and sets all eight labels to
             ' an empty string. With a one-element array, j is always 0.
             For i = 0 To shuffleArray.Length - 1
-                j = rand.Next(0, shuffleArray.Length - 1)
+                j = GetRandom(0, shuffleArray.Length - 1)
                 temp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(j)
                 shuffleArray(j) = temp
@@ -324,9 +278,8 @@ Partial Public Class ApeTouch_experiment2
             Dim temp As Object
             '' Shuffle the array
             ''
-            Dim rand As New Random()
             For i = 0 To shuffleArray.Length - 1
-                j = rand.Next(0, shuffleArray.Length - 1)
+                j = GetRandom(0, shuffleArray.Length - 1)
                 temp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(j)
                 shuffleArray(j) = temp

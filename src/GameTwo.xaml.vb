@@ -3,7 +3,7 @@ Imports System.Windows.Media.Imaging
 Imports Phidget22
 Imports Microsoft.Win32
 
-Partial Public Class GameTwo
+Partial Public Class b
     Inherits Page
 
     Private Sub maintimer()
@@ -24,6 +24,7 @@ Partial Public Class GameTwo
         lblITI.Content = NUDITI.Value
         lblITIcounter.Content = ITIWatch.ElapsedMilliseconds
         lbltrialnum.Content = trial
+        lblSubject.Content = subject.Text
         ' In Set mode the trial count is reloaded from settings on every tick, so an edit typed
         ' into NUDTRIAL is overwritten within one tick. QueCurrentTrial follows trial only in this
         ' mode.

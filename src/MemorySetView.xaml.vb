@@ -194,4 +194,81 @@ Partial Public Class b
         Me.Dispatcher.BeginInvoke(New [Action](AddressOf maintimer), {}) 'makes the maintimer handle the timer1 tick non-blocking
     End Sub
 
+    Private Sub pauseplay_Click(sender As Object, e As RoutedEventArgs) Handles pauseplay.Click
+        pauseplaygo()
+    End Sub
+
+    ''' <summary>
+    ''' An odd count pauses behind the blackout cover, an even one resumes; the first resume lays
+    ''' out the cards and starts the response time.
+    ''' </summary>
+    Private Sub pauseplaygo()
+        blackout = blackout + 1
+        If blackout Mod 2 <> 0 Then
+            blackoutrectangle.Visibility = Visibility.Visible
+            goback.Visibility = Visibility.Visible
+            go.Margin = New Thickness(10, 0, 0, 0)
+            go.OpacityMask = playbrush
+            pausebrush2.Visibility = Visibility.Hidden
+            pausebrush3.Visibility = Visibility.Hidden
+            pausebrush4.Visibility = Visibility.Hidden
+            pausebrush5.Visibility = Visibility.Hidden
+            ResponseWatch.Stop()
+            Pausewatch.Start()
+        Else
+            If SessionMode = "Open" Then
+                My.Computer.Audio.Play("Stimuli/TransitionBeep.Wav", AudioPlayMode.Background) 'Start beep
+            End If
+            blackoutrectangle.Visibility = Visibility.Hidden
+            goback.Visibility = Visibility.Hidden
+            go.OpacityMask = Me.FindResource("pausebrush1")
+            go.Margin = New Thickness(0, 0, 0, 0)
+            pausebrush2.Visibility = Visibility.Visible
+            pausebrush3.Visibility = Visibility.Visible
+            pausebrush4.Visibility = Visibility.Visible
+            pausebrush5.Visibility = Visibility.Visible
+            Pausewatch.Stop()
+            Pausewatch.Reset()
+            If blackout = 2 Then
+                SetGrid()
+            End If
+            ResponseWatch.Start()
+        End If
+    End Sub
+
+    Private Sub subject_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles subject.SelectionChanged
+        ' A new subject starts again from the first trial.
+        trial = 1
+    End Sub
+
+    Private Sub HomeKey_Click(sender As Object, e As RoutedEventArgs) Handles HomeKey.Click
+        gohome()
+    End Sub
+
+    Private Sub gohome()
+        ' The timer is stopped before navigating away so it doesn't keep ticking against this page.
+        timer1.Stop()
+        Me.NavigationService.Navigate(New Uri("MenuScreen.xaml", UriKind.Relative))
+    End Sub
+
+    Private Sub pongMain_MouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove
+        'Capture the cursor position coordinate
+        Dim position As System.Windows.Point = Mouse.GetPosition(WholeGrid)
+        'Move the cursor postion readout in the miniview, only when the cursor is on the subject screen.
+        If position.X > 1920 Then
+            Canvas.SetLeft(GridCH, CDbl(CInt(0.46 * (position.X - 1960))))
+            Canvas.SetTop(GridCH, CDbl(CInt(0.46 * (position.Y - 50))))
+        End If
+        If position.X < 1920 Then
+            Canvas.SetLeft(GridCH, -128)
+            Canvas.SetTop(GridCH, -8)
+        End If
+        'Show or hide the cursor on the subject screen depending on the CursorViz setting
+        If position.X >= 1920 And My.Settings.CursorViz = False Then
+            Mouse.OverrideCursor = Cursors.None
+        Else
+            Mouse.OverrideCursor = Cursors.Arrow
+        End If
+    End Sub
+
 End Class

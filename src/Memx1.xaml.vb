@@ -26,9 +26,8 @@ Partial Public Class Memx1
     End Sub
 
     Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
-        ' Outside Set mode, the trial box is not filled from settings. The timer still copies its
-        ' value into m1_TrialNum.
-        If SessionMode = "Set" Then NUDTRIAL.Value = My.Settings.m1_TrialNum
+        ' The timer copies the box back into m1_TrialNum, so it starts from the saved value.
+        NUDTRIAL.Value = My.Settings.m1_TrialNum
         NUDITI.Value = My.Settings.m1_ITI
         ' The card count is stored as the combo index, so reordering its items changes what a
         ' saved value means.

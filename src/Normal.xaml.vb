@@ -50,7 +50,7 @@ Partial Public Class b
                         ' method only ever adds to it. The pair check at the end fires when the
                         ' count is exactly 2.
                         MemCountA += 1
-                        ' The flag makes the order number permanent after a card's first reveal.
+                        ' The flag keeps the order number of a card's first reveal for the trial.
                         ' OrderCount rises only on a first reveal, so within this method it can go
                         ' up at most once per card, eight times in all.
                         If A1Ordflag = False Then

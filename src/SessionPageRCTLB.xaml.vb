@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 
-Partial Public Class SessionPageRCTLB
+Partial Public Class b
     Inherits System.Windows.Controls.Page
 
 #Region "Forced Correction Loop"

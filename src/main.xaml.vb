@@ -9,7 +9,6 @@ Imports System.Security.Principal
 Imports MahApps.Metro
 
 
-<Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class b
     Inherits System.Windows.Controls.Page
 
@@ -72,7 +71,5 @@ Partial Public Class b
     Dim C2visflag As Boolean
     Dim D1visflag As Boolean
     Dim D2visflag As Boolean
-
-    Private _contentLoaded As Boolean
 
 End Class
