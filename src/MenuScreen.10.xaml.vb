@@ -1,4 +1,0 @@
-Partial Public Class MenuScreen
-    Inherits System.Windows.Controls.Page
-
-End Class
