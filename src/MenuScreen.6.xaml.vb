@@ -249,16 +249,16 @@ Partial Public Class MenuScreen
             Case "Two Choice SMTS"
                 DVT1rect.Fill = Me.FindResource("SMTSbrush")
                 DVT1back.Background = Me.FindResource("MTSbrush")
-            ' All three TicTacToe levels use TTT1brush and TTTbrush, so their buttons look the
-            ' same and only the task label tells them apart.
+            ' The three TicTacToe levels share TTTbrush for the title bar and each has its own
+            ' rectangle brush, TTT1brush to TTT3brush.
             Case "TicTacToe 1"
                 DVT1rect.Fill = Me.FindResource("TTT1brush")
                 DVT1back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT1rect.Fill = Me.FindResource("TTT1brush")
+                DVT1rect.Fill = Me.FindResource("TTT2brush")
                 DVT1back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT1rect.Fill = Me.FindResource("TTT1brush")
+                DVT1rect.Fill = Me.FindResource("TTT3brush")
                 DVT1back.Background = Me.FindResource("TTTbrush")
             ' The match is against the full label text. "Classic Mem" must be spelled exactly as
             ' stored in the QueName settings, with the same spacing and capitalisation as this
@@ -323,10 +323,10 @@ Partial Public Class MenuScreen
                 DVT2rect.Fill = Me.FindResource("TTT1brush")
                 DVT2back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT2rect.Fill = Me.FindResource("TTT1brush")
+                DVT2rect.Fill = Me.FindResource("TTT2brush")
                 DVT2back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT2rect.Fill = Me.FindResource("TTT1brush")
+                DVT2rect.Fill = Me.FindResource("TTT3brush")
                 DVT2back.Background = Me.FindResource("TTTbrush")
             Case "Classic Mem"
                 DVT2rect.Fill = Me.FindResource("Mem1brush")
@@ -387,10 +387,10 @@ Partial Public Class MenuScreen
                 DVT3rect.Fill = Me.FindResource("TTT1brush")
                 DVT3back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT3rect.Fill = Me.FindResource("TTT1brush")
+                DVT3rect.Fill = Me.FindResource("TTT2brush")
                 DVT3back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT3rect.Fill = Me.FindResource("TTT1brush")
+                DVT3rect.Fill = Me.FindResource("TTT3brush")
                 DVT3back.Background = Me.FindResource("TTTbrush")
             Case "Classic Mem"
                 DVT3rect.Fill = Me.FindResource("Mem1brush")
@@ -451,10 +451,10 @@ Partial Public Class MenuScreen
                 DVT4rect.Fill = Me.FindResource("TTT1brush")
                 DVT4back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT4rect.Fill = Me.FindResource("TTT1brush")
+                DVT4rect.Fill = Me.FindResource("TTT2brush")
                 DVT4back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT4rect.Fill = Me.FindResource("TTT1brush")
+                DVT4rect.Fill = Me.FindResource("TTT3brush")
                 DVT4back.Background = Me.FindResource("TTTbrush")
             Case "Classic Mem"
                 DVT4rect.Fill = Me.FindResource("Mem1brush")
@@ -515,10 +515,10 @@ Partial Public Class MenuScreen
                 DVT5rect.Fill = Me.FindResource("TTT1brush")
                 DVT5back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT5rect.Fill = Me.FindResource("TTT1brush")
+                DVT5rect.Fill = Me.FindResource("TTT2brush")
                 DVT5back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT5rect.Fill = Me.FindResource("TTT1brush")
+                DVT5rect.Fill = Me.FindResource("TTT3brush")
                 DVT5back.Background = Me.FindResource("TTTbrush")
             Case "Classic Mem"
                 DVT5rect.Fill = Me.FindResource("Mem1brush")
@@ -579,10 +579,10 @@ Partial Public Class MenuScreen
                 DVT6rect.Fill = Me.FindResource("TTT1brush")
                 DVT6back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 2"
-                DVT6rect.Fill = Me.FindResource("TTT1brush")
+                DVT6rect.Fill = Me.FindResource("TTT2brush")
                 DVT6back.Background = Me.FindResource("TTTbrush")
             Case "TicTacToe 3"
-                DVT6rect.Fill = Me.FindResource("TTT1brush")
+                DVT6rect.Fill = Me.FindResource("TTT3brush")
                 DVT6back.Background = Me.FindResource("TTTbrush")
             Case "Classic Mem"
                 DVT6rect.Fill = Me.FindResource("Mem1brush")
