@@ -265,21 +265,33 @@ Partial Public Class MenuScreen
     End Sub
 
     Private Sub pauseplay1_Click(sender As Object, e As RoutedEventArgs) Handles pauseplay1.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("PrefTestMenu.xaml", UriKind.Relative))
     End Sub
 
     Private Sub MTSpauseplay_Click(sender As Object, e As RoutedEventArgs) Handles MTSpauseplay.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("MTSMenu.xaml", UriKind.Relative))
     End Sub
 
     Private Sub MemoryPlay_Click(sender As Object, e As RoutedEventArgs) Handles MemoryPlay.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("MemMenu.xaml", UriKind.Relative))
     End Sub
 
     Private Sub TTTpauseplay_Click(sender As Object, e As RoutedEventArgs) Handles TTTpauseplay.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("TTTMenu.xaml", UriKind.Relative))
     End Sub
 
     Private Sub SSpauseplay_Click(sender As Object, e As RoutedEventArgs) Handles SSpauseplay.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("ViewMore.xaml", UriKind.Relative))
     End Sub
 
     Private Sub dppauseplay_Click(sender As Object, e As RoutedEventArgs) Handles dppauseplay.Click
+        SessionMode = "Open"
+        NavigationService.Navigate(New Uri("DotProbe.xaml", UriKind.Relative))
     End Sub
 
     Private Sub ButAddSub_Click(sender As Object, e As RoutedEventArgs)
