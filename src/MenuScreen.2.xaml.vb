@@ -178,8 +178,8 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES1Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES1Path) = True Then
                 Dim myBrush As New ImageBrush()
-                ' The path is passed as a relative URI.
-                myBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES1Path, UriKind.Relative))
+                ' The dialogs stored a full path, so the URI is absolute.
+                myBrush.ImageSource = New BitmapImage(New Uri(My.Settings.ES1Path, UriKind.Absolute))
                 ES1Rect.Fill = myBrush
                 ES1path_lbl.Content = (My.Settings.ES1Path.Substring((My.Settings.ES1Path.LastIndexOf("\") + 1), (My.Settings.ES1Path.Length - My.Settings.ES1Path.LastIndexOf("\") - 1)))
             End If
@@ -187,7 +187,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES2Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES2Path) = True Then
                 Dim myBrush2 As New ImageBrush()
-                myBrush2.ImageSource = New BitmapImage(New Uri(My.Settings.ES2Path, UriKind.Relative))
+                myBrush2.ImageSource = New BitmapImage(New Uri(My.Settings.ES2Path, UriKind.Absolute))
                 ES2Rect.Fill = myBrush2
                 ES2path_lbl.Content = (My.Settings.ES2Path.Substring((My.Settings.ES2Path.LastIndexOf("\") + 1), (My.Settings.ES2Path.Length - My.Settings.ES2Path.LastIndexOf("\") - 1)))
             End If
@@ -196,7 +196,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES3Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES3Path) = True Then
                 Dim myBrush3 As New ImageBrush()
-                myBrush3.ImageSource = New BitmapImage(New Uri(My.Settings.ES3Path, UriKind.Relative))
+                myBrush3.ImageSource = New BitmapImage(New Uri(My.Settings.ES3Path, UriKind.Absolute))
                 ES3Rect.Fill = myBrush3
                 ES3path_lbl.Content = (My.Settings.ES3Path.Substring((My.Settings.ES3Path.LastIndexOf("\") + 1), (My.Settings.ES3Path.Length - My.Settings.ES3Path.LastIndexOf("\") - 1)))
             End If
@@ -205,7 +205,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES4Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES4Path) = True Then
                 Dim myBrush4 As New ImageBrush()
-                myBrush4.ImageSource = New BitmapImage(New Uri(My.Settings.ES4Path, UriKind.Relative))
+                myBrush4.ImageSource = New BitmapImage(New Uri(My.Settings.ES4Path, UriKind.Absolute))
                 ES4Rect.Fill = myBrush4
                 ES4path_lbl.Content = (My.Settings.ES4Path.Substring((My.Settings.ES4Path.LastIndexOf("\") + 1), (My.Settings.ES4Path.Length - My.Settings.ES4Path.LastIndexOf("\") - 1)))
             End If
@@ -213,7 +213,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES5Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES5Path) = True Then
                 Dim myBrush5 As New ImageBrush()
-                myBrush5.ImageSource = New BitmapImage(New Uri(My.Settings.ES5Path, UriKind.Relative))
+                myBrush5.ImageSource = New BitmapImage(New Uri(My.Settings.ES5Path, UriKind.Absolute))
                 ES5Rect.Fill = myBrush5
                 ES5path_lbl.Content = (My.Settings.ES5Path.Substring((My.Settings.ES5Path.LastIndexOf("\") + 1), (My.Settings.ES5Path.Length - My.Settings.ES5Path.LastIndexOf("\") - 1)))
             End If
@@ -221,7 +221,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES6Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES6Path) = True Then
                 Dim myBrush6 As New ImageBrush()
-                myBrush6.ImageSource = New BitmapImage(New Uri(My.Settings.ES6Path, UriKind.Relative))
+                myBrush6.ImageSource = New BitmapImage(New Uri(My.Settings.ES6Path, UriKind.Absolute))
                 ES6Rect.Fill = myBrush6
                 ES6path_lbl.Content = (My.Settings.ES6Path.Substring((My.Settings.ES6Path.LastIndexOf("\") + 1), (My.Settings.ES6Path.Length - My.Settings.ES6Path.LastIndexOf("\") - 1)))
             End If
@@ -229,7 +229,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES7Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES7Path) = True Then
                 Dim myBrush7 As New ImageBrush()
-                myBrush7.ImageSource = New BitmapImage(New Uri(My.Settings.ES7Path, UriKind.Relative))
+                myBrush7.ImageSource = New BitmapImage(New Uri(My.Settings.ES7Path, UriKind.Absolute))
                 ES7Rect.Fill = myBrush7
                 ES7path_lbl.Content = (My.Settings.ES7Path.Substring((My.Settings.ES7Path.LastIndexOf("\") + 1), (My.Settings.ES7Path.Length - My.Settings.ES7Path.LastIndexOf("\") - 1)))
             End If
@@ -237,7 +237,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES8Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES8Path) = True Then
                 Dim myBrush8 As New ImageBrush()
-                myBrush8.ImageSource = New BitmapImage(New Uri(My.Settings.ES8Path, UriKind.Relative))
+                myBrush8.ImageSource = New BitmapImage(New Uri(My.Settings.ES8Path, UriKind.Absolute))
                 ES8Rect.Fill = myBrush8
                 ES8path_lbl.Content = (My.Settings.ES8Path.Substring((My.Settings.ES8Path.LastIndexOf("\") + 1), (My.Settings.ES8Path.Length - My.Settings.ES8Path.LastIndexOf("\") - 1)))
             End If
@@ -245,7 +245,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES9Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES9Path) = True Then
                 Dim myBrush9 As New ImageBrush()
-                myBrush9.ImageSource = New BitmapImage(New Uri(My.Settings.ES9Path, UriKind.Relative))
+                myBrush9.ImageSource = New BitmapImage(New Uri(My.Settings.ES9Path, UriKind.Absolute))
                 ES9Rect.Fill = myBrush9
                 ES9path_lbl.Content = (My.Settings.ES9Path.Substring((My.Settings.ES9Path.LastIndexOf("\") + 1), (My.Settings.ES9Path.Length - My.Settings.ES9Path.LastIndexOf("\") - 1)))
             End If
@@ -253,7 +253,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES10Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES10Path) = True Then
                 Dim myBrush10 As New ImageBrush()
-                myBrush10.ImageSource = New BitmapImage(New Uri(My.Settings.ES10Path, UriKind.Relative))
+                myBrush10.ImageSource = New BitmapImage(New Uri(My.Settings.ES10Path, UriKind.Absolute))
                 ES10Rect.Fill = myBrush10
                 ES10path_lbl.Content = (My.Settings.ES10Path.Substring((My.Settings.ES10Path.LastIndexOf("\") + 1), (My.Settings.ES10Path.Length - My.Settings.ES10Path.LastIndexOf("\") - 1)))
             End If
@@ -261,7 +261,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES11Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES11Path) = True Then
                 Dim myBrush11 As New ImageBrush()
-                myBrush11.ImageSource = New BitmapImage(New Uri(My.Settings.ES11Path, UriKind.Relative))
+                myBrush11.ImageSource = New BitmapImage(New Uri(My.Settings.ES11Path, UriKind.Absolute))
                 ES11Rect.Fill = myBrush11
                 ES11path_lbl.Content = (My.Settings.ES11Path.Substring((My.Settings.ES11Path.LastIndexOf("\") + 1), (My.Settings.ES11Path.Length - My.Settings.ES11Path.LastIndexOf("\") - 1)))
             End If
@@ -269,7 +269,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES12Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES12Path) = True Then
                 Dim myBrush12 As New ImageBrush()
-                myBrush12.ImageSource = New BitmapImage(New Uri(My.Settings.ES12Path, UriKind.Relative))
+                myBrush12.ImageSource = New BitmapImage(New Uri(My.Settings.ES12Path, UriKind.Absolute))
                 ES12Rect.Fill = myBrush12
                 ES12path_lbl.Content = (My.Settings.ES12Path.Substring((My.Settings.ES12Path.LastIndexOf("\") + 1), (My.Settings.ES12Path.Length - My.Settings.ES12Path.LastIndexOf("\") - 1)))
             End If
@@ -277,7 +277,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES13Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES13Path) = True Then
                 Dim myBrush13 As New ImageBrush()
-                myBrush13.ImageSource = New BitmapImage(New Uri(My.Settings.ES13Path, UriKind.Relative))
+                myBrush13.ImageSource = New BitmapImage(New Uri(My.Settings.ES13Path, UriKind.Absolute))
                 ES13Rect.Fill = myBrush13
                 ES13path_lbl.Content = (My.Settings.ES13Path.Substring((My.Settings.ES13Path.LastIndexOf("\") + 1), (My.Settings.ES13Path.Length - My.Settings.ES13Path.LastIndexOf("\") - 1)))
             End If
@@ -285,7 +285,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES14Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES14Path) = True Then
                 Dim myBrush14 As New ImageBrush()
-                myBrush14.ImageSource = New BitmapImage(New Uri(My.Settings.ES14Path, UriKind.Relative))
+                myBrush14.ImageSource = New BitmapImage(New Uri(My.Settings.ES14Path, UriKind.Absolute))
                 ES14Rect.Fill = myBrush14
                 ES14path_lbl.Content = (My.Settings.ES14Path.Substring((My.Settings.ES14Path.LastIndexOf("\") + 1), (My.Settings.ES14Path.Length - My.Settings.ES14Path.LastIndexOf("\") - 1)))
             End If
@@ -293,7 +293,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES15Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES15Path) = True Then
                 Dim myBrush15 As New ImageBrush()
-                myBrush15.ImageSource = New BitmapImage(New Uri(My.Settings.ES15Path, UriKind.Relative))
+                myBrush15.ImageSource = New BitmapImage(New Uri(My.Settings.ES15Path, UriKind.Absolute))
                 ES15Rect.Fill = myBrush15
                 ES15path_lbl.Content = (My.Settings.ES15Path.Substring((My.Settings.ES15Path.LastIndexOf("\") + 1), (My.Settings.ES15Path.Length - My.Settings.ES15Path.LastIndexOf("\") - 1)))
             End If
@@ -301,7 +301,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES16Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES16Path) = True Then
                 Dim myBrush16 As New ImageBrush()
-                myBrush16.ImageSource = New BitmapImage(New Uri(My.Settings.ES16Path, UriKind.Relative))
+                myBrush16.ImageSource = New BitmapImage(New Uri(My.Settings.ES16Path, UriKind.Absolute))
                 ES16Rect.Fill = myBrush16
                 ES16path_lbl.Content = (My.Settings.ES16Path.Substring((My.Settings.ES16Path.LastIndexOf("\") + 1), (My.Settings.ES16Path.Length - My.Settings.ES16Path.LastIndexOf("\") - 1)))
             End If
@@ -309,7 +309,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES17Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES17Path) = True Then
                 Dim myBrush17 As New ImageBrush()
-                myBrush17.ImageSource = New BitmapImage(New Uri(My.Settings.ES17Path, UriKind.Relative))
+                myBrush17.ImageSource = New BitmapImage(New Uri(My.Settings.ES17Path, UriKind.Absolute))
                 ES17Rect.Fill = myBrush17
                 ES17path_lbl.Content = (My.Settings.ES17Path.Substring((My.Settings.ES17Path.LastIndexOf("\") + 1), (My.Settings.ES17Path.Length - My.Settings.ES17Path.LastIndexOf("\") - 1)))
             End If
@@ -317,7 +317,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES18Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES18Path) = True Then
                 Dim myBrush18 As New ImageBrush()
-                myBrush18.ImageSource = New BitmapImage(New Uri(My.Settings.ES18Path, UriKind.Relative))
+                myBrush18.ImageSource = New BitmapImage(New Uri(My.Settings.ES18Path, UriKind.Absolute))
                 ES18Rect.Fill = myBrush18
                 ES18path_lbl.Content = (My.Settings.ES18Path.Substring((My.Settings.ES18Path.LastIndexOf("\") + 1), (My.Settings.ES18Path.Length - My.Settings.ES18Path.LastIndexOf("\") - 1)))
             End If
@@ -325,7 +325,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES19Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES19Path) = True Then
                 Dim myBrush19 As New ImageBrush()
-                myBrush19.ImageSource = New BitmapImage(New Uri(My.Settings.ES19Path, UriKind.Relative))
+                myBrush19.ImageSource = New BitmapImage(New Uri(My.Settings.ES19Path, UriKind.Absolute))
                 ES19Rect.Fill = myBrush19
                 ES19path_lbl.Content = (My.Settings.ES19Path.Substring((My.Settings.ES19Path.LastIndexOf("\") + 1), (My.Settings.ES19Path.Length - My.Settings.ES19Path.LastIndexOf("\") - 1)))
             End If
@@ -333,7 +333,7 @@ Partial Public Class MenuScreen
         If String.IsNullOrEmpty(My.Settings.ES20Path) = False Then
             If My.Computer.FileSystem.FileExists(My.Settings.ES20Path) = True Then
                 Dim myBrush20 As New ImageBrush()
-                myBrush20.ImageSource = New BitmapImage(New Uri(My.Settings.ES20Path, UriKind.Relative))
+                myBrush20.ImageSource = New BitmapImage(New Uri(My.Settings.ES20Path, UriKind.Absolute))
                 ES20Rect.Fill = myBrush20
                 ES20path_lbl.Content = (My.Settings.ES20Path.Substring((My.Settings.ES20Path.LastIndexOf("\") + 1), (My.Settings.ES20Path.Length - My.Settings.ES20Path.LastIndexOf("\") - 1)))
             End If

@@ -470,14 +470,19 @@ Partial Public Class MenuScreen
         Que4TrialNum = ""
         Que5TrialNum = ""
         Que6TrialNum = ""
-        ' Only the queue names are kept in My.Settings. The trial numbers above are cleared in
-        ' memory only.
+        ' The saved queue names and trial numbers are blanked too.
         My.Settings.QueName1 = ""
         My.Settings.QueName2 = ""
         My.Settings.QueName3 = ""
         My.Settings.QueName4 = ""
         My.Settings.QueName5 = ""
         My.Settings.QueName6 = ""
+        My.Settings.QueTrialNum1 = ""
+        My.Settings.QueTrialNum2 = ""
+        My.Settings.QueTrialNum3 = ""
+        My.Settings.QueTrialNum4 = ""
+        My.Settings.QueTrialNum5 = ""
+        My.Settings.QueTrialNum6 = ""
         ' With GQueCount at 0, the queue count and the six blanked name slots agree before the
         ' Save.
         My.Settings.GQueCount = 0

@@ -19,9 +19,9 @@ Partial Public Class MenuScreen
         ' A task and a trial count above zero are both needed; otherwise the click only sets
         ' ClearBB.
         If currentlyselectedtask <> "" Then
-            If currentlyselectedtrialnum > 0 Then
+            If Val(currentlyselectedtrialnum) > 0 Then
 
-                'this works for up to 6 items, after this it does something stupid
+                If My.Settings.GQueCount >= 6 Then MsgBox("Maximum number of tasks (6) has been reached") : Exit Sub
                 If My.Settings.GQueCount < 6 Then My.Settings.GQueCount = (My.Settings.GQueCount + 1)
                 ' The cap above keeps GQueCount at 6 or less, so it now holds the 1-based slot
                 ' just filled. Each slot has its own named setting, which is why slots are picked
@@ -47,8 +47,6 @@ Partial Public Class MenuScreen
                     Case 6
                         My.Settings.QueName6 = currentlyselectedtask
                         My.Settings.QueTrialNum6 = currentlyselectedtrialnum
-                    Case Is >= 6
-                        MsgBox("Maximum number of tasks (6) has been reached")
                 End Select
                 redrawlist7()
 
@@ -96,9 +94,8 @@ Partial Public Class MenuScreen
 
     Private Sub But_Start_Click(sender As Object, e As RoutedEventArgs) Handles But_Start.Click
 
-        CurrentQuePosition = CurrentQuePosition + 1
-
         If My.Settings.GQueCount > 0 Then
+            CurrentQuePosition = CurrentQuePosition + 1
             SessionMode = "Set"
 
             NavigationService.Navigate(New Uri("StartPage.xaml", UriKind.Relative))

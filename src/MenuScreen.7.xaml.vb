@@ -226,11 +226,11 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub chimedefult_Click(sender As Object, e As RoutedEventArgs) Handles chimedefult.Click
         ' This path is relative, so it is resolved against the process's current directory when
-        ' played. Only the path is stored in settings here.
+        ' played. The path and the name are stored in settings.
         soundchimetxt.Text = "Stimuli/DingDing.Wav"
         soundchimenametxt.Text = "DingDing"
         My.Settings.SoundPath0 = soundchimetxt.Text
-
+        My.Settings.Sound0Name = soundchimenametxt.Text
     End Sub
 
     Private Sub clearASound_Click(sender As Object, e As RoutedEventArgs) Handles clearASound.Click
