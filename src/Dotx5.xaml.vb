@@ -17,6 +17,7 @@ Class Dotx5
         NUD_Trial_ThreeColDot.Value = My.Settings.Set_ThreeColDot_TrialNum
         NUD_ITI_ThreeColDot.Value = My.Settings.Set_ThreeColDot_ITI
         Slider_ThreeColDot.Value = My.Settings.Set_ThreeColDot_Size
+        NUD_Timeout_ThreeColDot.Value = Val(My.Settings.Set_ThreeColDot_Timeout)
     End Sub
 
     Private Sub timer1_tick(sender As Object, e As EventArgs) Handles timer1.Elapsed
@@ -32,6 +33,7 @@ Class Dotx5
         My.Settings.Set_ThreeColDot_Size = Slider_ThreeColDot.Value
         My.Settings.Set_ThreeColDot_TrialNum = NUD_Trial_ThreeColDot.Value
         My.Settings.Set_ThreeColDot_ITI = NUD_ITI_ThreeColDot.Value
+        My.Settings.Set_ThreeColDot_Timeout = NUD_Timeout_ThreeColDot.Value
 
     End Sub
 
