@@ -335,6 +335,7 @@ Partial Public Class PrefTest1
         Select Case stateindex
             Case "A"
                 My.Settings.pt1_ABProduct = 1
+                AB5shuffle = New String() {"A1B1."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -355,6 +356,7 @@ Partial Public Class PrefTest1
 
             Case "B"
                 My.Settings.pt1_ABProduct = 4
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A2B1.", "A2B2."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -375,6 +377,7 @@ Partial Public Class PrefTest1
 
             Case "C"
                 My.Settings.pt1_ABProduct = 2
+                AB5shuffle = New String() {"A1B1.", "A2B2."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -395,6 +398,7 @@ Partial Public Class PrefTest1
 
             Case "D"
                 My.Settings.pt1_ABProduct = 9
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A1B3.", "A2B1.", "A2B2.", "A2B3.", "A3B1.", "A3B2.", "A3B3."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -415,6 +419,7 @@ Partial Public Class PrefTest1
 
             Case "E"
                 My.Settings.pt1_ABProduct = 5
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A2B3.", "A3B2.", "A3B3."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -435,6 +440,7 @@ Partial Public Class PrefTest1
 
             Case "F"
                 My.Settings.pt1_ABProduct = 5
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A2B1.", "A2B2.", "A3B3."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -455,6 +461,7 @@ Partial Public Class PrefTest1
 
             Case "G"
                 My.Settings.pt1_ABProduct = 3
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A3B3."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -476,6 +483,7 @@ Partial Public Class PrefTest1
 
             Case "H"
                 My.Settings.pt1_ABProduct = 16
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A1B3.", "A1B4.", "A2B1.", "A2B2.", "A2B3.", "A2B4.", "A3B1.", "A3B2.", "A3B3.", "A3B4.", "A4B1.", "A4B2.", "A4B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -496,6 +504,7 @@ Partial Public Class PrefTest1
 
             Case "I"
                 My.Settings.pt1_ABProduct = 10
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A2B3.", "A2B4.", "A3B2.", "A3B3.", "A3B4.", "A4B2.", "A4B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -515,6 +524,7 @@ Partial Public Class PrefTest1
                 LineA4B4.Visibility = Windows.Visibility.Visible
             Case "J"
                 My.Settings.pt1_ABProduct = 8
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A2B1.", "A2B2.", "A3B3.", "A3B4.", "A4B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -535,6 +545,7 @@ Partial Public Class PrefTest1
 
             Case "K"
                 My.Settings.pt1_ABProduct = 10
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A1B3.", "A2B1.", "A2B2.", "A2B3.", "A3B1.", "A3B2.", "A3B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -554,6 +565,7 @@ Partial Public Class PrefTest1
                 LineA4B4.Visibility = Windows.Visibility.Visible
             Case "L"
                 My.Settings.pt1_ABProduct = 6
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A3B3.", "A3B4.", "A4B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -574,6 +586,7 @@ Partial Public Class PrefTest1
 
             Case "M"
                 My.Settings.pt1_ABProduct = 6
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A2B3.", "A3B2.", "A3B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden
@@ -594,6 +607,7 @@ Partial Public Class PrefTest1
 
             Case "N"
                 My.Settings.pt1_ABProduct = 6
+                AB5shuffle = New String() {"A1B1.", "A1B2.", "A2B1.", "A2B2.", "A3B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Visible
@@ -614,6 +628,7 @@ Partial Public Class PrefTest1
 
             Case "O"
                 My.Settings.pt1_ABProduct = 4
+                AB5shuffle = New String() {"A1B1.", "A2B2.", "A3B3.", "A4B4."}
 
                 LineA1B1.Visibility = Windows.Visibility.Visible
                 LineA1B2.Visibility = Windows.Visibility.Hidden

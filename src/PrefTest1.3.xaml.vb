@@ -63,11 +63,15 @@ Partial Public Class PrefTest1
 
         cb_PT1_Arr.SelectedIndex = My.Settings.pt1_arrangement
         cb_PT1_Back.SelectedIndex = My.Settings.pt1_Backcolor
+        cb_pt1_ITI.SelectedIndex = My.Settings.pt1_ITI
+        cb_MTL.SelectedIndex = My.Settings.pt1_MTL
+        ' The saved repetition is a list index, so index 0 runs the pairing list once.
+        repeatcount = My.Settings.pt1_loopcount + 1
 
         ' The letter sets the number of sections and which dividers are on: A is 1, B-C are 2, D-G
         ' are 3 and H-O are 4. Checkboxes are only ever set, never cleared, and letters outside
         ' A-O change nothing.
-        Select Case stateindex
+        Select Case My.Settings.prefFC_stateindex
 
             Case "A"
                 RB_PT1_1.IsChecked = True
@@ -148,7 +152,7 @@ Partial Public Class PrefTest1
 
             ' setdot reads tbPairings in 5-character slots, so each item joined here must take
             ' exactly five characters: a four-character code such as A1B3 plus one more.
-            For Each item As String In AB5shuffle
+            For Each item As String In shuffleArray
                 Console.WriteLine(item)
                 rtn5 = rtn5 + item
 
@@ -294,7 +298,7 @@ generatecircleloc:
                     ' the folder leaves the box unselected, so the PixelBrush resource is used
                     ' instead.
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_A1.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush3 = New ImageBrush()
                     myBrush3.ImageSource = imageSource2
@@ -314,7 +318,7 @@ generatecircleloc:
                 If cb_pt1_A2.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_A2.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush3 = New ImageBrush()
                     myBrush3.ImageSource = imageSource2
@@ -332,7 +336,7 @@ generatecircleloc:
                 If cb_pt1_A3.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_A3.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush3 = New ImageBrush()
                     myBrush3.ImageSource = imageSource2
@@ -350,7 +354,7 @@ generatecircleloc:
                 If cb_pt1_A4.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_A4.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush3 = New ImageBrush()
                     myBrush3.ImageSource = imageSource2
@@ -372,7 +376,7 @@ generatecircleloc:
                 If cb_pt1_B1.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_B1.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush2 = New ImageBrush()
                     myBrush2.ImageSource = imageSource2
@@ -390,7 +394,7 @@ generatecircleloc:
                 If cb_pt1_B2.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_B2.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush2 = New ImageBrush()
                     myBrush2.ImageSource = imageSource2
@@ -407,7 +411,7 @@ generatecircleloc:
                 If cb_pt1_B3.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_B3.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush2 = New ImageBrush()
                     myBrush2.ImageSource = imageSource2
@@ -424,7 +428,7 @@ generatecircleloc:
                 If cb_pt1_B4.SelectedItem IsNot Nothing Then
 
                     Dim thing3 As String = (My.Settings.pt1_foldername & "\" & cb_pt1_B4.SelectedItem)
-                    Dim uri3 As New Uri(thing3, UriKind.Relative)
+                    Dim uri3 As New Uri(thing3, UriKind.Absolute)
                     Dim imageSource2 As BitmapImage = New BitmapImage(uri3)
                     Dim myBrush2 = New ImageBrush()
                     myBrush2.ImageSource = imageSource2
@@ -502,7 +506,7 @@ generatecircleloc:
         lbltrialnum.Content = trial
 
 
-        ' This runs on every touch, including repeat touches after the first.
+        ' Touches reach here only while the trial runs (Dot_MouseDown), so this ends it once.
         TrialFinish()
 
     End Sub
@@ -577,6 +581,87 @@ generatecircleloc:
         Me.NavigationService.Navigate(New Uri("MenuScreen.xaml", UriKind.Relative))
 
 
+    End Sub
+
+    ''' <summary>
+    ''' A touch counts only while the trial's response clocks run. The dots stay on the canvas,
+    ''' transparent, through the ITI, so a touch there logs no extra trial.
+    ''' </summary>
+    Private Sub Dot_MouseDown() Handles Dot.MouseDown
+        If ResponseWatch.IsRunning Then circledown()
+    End Sub
+
+    Private Sub Dot2_MouseDown() Handles Dot2.MouseDown
+        If ResponseWatch2.IsRunning Then circledown2()
+    End Sub
+
+    ''' <summary>
+    ''' Ends a trial: records it, rewards a choice, waits out the ITI, then shows the next pair or,
+    ''' after the last trial, returns a Set session to TransitionPage. Callers return at the Await.
+    ''' </summary>
+    Public Async Sub TrialFinish()
+        RecordData()
+
+        ' A trial that ran out of time has neither flag set, so it earns nothing.
+        If dot1touch Or dot2touch Then My.Settings.Pelletgo = True
+
+        ' ITI is in tenths of a second, as lblITI shows it in ms.
+        ITIwatch.Start()
+        Await Task.Delay(ITI * 100)
+        ITIwatch.Stop()
+        ITIwatch.Reset()
+
+        CheckA.Visibility = Visibility.Hidden
+        CheckB.Visibility = Visibility.Hidden
+
+        If trial >= Val(My.Settings.pt1_trialnum) Then
+            If SessionMode = "Set" Then
+                NavigationService.Navigate(New Uri("TransitionPage.xaml", UriKind.Relative))
+            End If
+        Else
+            trial = trial + 1
+            setdot()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds this trial's line to the DataBox and its row to T1Data..T6Data for the queue slot that
+    ''' runs it. The RT of the picture not chosen reads "NA".
+    ''' </summary>
+    Private Sub RecordData()
+        QueCurrentTrial = trial
+        Dim row() As String = {lbltrialtimestamp.Content, lblSubject.Content, trial, lblcomcurcombo.Content, lblAName.Content, lblBName.Content,
+            lblFirstRT.Content, lblSecondRT.Content, lblX1Coor.Content, lblY1Coor.Content, lblX2Coor.Content, lblY2Coor.Content,
+            lblarrangement.Content, lblback.Content, lblMTL.Content, lblITI.Content}
+        DataBox.AppendText(String.Join(",", row) & vbNewLine)
+        DataBox.ScrollToEnd()
+
+        Dim table(,) As String = Nothing
+        Select Case CurrentQuePosition
+            Case 1
+                Que1TimeStamp = lblDateTimeString.Content
+                table = T1Data
+            Case 2
+                Que2TimeStamp = lblDateTimeString.Content
+                table = T2Data
+            Case 3
+                Que3TimeStamp = lblDateTimeString.Content
+                table = T3Data
+            Case 4
+                Que4TimeStamp = lblDateTimeString.Content
+                table = T4Data
+            Case 5
+                Que5TimeStamp = lblDateTimeString.Content
+                table = T5Data
+            Case 6
+                Que6TimeStamp = lblDateTimeString.Content
+                table = T6Data
+        End Select
+        If table IsNot Nothing Then
+            For c = 0 To row.Length - 1
+                table(trial, c) = row(c)
+            Next
+        End If
     End Sub
 
 End Class
