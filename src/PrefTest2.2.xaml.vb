@@ -66,6 +66,7 @@ Partial Public Class PrefTest2
                 lblSecondRT.Content = ResponseWatch2.ElapsedMilliseconds
                 Dot.Fill = Brushes.Transparent
                 Dot2.Fill = Brushes.Transparent
+                TrialFinish()
             Else
                 ' Below the limit, the counter background is set back to transparent.
                 lblMTLcounter.Background = Brushes.Transparent

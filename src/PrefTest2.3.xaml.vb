@@ -50,10 +50,14 @@ Partial Public Class PrefTest2
         cb_pt2_B4.SelectedItem = My.Settings.pt2_B4
         cb_PT2_Arr.SelectedIndex = My.Settings.pt2_arrangement
         cb_PT2_Back.SelectedIndex = My.Settings.pt2_Backcolor
+        cb_pt2_ITI.SelectedIndex = My.Settings.pt2_ITI
+        cb_MTL.SelectedIndex = My.Settings.pt2_MTL
+        ' The saved repetition is a list index, so index 0 runs the pairing list once.
+        repeatcount = My.Settings.pt2_loopcount + 1
 
         ' Letters A–O give the radio choice (A one, B–C two, D–G three, H–O four) plus every
         ' combination of dividers that choice allows.
-        Select Case stateindex
+        Select Case My.Settings.pt2_stateindex
             Case "A"
                 RB_PT2_1.IsChecked = True
             Case "B"
@@ -243,7 +247,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_A1.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_A1.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot.Fill = TempImageBrush
                     ARect.Fill = TempImageBrush
                 Else
@@ -254,7 +258,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_A2.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_A2.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot.Fill = TempImageBrush
                     ARect.Fill = TempImageBrush
                 Else
@@ -265,7 +269,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_A3.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_A3.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot.Fill = TempImageBrush
                     ARect.Fill = TempImageBrush
                 Else
@@ -276,7 +280,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_A4.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_A4.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot.Fill = TempImageBrush
                     ARect.Fill = TempImageBrush
                 Else
@@ -290,7 +294,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_B1.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_B1.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot2.Fill = TempImageBrush
                     BRect.Fill = TempImageBrush
                 Else
@@ -301,7 +305,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_B2.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_B2.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot2.Fill = TempImageBrush
                     BRect.Fill = TempImageBrush
                 Else
@@ -312,7 +316,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_B3.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_B3.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot2.Fill = TempImageBrush
                     BRect.Fill = TempImageBrush
                 Else
@@ -323,7 +327,7 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
                 If cb_pt2_B4.SelectedItem IsNot Nothing Then
                     Dim path As String = My.Settings.pt2_foldername & "\" & cb_pt2_B4.SelectedItem
                     Dim TempImageBrush As New ImageBrush()
-                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Relative))
+                    TempImageBrush.ImageSource = New BitmapImage(New Uri(path, uriKind:=UriKind.Absolute))
                     Dot2.Fill = TempImageBrush
                     BRect.Fill = TempImageBrush
                 Else
@@ -419,5 +423,145 @@ inf:        newx1 = GetRandom(50, 1024 - (Dot.Width + 50))
         pauseplaygo()
     End Sub
 
+    ''' <summary>
+    ''' Odd presses play, even presses pause. Play shows the current trial's pair afresh, unless an
+    ''' ITI still runs, whose end shows it. Pause covers the subject's screen and stops the trial
+    ''' clocks, so no touch counts until play.
+    ''' </summary>
+    Private Sub pauseplaygo()
+        blackout = blackout + 1 'the count for pausing
+        If blackout Mod 2 <> 0 Then
+            Rectangle1.Visibility = Visibility.Hidden
+            go.OpacityMask = FindResource("pausebrush1")
+            If Not ITIwatch.IsRunning Then setdot()
+        Else
+            Rectangle1.Visibility = Visibility.Visible
+            go.OpacityMask = playbrush
+            ResponseWatch.Stop()
+            ResponseWatch2.Stop()
+            MTLWatch.Stop()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A touch counts only while the trial's time-limit clock runs. The dots stay on the canvas,
+    ''' transparent, through the ITI, so a touch there logs no extra trial.
+    ''' </summary>
+    Private Sub Dot_MouseDown() Handles Dot.MouseDown
+        If MTLWatch.IsRunning Then circledown()
+    End Sub
+
+    Private Sub Dot2_MouseDown() Handles Dot2.MouseDown
+        If MTLWatch.IsRunning Then circledown2()
+    End Sub
+
+    ''' <summary>
+    ''' Shuffles the pairing list and joins it into tbPairings once per repetition. Every item is a
+    ''' five-character code such as "A1B3.", the slot setdot reads.
+    ''' </summary>
+    Private Sub Shuffle3(ByRef shuffleArray As Object())
+        rtn5 = ""
+        For i = 1 To repeatcount
+            For n = shuffleArray.Length - 1 To 1 Step -1
+                Dim k As Integer = GetRandom(0, n + 1)
+                Dim tempValue As Object = shuffleArray(n)
+                shuffleArray(n) = shuffleArray(k)
+                shuffleArray(k) = tempValue
+            Next
+            rtn5 = rtn5 + String.Join("", shuffleArray)
+        Next
+        tbPairings.Text = rtn5
+    End Sub
+
+    ''' <summary>
+    ''' Ends a trial: records it, rewards a pair touched in full, waits out the ITI, then shows the
+    ''' next pair (unless paused) or, after the last trial, returns a Set session to TransitionPage.
+    ''' Callers return at the Await.
+    ''' </summary>
+    Public Async Sub TrialFinish()
+        MTLWatch.Stop()
+        RecordData()
+
+        If dot1touch And dot2touch Then My.Settings.Pelletgo = True
+
+        ' ITI is in tenths of a second, as lblITI shows it in ms.
+        ITIwatch.Start()
+        Await Task.Delay(ITI * 100)
+        ITIwatch.Stop()
+        ITIwatch.Reset()
+
+        Check1stA.Visibility = Visibility.Hidden
+        Check1stB.Visibility = Visibility.Hidden
+        Check2ndA.Visibility = Visibility.Hidden
+        Check2ndB.Visibility = Visibility.Hidden
+
+        If trial >= Val(My.Settings.pt2_trialnum) Then
+            If SessionMode = "Set" Then
+                NavigationService.Navigate(New Uri("TransitionPage.xaml", UriKind.Relative))
+            End If
+        Else
+            trial = trial + 1
+            If blackout Mod 2 <> 0 Then setdot()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds this trial's line to the DataBox and its row to T1Data..T6Data for the queue slot that
+    ''' runs it: which picture was touched first, then the RTs of A and B.
+    ''' </summary>
+    Private Sub RecordData()
+        QueCurrentTrial = trial
+        Dim first As String = "NA"
+        If Check1stA.Visibility = Visibility.Visible Then first = "A"
+        If Check1stB.Visibility = Visibility.Visible Then first = "B"
+        Dim row() As String = {lbltrialtimestamp.Content, lblSubject.Content, trial, lblcomcurcombo.Content, lblAName.Content, lblBName.Content,
+            first, lblFirstRT.Content, lblSecondRT.Content, lblX1Coor.Content, lblY1Coor.Content, lblX2Coor.Content, lblY2Coor.Content,
+            lblarrangement.Content, lblback.Content, lblMTL.Content, lblITI.Content}
+        DataBox.AppendText(String.Join(",", row) & vbNewLine)
+        DataBox.ScrollToEnd()
+
+        Dim table(,) As String = Nothing
+        Select Case CurrentQuePosition
+            Case 1
+                Que1TimeStamp = lblDateTimeString.Content
+                table = T1Data
+            Case 2
+                Que2TimeStamp = lblDateTimeString.Content
+                table = T2Data
+            Case 3
+                Que3TimeStamp = lblDateTimeString.Content
+                table = T3Data
+            Case 4
+                Que4TimeStamp = lblDateTimeString.Content
+                table = T4Data
+            Case 5
+                Que5TimeStamp = lblDateTimeString.Content
+                table = T5Data
+            Case 6
+                Que6TimeStamp = lblDateTimeString.Content
+                table = T6Data
+        End Select
+        If table IsNot Nothing Then
+            For c = 0 To row.Length - 1
+                table(trial, c) = row(c)
+            Next
+        End If
+    End Sub
+
+    Private Sub subject_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+        ' A new subject starts again from the first pairing slot.
+        trial = 1
+    End Sub
+
+    Private Sub HomeKey_Click(sender As Object, e As RoutedEventArgs)
+        gohome()
+    End Sub
+
+    Private Sub gohome()
+        ' The timer is stopped before navigating away so it doesn't keep ticking against this page.
+        timer1.Stop()
+        JustFinished = True
+        Me.NavigationService.Navigate(New Uri("MenuScreen.xaml", UriKind.Relative))
+    End Sub
 
 End Class

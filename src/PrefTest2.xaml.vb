@@ -104,16 +104,12 @@ Partial Public Class PrefTest2
     Friend WithEvents MiniViewer As System.Windows.Controls.Grid
     Friend WithEvents CHCanvas As System.Windows.Controls.Canvas
     Friend WithEvents GridCH As System.Windows.Controls.Grid
-    Friend WithEvents RectCH As System.Windows.Shapes.Rectangle
     Friend WithEvents miniview_border As System.Windows.Controls.Border
     Friend WithEvents miniview As System.Windows.Shapes.Rectangle
     Friend WithEvents miniview1 As System.Windows.Shapes.Rectangle
     Friend WithEvents miniview2 As System.Windows.Shapes.Rectangle
     Friend WithEvents TopBar As System.Windows.Controls.Grid
     Friend WithEvents PausPlayControl As System.Windows.Controls.Grid
-    Friend WithEvents pauseplay As System.Windows.Controls.Button
-    Friend WithEvents go As System.Windows.Shapes.Rectangle
-    Friend WithEvents playbrush As System.Windows.Media.VisualBrush
     Friend WithEvents goback As System.Windows.Shapes.Rectangle
     Friend WithEvents playbrush2 As System.Windows.Media.VisualBrush
     Friend WithEvents pausebrush2 As System.Windows.Shapes.Rectangle
@@ -121,7 +117,6 @@ Partial Public Class PrefTest2
     Friend WithEvents pausebrush4 As System.Windows.Shapes.Rectangle
     Friend WithEvents pausebrush5 As System.Windows.Shapes.Rectangle
     Friend WithEvents ReturnHomeControl_Copy As System.Windows.Controls.Grid
-    Friend WithEvents HomeKey As System.Windows.Controls.Button
     Friend WithEvents HKBack1 As System.Windows.Shapes.Rectangle
     Friend WithEvents HomeKeyBrush1 As System.Windows.Media.VisualBrush
     Friend WithEvents homekeyback1 As System.Windows.Shapes.Rectangle
@@ -130,27 +125,9 @@ Partial Public Class PrefTest2
     Friend WithEvents Parameters As System.Windows.Controls.Grid
     Friend WithEvents TrialParameters As System.Windows.Controls.Canvas
     Friend WithEvents BackGrid As System.Windows.Controls.Grid
-    Friend WithEvents lblSubject As System.Windows.Controls.Label
     Friend WithEvents lblTask As System.Windows.Controls.Label
-    Friend WithEvents lblDateTimeString As System.Windows.Controls.Label
     Friend WithEvents lblcompid As System.Windows.Controls.Label
-    Friend WithEvents lbltrialnum As System.Windows.Controls.Label
     Friend WithEvents lbltrialsetting As System.Windows.Controls.Label
-    Friend WithEvents lbltrialtimestamp As System.Windows.Controls.Label
-    Friend WithEvents lblMTLcounter As System.Windows.Controls.Label
-    Friend WithEvents lblMTL As System.Windows.Controls.Label
-    Friend WithEvents lblITIcounter As System.Windows.Controls.Label
-    Friend WithEvents lblITI As System.Windows.Controls.Label
-    Friend WithEvents lblAName As System.Windows.Controls.Label
-    Friend WithEvents lblBName As System.Windows.Controls.Label
-    Friend WithEvents lblX1Coor As System.Windows.Controls.Label
-    Friend WithEvents lblY1Coor As System.Windows.Controls.Label
-    Friend WithEvents lblX2Coor As System.Windows.Controls.Label
-    Friend WithEvents lblY2Coor As System.Windows.Controls.Label
-    Friend WithEvents lblFirstRT As System.Windows.Controls.Label
-    Friend WithEvents lblSecondRT As System.Windows.Controls.Label
-    Friend WithEvents lbltest1 As System.Windows.Controls.Label
-    Friend WithEvents subject As System.Windows.Controls.ComboBox
     Friend WithEvents DataBoxCanvas As System.Windows.Controls.Grid
     Friend WithEvents UpperBar As System.Windows.Controls.Grid
     Friend WithEvents lbldbsubject As System.Windows.Controls.Label
@@ -158,93 +135,31 @@ Partial Public Class PrefTest2
     Friend WithEvents LowerBar As System.Windows.Controls.Grid
     Friend WithEvents outerrim As System.Windows.Controls.Border
     Friend WithEvents buttongrid As System.Windows.Controls.Grid
-    Friend WithEvents DataBox As System.Windows.Controls.TextBox
-    Friend WithEvents tbPairings As System.Windows.Controls.TextBox
     Friend WithEvents controls As System.Windows.Controls.Grid
     Friend WithEvents TabControl As System.Windows.Controls.TabControl
     Friend WithEvents Settings As System.Windows.Controls.TabItem
     Friend WithEvents SG_PrefOrder As System.Windows.Controls.Grid
-    Friend WithEvents lblpt2ABProduct As System.Windows.Controls.Label
     Friend WithEvents lblpt2loop As System.Windows.Controls.Label
     Friend WithEvents lblpt2loopnum As System.Windows.Controls.Label
     Friend WithEvents cb_pt2_loop As System.Windows.Controls.ComboBox
     Friend WithEvents lblpt2trialnumber As System.Windows.Controls.Label
-    Friend WithEvents cb_PT2_Arr As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_ITI As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_MTL As System.Windows.Controls.ComboBox
     Friend WithEvents cb_pt2_RecID As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_PT2_Back As System.Windows.Controls.ComboBox
     Friend WithEvents lblfp As System.Windows.Controls.Label
-    Friend WithEvents lblpt2folderpath As System.Windows.Controls.Label
     Friend WithEvents but_PT2_browse As System.Windows.Controls.Button
-    Friend WithEvents PT2_Border1 As System.Windows.Controls.Border
-    Friend WithEvents PT2_Border2 As System.Windows.Controls.Border
-    Friend WithEvents PT2_Border3 As System.Windows.Controls.Border
-    Friend WithEvents PT2_Border4 As System.Windows.Controls.Border
-    Friend WithEvents Line12 As System.Windows.Shapes.Line
-    Friend WithEvents Line23 As System.Windows.Shapes.Line
-    Friend WithEvents Line34 As System.Windows.Shapes.Line
-    Friend WithEvents LineA1B1 As System.Windows.Shapes.Line
-    Friend WithEvents LineA2B2 As System.Windows.Shapes.Line
-    Friend WithEvents LineA3B3 As System.Windows.Shapes.Line
-    Friend WithEvents LineA4B4 As System.Windows.Shapes.Line
-    Friend WithEvents LineA1B2 As System.Windows.Shapes.Line
-    Friend WithEvents LineA1B3 As System.Windows.Shapes.Line
-    Friend WithEvents LineA1B4 As System.Windows.Shapes.Line
-    Friend WithEvents LineA2B1 As System.Windows.Shapes.Line
-    Friend WithEvents LineA3B1 As System.Windows.Shapes.Line
-    Friend WithEvents LineA4B1 As System.Windows.Shapes.Line
-    Friend WithEvents LineA2B3 As System.Windows.Shapes.Line
-    Friend WithEvents LineA2B4 As System.Windows.Shapes.Line
-    Friend WithEvents LineA3B2 As System.Windows.Shapes.Line
-    Friend WithEvents LineA4B2 As System.Windows.Shapes.Line
-    Friend WithEvents LineA4B3 As System.Windows.Shapes.Line
-    Friend WithEvents LineA3B4 As System.Windows.Shapes.Line
-    Friend WithEvents RB_PT2_1 As System.Windows.Controls.RadioButton
-    Friend WithEvents RB_PT2_2 As System.Windows.Controls.RadioButton
-    Friend WithEvents RB_PT2_3 As System.Windows.Controls.RadioButton
-    Friend WithEvents RB_PT2_4 As System.Windows.Controls.RadioButton
-    Friend WithEvents CB12_Divider As System.Windows.Controls.CheckBox
-    Friend WithEvents CB23_Divider As System.Windows.Controls.CheckBox
-    Friend WithEvents CB34_Divider As System.Windows.Controls.CheckBox
-    Friend WithEvents cb_pt2_A1 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_A2 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_A3 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_A4 As System.Windows.Controls.ComboBox
     Friend WithEvents rect_pt2_A1 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_A2 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_A3 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_A4 As System.Windows.Shapes.Rectangle
-    Friend WithEvents cb_pt2_B1 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_B2 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_B3 As System.Windows.Controls.ComboBox
-    Friend WithEvents cb_pt2_B4 As System.Windows.Controls.ComboBox
     Friend WithEvents rect_pt2_B1 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_B2 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_B3 As System.Windows.Shapes.Rectangle
     Friend WithEvents rect_pt2_B4 As System.Windows.Shapes.Rectangle
     Friend WithEvents LiveView As System.Windows.Controls.TabItem
-    Friend WithEvents lblcomcurtrial As System.Windows.Controls.Label
-    Friend WithEvents lblcomcurcombo As System.Windows.Controls.Label
-    Friend WithEvents lblcomcurrA As System.Windows.Controls.Label
-    Friend WithEvents lblcomcurrB As System.Windows.Controls.Label
-    Friend WithEvents lblcomnxttrial As System.Windows.Controls.Label
-    Friend WithEvents lblcomnxtcombo As System.Windows.Controls.Label
-    Friend WithEvents lblcomnxtA As System.Windows.Controls.Label
-    Friend WithEvents lblcomnxtB As System.Windows.Controls.Label
     Friend WithEvents lblARect As System.Windows.Controls.Label
-    Friend WithEvents ARect As System.Windows.Shapes.Rectangle
     Friend WithEvents lblBRect As System.Windows.Controls.Label
-    Friend WithEvents BRect As System.Windows.Shapes.Rectangle
     Friend WithEvents CheckA As System.Windows.Shapes.Rectangle
     Friend WithEvents CheckB As System.Windows.Shapes.Rectangle
-    Friend WithEvents Check1stA As System.Windows.Shapes.Rectangle
-    Friend WithEvents Check1stB As System.Windows.Shapes.Rectangle
-    Friend WithEvents Check2ndA As System.Windows.Shapes.Rectangle
-    Friend WithEvents Check2ndB As System.Windows.Shapes.Rectangle
     Friend WithEvents Combinatorics As System.Windows.Controls.TabItem
-    Friend WithEvents lblback As System.Windows.Controls.Label
-    Friend WithEvents lblarrangement As System.Windows.Controls.Label
     Friend WithEvents tb_AB1 As System.Windows.Controls.TextBox
     Friend WithEvents tb_AB2 As System.Windows.Controls.TextBox
     Friend WithEvents tb_AB3 As System.Windows.Controls.TextBox
@@ -252,10 +167,47 @@ Partial Public Class PrefTest2
     Friend WithEvents SliderControl As System.Windows.Controls.Grid
     Friend WithEvents lbldotsize As System.Windows.Controls.Label
     Friend WithEvents dotslider As System.Windows.Controls.Slider
-    Friend WithEvents HumanScreen As System.Windows.Controls.Canvas
-    Friend WithEvents Dot As System.Windows.Shapes.Rectangle
-    Friend WithEvents Dot2 As System.Windows.Shapes.Rectangle
-    Friend WithEvents Rectangle1 As System.Windows.Shapes.Rectangle
-    Friend WithEvents Rectangle2 As System.Windows.Shapes.Rectangle
+
+    ''' <summary>
+    ''' Creates the clocks, restores the saved Order setup and builds the shuffled pairing list. A
+    ''' Set session starts at once; in Open mode the operator's play button starts it.
+    ''' </summary>
+    Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
+        Application.Current.Properties("gflag") = True
+        Application.Current.Properties("T" & CurrentQuePosition & "flag") = True
+
+        MTLWatch = New System.Diagnostics.Stopwatch()
+        ResponseWatch = New System.Diagnostics.Stopwatch()
+        ResponseWatch2 = New System.Diagnostics.Stopwatch()
+        Pausewatch = New System.Diagnostics.Stopwatch()
+        ITIwatch = New System.Diagnostics.Stopwatch()
+
+        subject.DataContext = participantlist
+        subject.Text = selectedparticipant
+
+        setupimages()
+        ' One pass turns the restored layout into stateindex and its pairing list.
+        maintimer()
+        Shuffle3(AB5shuffle)
+        trial = 1
+
+        timer1 = New Timers.Timer(10)
+        timer1.Start()
+
+        If SessionMode = "Set" Then pauseplaygo()
+    End Sub
+
+    Private Sub window_unloading() Handles Me.Unloaded
+        timer1.Stop()
+        Application.Current.Properties("gflag") = False
+        Application.Current.Properties("T" & CurrentQuePosition & "flag") = False
+    End Sub
+
+    ''' <summary>
+    ''' Elapsed is raised on a thread-pool thread, so maintimer is queued onto the page's Dispatcher.
+    ''' </summary>
+    Private Sub timer1_tick(sender As Object, e As ElapsedEventArgs) Handles timer1.Elapsed
+        Dispatcher.BeginInvoke(New Action(AddressOf maintimer))
+    End Sub
 
 End Class
