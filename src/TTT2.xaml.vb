@@ -11,8 +11,6 @@ Imports System.Math
 Partial Public Class c
     Inherits System.Windows.Controls.Page
 
-    Friend WithEvents TTT1 As c
-
 #Region "Button navigation"
 
     ' this sub records data for the current board, 1 is one two is two and so on, and then prints the results array onto the text block.
@@ -26,8 +24,7 @@ Partial Public Class c
         ' results row below is still filled and printed.
         Select Case CurrentQuePosition
             Case Is = 1
-                ' Each case writes to Que1TimeStamp, whichever board is current, so it always
-                ' holds the timestamp of the latest recording.
+                ' Each case writes its own board's timestamp, which the data viewer reads.
                 Que1TimeStamp = CStr(lblDateTimeString.Content)
                 ' The row index is trial, so recording the same trial number again overwrites that
                 ' row in the board's array rather than adding a new one.
@@ -61,7 +58,7 @@ Partial Public Class c
                 T1Data(trial, 23) = My.Settings.Sound0Name
 
             Case Is = 2
-                Que1TimeStamp = CStr(lblDateTimeString.Content)
+                Que2TimeStamp = CStr(lblDateTimeString.Content)
                 T2Data(trial, 0) = CStr(lblcompid.Content)
                 T2Data(trial, 1) = CStr(lblTask.Content)
                 T2Data(trial, 2) = CStr(lblSubject.Content)
@@ -88,7 +85,7 @@ Partial Public Class c
                 T2Data(trial, 23) = My.Settings.Sound0Name
 
             Case Is = 3
-                Que1TimeStamp = CStr(lblDateTimeString.Content)
+                Que3TimeStamp = CStr(lblDateTimeString.Content)
                 T3Data(trial, 0) = CStr(lblcompid.Content)
                 T3Data(trial, 1) = CStr(lblTask.Content)
                 T3Data(trial, 2) = CStr(lblSubject.Content)
@@ -115,7 +112,7 @@ Partial Public Class c
                 T3Data(trial, 23) = My.Settings.Sound0Name
 
             Case Is = 4
-                Que1TimeStamp = CStr(lblDateTimeString.Content)
+                Que4TimeStamp = CStr(lblDateTimeString.Content)
                 T4Data(trial, 0) = CStr(lblcompid.Content)
                 T4Data(trial, 1) = CStr(lblTask.Content)
                 T4Data(trial, 2) = CStr(lblSubject.Content)
@@ -142,7 +139,7 @@ Partial Public Class c
                 T4Data(trial, 23) = My.Settings.Sound0Name
 
             Case Is = 5
-                Que1TimeStamp = CStr(lblDateTimeString.Content)
+                Que5TimeStamp = CStr(lblDateTimeString.Content)
                 T5Data(trial, 0) = CStr(lblcompid.Content)
                 T5Data(trial, 1) = CStr(lblTask.Content)
                 T5Data(trial, 2) = CStr(lblSubject.Content)
@@ -169,7 +166,7 @@ Partial Public Class c
                 T5Data(trial, 23) = My.Settings.Sound0Name
 
             Case Is = 6
-                Que1TimeStamp = CStr(lblDateTimeString.Content)
+                Que6TimeStamp = CStr(lblDateTimeString.Content)
                 T6Data(trial, 0) = CStr(lblcompid.Content)
                 T6Data(trial, 1) = CStr(lblTask.Content)
                 T6Data(trial, 2) = CStr(lblSubject.Content)
@@ -244,11 +241,23 @@ Partial Public Class c
     End Sub
 
     Private Sub Save_Click(sender As Object, e As RoutedEventArgs)
-
+        Dim sfd As New Microsoft.Win32.SaveFileDialog()
+        sfd.Filter = "txt files (*.txt)|*.txt"
+        sfd.RestoreDirectory = True
+        sfd.FileName = "TicTacToe1_" & lblDateTimeString.Content
+        Dim saved As Boolean? = sfd.ShowDialog()
+        If saved.GetValueOrDefault() AndAlso sfd.FileName <> "" Then
+            IO.File.WriteAllText(sfd.FileName, TTTDataBox.Text)
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Empties the data box and leaves the session paused; the next rows are written from trial 1.
+    ''' </summary>
     Private Sub Clear_Click(sender As Object, e As RoutedEventArgs)
-
+        If blackout Mod 2 = 0 Then pauseplaysub()
+        TTTDataBox.Text = ""
+        trial = 1
     End Sub
 
 #End Region

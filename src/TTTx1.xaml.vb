@@ -7,6 +7,7 @@ Partial Public Class TTTx1
 
     Private Sub window_unloading() Handles Me.Unloaded
         timer1.Stop()
+        My.Settings.Save()
         SettingsGrid.Visibility = Visibility.Hidden
     End Sub
 
@@ -29,7 +30,7 @@ Partial Public Class TTTx1
         If tick = 2 Then
             SettingsGrid.Visibility = Visibility.Visible
         End If
-        My.Settings.TTT1_TrialNum = CStr(NUD_Trial_TTT1.Value.Value)
-        My.Settings.TTT1_ITI = CInt(NUD_ITI_TTT1.Value.Value)
+        My.Settings.TTT1_TrialNum = CStr(NUD_Trial_TTT1.Value)
+        My.Settings.TTT1_ITI = CInt(NUD_ITI_TTT1.Value)
     End Sub
 End Class

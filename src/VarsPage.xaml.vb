@@ -56,8 +56,8 @@ Partial Public Class c
 
         ' Boards are revealed cumulatively. Each turn shows only its own new boards and never
         ' hides earlier ones. Seeing Boards 1 through 5 at turn 3 therefore depends on passes at
-        ' turns 1 and 2 having run first. Turns above 6, and negative turns, match no case and
-        ' leave visibility unchanged. This method never shows Board9; it only hides it at turn 0.
+        ' turns 1 and 2 having run first. Turns above 7, and negative turns, match no case and
+        ' leave visibility unchanged.
         Select Case turn
 
             Case 0
@@ -107,6 +107,10 @@ Partial Public Class c
             Case 6
 
                 Board8.Visibility = Visibility.Visible
+
+            Case 7
+
+                Board9.Visibility = Visibility.Visible
 
         End Select
 
@@ -295,8 +299,9 @@ Partial Public Class c
                 JJJ9.Content = "O"
         End Select
 
-        ' Only PHSet and AlgoResp2 write X; every other hit source writes O. This block starts at
-        ' BB, one row after AA, so it never touches the AA cells set by the first hit.
+        ' The computer's moves (PHSet, AlgoResp2, the fourth and eighth hits) write X and the
+        ' subject's write O. This block starts at BB, one row after AA, so it never touches the AA
+        ' cells set by the first hit.
         Select Case PHSet.Content
             Case "1"
                 BB1.Foreground = Brushes.Azure
@@ -821,85 +826,85 @@ Partial Public Class c
         Select Case lblFourthHit.Content
             Case "1"
                 GGG1.Foreground = Brushes.Azure
-                GGG1.Content = "O"
+                GGG1.Content = "X"
                 HHH1.Foreground = Brushes.DarkGray
-                HHH1.Content = "O"
+                HHH1.Content = "X"
                 III1.Foreground = Brushes.DarkGray
-                III1.Content = "O"
+                III1.Content = "X"
                 JJJ1.Foreground = Brushes.DarkGray
-                JJJ1.Content = "O"
+                JJJ1.Content = "X"
             Case "2"
                 GGG2.Foreground = Brushes.Azure
-                GGG2.Content = "O"
+                GGG2.Content = "X"
                 HHH2.Foreground = Brushes.DarkGray
-                HHH2.Content = "O"
+                HHH2.Content = "X"
                 III2.Foreground = Brushes.DarkGray
-                III2.Content = "O"
+                III2.Content = "X"
                 JJJ2.Foreground = Brushes.DarkGray
-                JJJ2.Content = "O"
+                JJJ2.Content = "X"
             Case "3"
                 GGG3.Foreground = Brushes.Azure
-                GGG3.Content = "O"
+                GGG3.Content = "X"
                 HHH3.Foreground = Brushes.DarkGray
-                HHH3.Content = "O"
+                HHH3.Content = "X"
                 III3.Foreground = Brushes.DarkGray
-                III3.Content = "O"
+                III3.Content = "X"
                 JJJ3.Foreground = Brushes.DarkGray
-                JJJ3.Content = "O"
+                JJJ3.Content = "X"
             Case "4"
                 GGG4.Foreground = Brushes.Azure
-                GGG4.Content = "O"
+                GGG4.Content = "X"
                 HHH4.Foreground = Brushes.DarkGray
-                HHH4.Content = "O"
+                HHH4.Content = "X"
                 III4.Foreground = Brushes.DarkGray
-                III4.Content = "O"
+                III4.Content = "X"
                 JJJ4.Foreground = Brushes.DarkGray
-                JJJ4.Content = "O"
+                JJJ4.Content = "X"
             Case "5"
                 GGG5.Foreground = Brushes.Azure
-                GGG5.Content = "O"
+                GGG5.Content = "X"
                 HHH5.Foreground = Brushes.DarkGray
-                HHH5.Content = "O"
+                HHH5.Content = "X"
                 III5.Foreground = Brushes.DarkGray
-                III5.Content = "O"
+                III5.Content = "X"
                 JJJ5.Foreground = Brushes.DarkGray
-                JJJ5.Content = "O"
+                JJJ5.Content = "X"
             Case "6"
                 GGG6.Foreground = Brushes.Azure
-                GGG6.Content = "O"
+                GGG6.Content = "X"
                 HHH6.Foreground = Brushes.DarkGray
-                HHH6.Content = "O"
+                HHH6.Content = "X"
                 III6.Foreground = Brushes.DarkGray
-                III6.Content = "O"
+                III6.Content = "X"
                 JJJ6.Foreground = Brushes.DarkGray
-                JJJ6.Content = "O"
+                JJJ6.Content = "X"
             Case "7"
                 GGG7.Foreground = Brushes.Azure
-                GGG7.Content = "O"
+                GGG7.Content = "X"
                 HHH7.Foreground = Brushes.DarkGray
-                HHH7.Content = "O"
+                HHH7.Content = "X"
                 III7.Foreground = Brushes.DarkGray
-                III7.Content = "O"
+                III7.Content = "X"
                 JJJ7.Foreground = Brushes.DarkGray
-                JJJ7.Content = "O"
+                JJJ7.Content = "X"
             Case "8"
                 GGG8.Foreground = Brushes.Azure
-                GGG8.Content = "O"
+                GGG8.Content = "X"
                 HHH8.Foreground = Brushes.DarkGray
-                HHH8.Content = "O"
+                HHH8.Content = "X"
                 III8.Foreground = Brushes.DarkGray
-                III8.Content = "O"
+                III8.Content = "X"
                 JJJ8.Foreground = Brushes.DarkGray
-                JJJ8.Content = "O"
+                JJJ8.Content = "X"
             Case "9"
                 GGG9.Foreground = Brushes.Azure
-                GGG9.Content = "O"
+                GGG9.Content = "X"
                 HHH9.Foreground = Brushes.DarkGray
-                HHH9.Content = "O"
+                HHH9.Content = "X"
                 III9.Foreground = Brushes.DarkGray
-                III9.Content = "O"
+                III9.Content = "X"
                 JJJ9.Foreground = Brushes.DarkGray
-                JJJ9.Content = "O"
+                JJJ9.Content = "X"
         End Select
 
         ' lblSeventhHit is the seventh source in this sequence. Its mark starts at HHH, the
@@ -974,49 +979,49 @@ Partial Public Class c
         Select Case lblEighthHit.Content
             Case "1"
                 III1.Foreground = Brushes.Azure
-                III1.Content = "O"
+                III1.Content = "X"
                 JJJ1.Foreground = Brushes.DarkGray
-                JJJ1.Content = "O"
+                JJJ1.Content = "X"
             Case "2"
                 III2.Foreground = Brushes.Azure
-                III2.Content = "O"
+                III2.Content = "X"
                 JJJ2.Foreground = Brushes.DarkGray
-                JJJ2.Content = "O"
+                JJJ2.Content = "X"
             Case "3"
                 III3.Foreground = Brushes.Azure
-                III3.Content = "O"
+                III3.Content = "X"
                 JJJ3.Foreground = Brushes.DarkGray
-                JJJ3.Content = "O"
+                JJJ3.Content = "X"
             Case "4"
                 III4.Foreground = Brushes.Azure
-                III4.Content = "O"
+                III4.Content = "X"
                 JJJ4.Foreground = Brushes.DarkGray
-                JJJ4.Content = "O"
+                JJJ4.Content = "X"
             Case "5"
                 III5.Foreground = Brushes.Azure
-                III5.Content = "O"
+                III5.Content = "X"
                 JJJ5.Foreground = Brushes.DarkGray
-                JJJ5.Content = "O"
+                JJJ5.Content = "X"
             Case "6"
                 III6.Foreground = Brushes.Azure
-                III6.Content = "O"
+                III6.Content = "X"
                 JJJ6.Foreground = Brushes.DarkGray
-                JJJ6.Content = "O"
+                JJJ6.Content = "X"
             Case "7"
                 III7.Foreground = Brushes.Azure
-                III7.Content = "O"
+                III7.Content = "X"
                 JJJ7.Foreground = Brushes.DarkGray
-                JJJ7.Content = "O"
+                JJJ7.Content = "X"
             Case "8"
                 III8.Foreground = Brushes.Azure
-                III8.Content = "O"
+                III8.Content = "X"
                 JJJ8.Foreground = Brushes.DarkGray
-                JJJ8.Content = "O"
+                JJJ8.Content = "X"
             Case "9"
                 III9.Foreground = Brushes.Azure
-                III9.Content = "O"
+                III9.Content = "X"
                 JJJ9.Foreground = Brushes.DarkGray
-                JJJ9.Content = "O"
+                JJJ9.Content = "X"
         End Select
 
 

@@ -21,187 +21,6 @@ Partial Public Class c
     Dim rtn2 As String
     Dim counter As Integer
 
-    Friend WithEvents FH1 As Label
-    Friend WithEvents FH2 As Label
-    Friend WithEvents FH3 As Label
-    Friend WithEvents FH4 As Label
-    Friend WithEvents FH5 As Label
-    Friend WithEvents FH6 As Label
-    Friend WithEvents FH7 As Label
-    Friend WithEvents FH8 As Label
-    Friend WithEvents FH9 As Label
-    Friend WithEvents lblFirstHit As Label
-    Friend WithEvents PH1 As Label
-    Friend WithEvents PH2 As Label
-    Friend WithEvents PH3 As Label
-    Friend WithEvents PH4 As Label
-    Friend WithEvents PH5 As Label
-    Friend WithEvents PH6 As Label
-    Friend WithEvents PH7 As Label
-    Friend WithEvents PH8 As Label
-    Friend WithEvents PH9 As Label
-    Friend WithEvents AH1 As Label
-    Friend WithEvents AH2 As Label
-    Friend WithEvents AH3 As Label
-    Friend WithEvents AH4 As Label
-    Friend WithEvents AH5 As Label
-    Friend WithEvents AH6 As Label
-    Friend WithEvents AH7 As Label
-    Friend WithEvents AH8 As Label
-    Friend WithEvents AH9 As Label
-    Friend WithEvents PHSet As Label
-    Friend WithEvents SH1 As Label
-    Friend WithEvents SH2 As Label
-    Friend WithEvents SH3 As Label
-    Friend WithEvents SH4 As Label
-    Friend WithEvents SH5 As Label
-    Friend WithEvents SH6 As Label
-    Friend WithEvents SH7 As Label
-    Friend WithEvents SH8 As Label
-    Friend WithEvents SH9 As Label
-    Friend WithEvents lblSecondHit As Label
-    Friend WithEvents SPH1 As Label
-    Friend WithEvents SPH2 As Label
-    Friend WithEvents SPH3 As Label
-    Friend WithEvents SPH4 As Label
-    Friend WithEvents SPH5 As Label
-    Friend WithEvents SPH6 As Label
-    Friend WithEvents SPH7 As Label
-    Friend WithEvents SPH8 As Label
-    Friend WithEvents SPH9 As Label
-    Friend WithEvents LblAlgo2 As Label
-    Friend WithEvents lblblock As Label
-    Friend WithEvents S2PH1 As Label
-    Friend WithEvents S2PH2 As Label
-    Friend WithEvents S2PH3 As Label
-    Friend WithEvents S2PH4 As Label
-    Friend WithEvents S2PH5 As Label
-    Friend WithEvents S2PH6 As Label
-    Friend WithEvents S2PH7 As Label
-    Friend WithEvents S2PH8 As Label
-    Friend WithEvents S2PH9 As Label
-    Friend WithEvents AlgoResp2 As Label
-    Friend WithEvents TH1 As Label
-    Friend WithEvents TH2 As Label
-    Friend WithEvents TH3 As Label
-    Friend WithEvents TH4 As Label
-    Friend WithEvents TH5 As Label
-    Friend WithEvents TH6 As Label
-    Friend WithEvents TH7 As Label
-    Friend WithEvents TH8 As Label
-    Friend WithEvents TH9 As Label
-    Friend WithEvents lblThirdHit As Label
-    Friend WithEvents FRH1 As Label
-    Friend WithEvents FRH2 As Label
-    Friend WithEvents FRH3 As Label
-    Friend WithEvents FRH4 As Label
-    Friend WithEvents FRH5 As Label
-    Friend WithEvents FRH6 As Label
-    Friend WithEvents FRH7 As Label
-    Friend WithEvents FRH8 As Label
-    Friend WithEvents FRH9 As Label
-    Friend WithEvents lblFourthHit As Label
-    Friend WithEvents F2PH1 As Label
-    Friend WithEvents F2PH2 As Label
-    Friend WithEvents F2PH3 As Label
-    Friend WithEvents F2PH4 As Label
-    Friend WithEvents F2PH5 As Label
-    Friend WithEvents F2PH6 As Label
-    Friend WithEvents F2PH7 As Label
-    Friend WithEvents F2PH8 As Label
-    Friend WithEvents F2PH9 As Label
-    Friend WithEvents lblEighthHit As Label
-    Friend WithEvents SVH1 As Label
-    Friend WithEvents SVH2 As Label
-    Friend WithEvents SVH3 As Label
-    Friend WithEvents SVH4 As Label
-    Friend WithEvents SVH5 As Label
-    Friend WithEvents SVH6 As Label
-    Friend WithEvents SVH7 As Label
-    Friend WithEvents SVH8 As Label
-    Friend WithEvents SVH9 As Label
-    Friend WithEvents lblSeventhHit As Label
-    Friend WithEvents AA1 As Label
-    Friend WithEvents AA2 As Label
-    Friend WithEvents AA3 As Label
-    Friend WithEvents AA4 As Label
-    Friend WithEvents AA5 As Label
-    Friend WithEvents AA6 As Label
-    Friend WithEvents AA7 As Label
-    Friend WithEvents AA8 As Label
-    Friend WithEvents AA9 As Label
-    Friend WithEvents BB1 As Label
-    Friend WithEvents BB2 As Label
-    Friend WithEvents BB3 As Label
-    Friend WithEvents BB4 As Label
-    Friend WithEvents BB5 As Label
-    Friend WithEvents BB6 As Label
-    Friend WithEvents BB7 As Label
-    Friend WithEvents BB8 As Label
-    Friend WithEvents BB9 As Label
-    Friend WithEvents CCC1 As Label
-    Friend WithEvents CCC2 As Label
-    Friend WithEvents CCC3 As Label
-    Friend WithEvents CCC4 As Label
-    Friend WithEvents CCC5 As Label
-    Friend WithEvents CCC6 As Label
-    Friend WithEvents CCC7 As Label
-    Friend WithEvents CCC8 As Label
-    Friend WithEvents CCC9 As Label
-    Friend WithEvents DDD1 As Label
-    Friend WithEvents DDD2 As Label
-    Friend WithEvents DDD3 As Label
-    Friend WithEvents DDD4 As Label
-    Friend WithEvents DDD5 As Label
-    Friend WithEvents DDD6 As Label
-    Friend WithEvents DDD7 As Label
-    Friend WithEvents DDD8 As Label
-    Friend WithEvents DDD9 As Label
-    Friend WithEvents EEE1 As Label
-    Friend WithEvents EEE2 As Label
-    Friend WithEvents EEE3 As Label
-    Friend WithEvents EEE4 As Label
-    Friend WithEvents EEE5 As Label
-    Friend WithEvents EEE6 As Label
-    Friend WithEvents EEE7 As Label
-    Friend WithEvents EEE8 As Label
-    Friend WithEvents EEE9 As Label
-    Friend WithEvents GGG1 As Label
-    Friend WithEvents GGG2 As Label
-    Friend WithEvents GGG3 As Label
-    Friend WithEvents GGG4 As Label
-    Friend WithEvents GGG5 As Label
-    Friend WithEvents GGG6 As Label
-    Friend WithEvents GGG7 As Label
-    Friend WithEvents GGG8 As Label
-    Friend WithEvents GGG9 As Label
-    Friend WithEvents HHH1 As Label
-    Friend WithEvents HHH2 As Label
-    Friend WithEvents HHH3 As Label
-    Friend WithEvents HHH4 As Label
-    Friend WithEvents HHH5 As Label
-    Friend WithEvents HHH6 As Label
-    Friend WithEvents HHH7 As Label
-    Friend WithEvents HHH8 As Label
-    Friend WithEvents HHH9 As Label
-    Friend WithEvents III1 As Label
-    Friend WithEvents III2 As Label
-    Friend WithEvents III3 As Label
-    Friend WithEvents III4 As Label
-    Friend WithEvents III5 As Label
-    Friend WithEvents III6 As Label
-    Friend WithEvents III7 As Label
-    Friend WithEvents III8 As Label
-    Friend WithEvents III9 As Label
-    Friend WithEvents JJJ1 As Label
-    Friend WithEvents JJJ2 As Label
-    Friend WithEvents JJJ3 As Label
-    Friend WithEvents JJJ4 As Label
-    Friend WithEvents JJJ5 As Label
-    Friend WithEvents JJJ6 As Label
-    Friend WithEvents JJJ7 As Label
-    Friend WithEvents JJJ8 As Label
-    Friend WithEvents JJJ9 As Label
 
     Private Sub pauseplay_Click(sender As Object, e As RoutedEventArgs) Handles pauseplay.Click
         pauseplaysub()
@@ -290,9 +109,7 @@ Partial Public Class c
                 shuffleArray(r) = swapVariable
             Next
 
-            ' The label text is read from PHSetarrayshuffle, not from shuffleArray, so the display
-            ' only reflects this shuffle when that field is the array passed in.
-            For Each number As String In PHSetarrayshuffle
+            For Each number As String In shuffleArray
                 Console.WriteLine(number)
                 ' rtn is only cleared by resetlabelboard, so each call appends to the last result.
                 ' With "3142" already held, a new "2413" makes "31422413" and PHSet keeps showing
@@ -323,11 +140,11 @@ Partial Public Class c
             ' this shuffle when that field is the array passed in.
             For Each number As String In remainders1
                 Console.WriteLine(number)
-                ' rtn2 keeps growing across calls until resetlabelboard clears it; after two
-                ' shuffles of "123", LblAlgo2 shows six characters, such as "312231".
+                ' rtn2 keeps growing across calls until resetlabelboard clears it; only its first
+                ' character reaches AlgoResp2, the computer's answer GameLoop draws.
                 rtn2 = rtn2 + number
             Next
-            LblAlgo2.Content = rtn2
+            AlgoResp2.Content = Mid(rtn2, 1, 1)
         Next
     End Sub
 

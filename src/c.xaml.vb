@@ -74,12 +74,6 @@ Partial Public Class c
     Dim results(100, 100) 'temporary results storage screen and then saved in database, 100 allows for 100 trials basically there are 6 pieces of data being saved per trial
     Dim profilebrush As New ImageBrush
 
-    Friend WithEvents WholeGrid As System.Windows.Controls.Grid
-
-    Friend WithEvents MoveBoard As System.Windows.Controls.Grid
-
-    Friend WithEvents BackGrid As System.Windows.Controls.Grid
-
 #End Region 'Fields
 
 #Region "Methods"
@@ -103,6 +97,7 @@ Partial Public Class c
     End Sub
 
     Private Sub Window_Loaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
+        Application.Current.Properties("gflag") = True
         'indicate to the app which task slot is open
         Select CurrentQuePosition
             ' There is no Case Else, so a position outside 1 to 6 sets no slot flag.
@@ -123,6 +118,7 @@ Partial Public Class c
         If SessionMode = "Set" Then
             lbltrialsetting.Content = My.Settings.TTT1_TrialNum
             lbltrials1.Content = My.Settings.TTT1_TrialNum
+            NUDITI.Value = My.Settings.TTT1_ITI
         End If
         If SessionMode = "Open" Then
         End If
