@@ -69,15 +69,6 @@ Partial Public Class TTT2
     Dim TimeString1 As String = DateTime.Now.ToShortTimeString
     Dim results(100, 100) As Object
 
-    Friend WithEvents WholeGrid As Global.System.Windows.Controls.Grid
-    Friend WithEvents MoveBoard As Global.System.Windows.Controls.Grid
-    Friend WithEvents BackGrid As Global.System.Windows.Controls.Grid
-    Friend WithEvents lbltrialsetting As Global.System.Windows.Controls.Label
-    Friend WithEvents subject As Global.System.Windows.Controls.ComboBox
-    Friend WithEvents MBPanel As Global.System.Windows.Shapes.Rectangle
-    Friend WithEvents lbltrials1 As Global.System.Windows.Controls.Label
-    Friend WithEvents TTTDataBox As Global.System.Windows.Controls.TextBox
-    Friend WithEvents OrangScreen As Global.System.Windows.Controls.Grid
 
     Private Sub window_unloading() Handles Me.Unloaded
         ' Stopping the timer first keeps new ticks from queueing GameLoop after the page is gone.
@@ -96,6 +87,7 @@ Partial Public Class TTT2
     End Sub
     Private Sub Window_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
 
+        Application.Current.Properties("gflag") = True
         ' Only positions 1 to 6 set a flag; any other value leaves all slot flags as they were.
         Select Case CurrentQuePosition
             Case 1
@@ -115,8 +107,9 @@ Partial Public Class TTT2
         ' In "Set" mode both labels show the configured trial count, and the game starts on its
         ' own further down.
         If SessionMode = "Set" Then
-            lbltrialsetting.Content = My.Settings.TTT1_TrialNum
-            lbltrials1.Content = My.Settings.TTT1_TrialNum
+            lbltrialsetting.Content = My.Settings.TTT2_TrialNum
+            lbltrials1.Content = My.Settings.TTT2_TrialNum
+            NUDITI.Value = My.Settings.TTT2_ITI
         End If
 
         If SessionMode = "Open" Then

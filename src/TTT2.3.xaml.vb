@@ -1401,66 +1401,66 @@ Partial Public Class TTT2
                 ' Setting HHH after hits A to G gives hit H the final say on its own group at that
                 ' digit.
                 HHH1.Foreground = Brushes.Azure
-                HHH1.Content = "O"
+                HHH1.Content = "X"
 
                 III1.Foreground = Brushes.DarkGray
-                III1.Content = "O"
+                III1.Content = "X"
 
             Case "2"
                 HHH2.Foreground = Brushes.Azure
-                HHH2.Content = "O"
+                HHH2.Content = "X"
 
                 III2.Foreground = Brushes.DarkGray
-                III2.Content = "O"
+                III2.Content = "X"
 
             Case "3"
                 HHH3.Foreground = Brushes.Azure
-                HHH3.Content = "O"
+                HHH3.Content = "X"
 
                 III3.Foreground = Brushes.DarkGray
-                III3.Content = "O"
+                III3.Content = "X"
 
             Case "4"
                 HHH4.Foreground = Brushes.Azure
-                HHH4.Content = "O"
+                HHH4.Content = "X"
 
                 III4.Foreground = Brushes.DarkGray
-                III4.Content = "O"
+                III4.Content = "X"
 
             Case "5"
                 HHH5.Foreground = Brushes.Azure
-                HHH5.Content = "O"
+                HHH5.Content = "X"
 
                 III5.Foreground = Brushes.DarkGray
-                III5.Content = "O"
+                III5.Content = "X"
 
             Case "6"
                 HHH6.Foreground = Brushes.Azure
-                HHH6.Content = "O"
+                HHH6.Content = "X"
 
                 III6.Foreground = Brushes.DarkGray
-                III6.Content = "O"
+                III6.Content = "X"
 
             Case "7"
                 HHH7.Foreground = Brushes.Azure
-                HHH7.Content = "O"
+                HHH7.Content = "X"
 
                 III7.Foreground = Brushes.DarkGray
-                III7.Content = "O"
+                III7.Content = "X"
 
             Case "8"
                 HHH8.Foreground = Brushes.Azure
-                HHH8.Content = "O"
+                HHH8.Content = "X"
 
                 III8.Foreground = Brushes.DarkGray
-                III8.Content = "O"
+                III8.Content = "X"
 
             Case "9"
                 HHH9.Foreground = Brushes.Azure
-                HHH9.Content = "O"
+                HHH9.Content = "X"
 
                 III9.Foreground = Brushes.DarkGray
-                III9.Content = "O"
+                III9.Content = "X"
 
 
         End Select

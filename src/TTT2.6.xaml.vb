@@ -38,10 +38,8 @@ Partial Public Class TTT2
 
         If preFstr.Length > 0 Then
 
-            ' The drawn position indexes lblblockerspreF, not preFstr, so that label needs at
-            ' least as many characters as there are marked PF boxes. Mid returns an empty string
-            ' when the start is past its end.
-            prestr1 = Mid(lblblockerspreF.Content, lblblockpreF.Content, 1)
+            ' The drawn position indexes preFstr, so the hit is one of the marked PF boxes.
+            prestr1 = Mid(preFstr, lblblockpreF.Content, 1)
             lblHitF.Content = prestr1
         End If
         ' With no PF box marked, the draw covers every character of lblpossiblesF instead.
@@ -71,11 +69,10 @@ Partial Public Class TTT2
             pausebrush3.Visibility = Visibility.Visible
             pausebrush4.Visibility = Visibility.Visible
             pausebrush5.Visibility = Visibility.Visible
-            ' Stimuli are set again on every resume, and counter and trial restart, so a resumed
-            ' session begins again at trial 1.
+            ' Stimuli are set again on every resume and counter restarts; trial keeps its count, so
+            ' a resumed session goes on recording after the earlier rows.
             setstim()
             counter = 0
-            trial = 1
             setbrushes()
 
         End If
@@ -167,13 +164,13 @@ Partial Public Class TTT2
 
             Next j
 
-            ' rtn2 keeps growing across calls. Only resetlabelboard clears it, and LblPreD shows
-            ' the whole accumulated string.
+            ' rtn2 keeps growing across calls. Only resetlabelboard clears it, and only its first
+            ' character reaches lblHitD, the computer's answer GameLoop draws.
             For Each item In remainders1
                 Console.WriteLine(item.ToString())
                 rtn2 = rtn2 & item.ToString()
             Next
-            LblPreD.Content = rtn2
+            lblHitD.Content = Mid(rtn2, 1, 1)
         Next i
     End Sub
     ''' <summary>

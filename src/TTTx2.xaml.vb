@@ -7,6 +7,7 @@ Partial Public Class TTTx2
 
     Private Sub window_unloading() Handles Me.Unloaded
         timer1.Stop()
+        My.Settings.Save()
         SettingsGrid.Visibility = Visibility.Hidden
     End Sub
 
@@ -28,8 +29,8 @@ Partial Public Class TTTx2
         If tick = 2 Then
             SettingsGrid.Visibility = Visibility.Visible
         End If
-        ' Copies both controls to settings every 10 ms; an empty control makes .Value throw.
-        My.Settings.TTT2_TrialNum = CStr(NUD_Trial_TTT2.Value.Value)
-        My.Settings.TTT2_ITI = CInt(NUD_ITI_TTT2.Value.Value)
+        ' Copies both controls to settings every 10 ms.
+        My.Settings.TTT2_TrialNum = CStr(NUD_Trial_TTT2.Value)
+        My.Settings.TTT2_ITI = CInt(NUD_ITI_TTT2.Value)
     End Sub
 End Class
