@@ -133,7 +133,7 @@ Partial Public Class PrefTest3
             CB12_Divider.IsChecked = False
             CB23_Divider.IsChecked = False
             CB34_Divider.IsChecked = False
-            My.Settings.pt2_ABProduct = 1
+            My.Settings.pt3_ABProduct = 1
             PT3_Border1.Visibility = Visibility.Visible
             PT3_Border2.Visibility = Visibility.Hidden
             PT3_Border3.Visibility = Visibility.Hidden

@@ -128,4 +128,27 @@ Partial Public Class PrefTest3
 
     End Sub
 
+    ''' <summary>
+    ''' Shuffles the pairing list repeatcount times and writes the passes, one after another, into
+    ''' tbPairings: five characters a pairing ("A1B2."), which setdot reads trial by trial.
+    ''' </summary>
+    Private Sub Shuffle3(ByRef shuffleArray As Object())
+        rtn5 = ""
+        For i = 1 To repeatcount
+            Dim newindex, k As Integer
+            Dim tempValue As Object
+            Dim rdm As New Random()
+            For newindex = 0 To shuffleArray.Length - 1
+                k = rdm.Next(0, shuffleArray.Length - 1)
+                tempValue = shuffleArray(newindex)
+                shuffleArray(newindex) = shuffleArray(k)
+                shuffleArray(k) = tempValue
+            Next
+            For Each item As String In AB5shuffle
+                rtn5 = rtn5 + item
+            Next
+        Next
+        tbPairings.Text = rtn5
+    End Sub
+
 End Class
