@@ -60,7 +60,7 @@ Public Class Set2PrefProsocial
 
         ' The recipient list comes from participantlist in ModulePublics.
         cb_pt3_RecID.DataContext = participantlist
-        cb_pt3_RecID.SelectedItem = My.Settings.pt3_recipient
+        cb_pt3_RecID.SelectedIndex = My.Settings.pt3_recipient
         lblpt3folderpath.Content = My.Settings.pt3_foldername
 
         Dim files() As String
@@ -108,11 +108,11 @@ Public Class Set2PrefProsocial
         cb_pt3_loop.SelectedIndex = My.Settings.pt3_loopcount
 
 
-        ' The first timer pass recomputes pt3_trialnum as ABProduct × (loopcount + 1) and writes
-        ' it to lbltrialnumber, replacing what these three lines set.
-        My.Settings.pt3_trialnum = (My.Settings.pt3_ABProduct * My.Settings.pt3_loopcount)
+        ' The repetition index is zero-based, so the trials are ABProduct × (loopcount + 1), as
+        ' the timer pass computes them too.
+        My.Settings.pt3_trialnum = (My.Settings.pt3_ABProduct * (My.Settings.pt3_loopcount + 1))
         lblpt3ABProduct.Content = My.Settings.pt3_ABProduct
-        lbltrialnumber.Content = (My.Settings.pt3_trialnum = My.Settings.pt3_ABProduct * My.Settings.pt3_loopcount)
+        lbltrialnumber.Content = My.Settings.pt3_trialnum
 
         ' Turns the saved state letter back into controls. A = 1 panel. B and C = 2 panels. D to G
         ' = 3 panels. H to O = 4 panels. Each letter past the first in its group adds a different
@@ -1336,7 +1336,7 @@ Public Class Set2PrefProsocial
 
         ' The BitmapImage reads from this path string, so the preview shows whatever file is at
         ' folder\name when the selection changes.
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_A1.Fill = pixelimage
         ' This setting is what the timer reapplies to the list on every pass.
         My.Settings.pt3_A1 = cb_pt3_A1.SelectedItem
@@ -1352,7 +1352,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_A2.Fill = pixelimage
         My.Settings.pt3_A2 = cb_pt3_A2.SelectedItem
 
@@ -1367,7 +1367,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_A3.Fill = pixelimage
         My.Settings.pt3_A3 = cb_pt3_A3.SelectedItem
 
@@ -1382,7 +1382,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_A4.Fill = pixelimage
         My.Settings.pt3_A4 = cb_pt3_A4.SelectedItem
 
@@ -1397,7 +1397,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_B1.Fill = pixelimage
         My.Settings.pt3_B1 = cb_pt3_B1.SelectedItem
 
@@ -1412,7 +1412,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_B2.Fill = pixelimage
         My.Settings.pt3_B2 = cb_pt3_B2.SelectedItem
 
@@ -1427,7 +1427,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_B3.Fill = pixelimage
         My.Settings.pt3_B3 = cb_pt3_B3.SelectedItem
 
@@ -1442,7 +1442,7 @@ Public Class Set2PrefProsocial
 
         Dim pixelimage As New ImageBrush
 
-        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Relative))
+        pixelimage.ImageSource = New BitmapImage(New Uri(combine, UriKind.Absolute))
         rect_pt3_B4.Fill = pixelimage
         My.Settings.pt3_B4 = cb_pt3_B4.SelectedItem
 
@@ -1467,7 +1467,7 @@ Public Class Set2PrefProsocial
 
     ''' <summary>
     ''' Stores the recipient's position in the participant list. On load the list is set by
-    ''' SelectedItem from this same setting.
+    ''' SelectedIndex from this same setting.
     ''' </summary>
     Private Sub cb_pt3_RecID_SelectionChanged() Handles cb_pt3_RecID.SelectionChanged
         My.Settings.pt3_recipient = cb_pt3_RecID.SelectedIndex
