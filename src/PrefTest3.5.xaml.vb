@@ -111,19 +111,11 @@ Partial Public Class PrefTest3
     ''' Returns the page to its pre-start state: paused (blackout 3, odd), log cleared, trial 1.
     ''' </summary>
     Private Sub Clear_Click(sender As Object, e As RoutedEventArgs)
-        Rectangle1.Visibility = Visibility.Visible
-        goback.Visibility = Visibility.Visible
-        go.Margin = New Thickness(10, 0, 0, 0)
-        go.OpacityMask = playbrush
-        pausebrush2.Visibility = Visibility.Hidden
-        pausebrush3.Visibility = Visibility.Hidden
-        pausebrush4.Visibility = Visibility.Hidden
-        pausebrush5.Visibility = Visibility.Hidden
-        ResponseWatch.Stop()
+        blackout = 2
+        pauseplay_Click(sender, e)
         ResponseWatch.Reset()
         DataBox.Text = ""
         trial = 1
-        blackout = 3
     End Sub
 
     ''' <summary>
