@@ -9,7 +9,7 @@ Partial Public Class MTS1
     ''' <summary>
     ''' Copies the current trial's settings, labels and session details into one row (index trial)
     ''' of the array for the active queue, and into tdata. Every array uses the same column layout,
-    ''' 0 to 25, so the arrays need a row bound of at least trial and a column bound of at least 25.
+    ''' 0 to 26, so the arrays need a row bound of at least trial and a column bound of at least 26.
     ''' A CurrentQuePosition outside 1 to 6 writes only to tdata.
     ''' </summary>
     Private Sub RecordData()
@@ -45,7 +45,7 @@ Partial Public Class MTS1
                 T1Data(trial, 23) = PIV_CrowdActivity
                 T1Data(trial, 24) = PIV_Weather
                 T1Data(trial, 25) = PIV_Temperature
-                T1Data(trial, 25) = My.Settings.Sound0Name
+                T1Data(trial, 26) = My.Settings.Sound0Name
 
             Case 2
 
@@ -76,7 +76,7 @@ Partial Public Class MTS1
                 T2Data(trial, 23) = PIV_CrowdActivity
                 T2Data(trial, 24) = PIV_Weather
                 T2Data(trial, 25) = PIV_Temperature
-                T2Data(trial, 25) = My.Settings.Sound0Name
+                T2Data(trial, 26) = My.Settings.Sound0Name
 
             Case 3
 
@@ -107,7 +107,7 @@ Partial Public Class MTS1
                 T3Data(trial, 23) = PIV_CrowdActivity
                 T3Data(trial, 24) = PIV_Weather
                 T3Data(trial, 25) = PIV_Temperature
-                T3Data(trial, 25) = My.Settings.Sound0Name
+                T3Data(trial, 26) = My.Settings.Sound0Name
 
 
             Case 4
@@ -139,7 +139,7 @@ Partial Public Class MTS1
                 T4Data(trial, 23) = PIV_CrowdActivity
                 T4Data(trial, 24) = PIV_Weather
                 T4Data(trial, 25) = PIV_Temperature
-                T4Data(trial, 25) = My.Settings.Sound0Name
+                T4Data(trial, 26) = My.Settings.Sound0Name
 
             Case 5
                 Que5TimeStamp = lblDateTimeString.Content
@@ -169,10 +169,11 @@ Partial Public Class MTS1
                 T5Data(trial, 23) = PIV_CrowdActivity
                 T5Data(trial, 24) = PIV_Weather
                 T5Data(trial, 25) = PIV_Temperature
-                T5Data(trial, 25) = My.Settings.Sound0Name
+                T5Data(trial, 26) = My.Settings.Sound0Name
 
 
             Case 6
+                Que6TimeStamp = lblDateTimeString.Content
                 T6Data(trial, 0) = lblDateTimeString.Content
                 T6Data(trial, 1) = lblcompid.Content
                 T6Data(trial, 2) = lblTask.Content
@@ -199,7 +200,7 @@ Partial Public Class MTS1
                 T6Data(trial, 23) = PIV_CrowdActivity
                 T6Data(trial, 24) = PIV_Weather
                 T6Data(trial, 25) = PIV_Temperature
-                T6Data(trial, 25) = My.Settings.Sound0Name
+                T6Data(trial, 26) = My.Settings.Sound0Name
 
         End Select
 
@@ -231,7 +232,7 @@ Partial Public Class MTS1
         tdata(trial, 23) = PIV_CrowdActivity
         tdata(trial, 24) = PIV_Weather
         tdata(trial, 25) = PIV_Temperature
-        tdata(trial, 25) = My.Settings.Sound0Name
+        tdata(trial, 26) = My.Settings.Sound0Name
 
 
     End Sub
@@ -298,10 +299,10 @@ Partial Public Class MTS1
 
             End Try
 
-            ' This reads column 1 (the file names) from whatever dtable now holds, so it must run
+            ' This reads column 0 (the tags) from whatever dtable now holds, so it must run
             ' after the table is filled.
             StimTagArray = (From d In dtable
-                 Select d(1)).ToArray()
+                 Select d(0)).ToArray()
 
             tbStimPath.Text = path
 
@@ -326,23 +327,6 @@ Partial Public Class MTS1
             ' makes this a Double.
             lblstimcombos.Content = ((((stimcount * (stimcount - 1)) / 2)) * 2)
 
-
-            ' The positions are reshuffled each time a stimulus folder is loaded, so every set
-            ' starts with a fresh order.
-            Shuffle(POSshuffle)
-            Shuffle1(POSshuffle1)
-
-            LRRandom = GetRandom(0, 2)
-
-            tbLoc2.Text = LRRandom
-
-            ' Only 0 and 1 set tbLoc3. Any other value leaves its previous text unchanged.
-            If LRRandom = 0 Then
-                tbLoc3.Text = "1923"
-
-            ElseIf LRRandom = 1 Then
-                tbLoc3.Text = "2319"
-            End If
 
             ' Records the folder name (the last path segment) as the stimulus file label saved
             ' with each trial.

@@ -16,6 +16,8 @@ Partial Public Class MTS1
         AorM = "A"
         seqtable.Clear()
         textBox2.Text = ""
+        rtn = ""
+        rtn2 = ""
         Try
             ' The limit of 16 stimuli gives at most 16*15 = 240 generated trials.
             If StimTagArray.Length < 17 Then
@@ -69,6 +71,7 @@ Partial Public Class MTS1
 
                 Next
                 textBox4.Text = rtn2
+                lbltrials1.Content = count
                 Dim seqary As String() = textBox1.Text.Split(",").ToArray
                 seqtable.Clear()
 
@@ -97,8 +100,8 @@ Partial Public Class MTS1
 
             End If
         Catch ex As Exception
-            ' The prompt shows only when a sequence was already active.
-            If seqactive = True Then
+            ' The prompt shows when no sequence is active yet.
+            If seqactive = False Then
 
                 MsgBox("Stimuli Set Needed")
             End If
@@ -122,10 +125,8 @@ Partial Public Class MTS1
 
 
             Next
-            ' This reads POSshuffle, not the parameter, so tbLoc1 shows the shuffle only when
-            ' POSshuffle is the array passed in. x is never reset, so the box ends up holding all
-            ' 20 passes joined together.
-            For Each y As String In POSshuffle
+            ' x is never reset, so the box ends up holding all 20 passes joined together.
+            For Each y As String In shuffleArray
 
                 Console.WriteLine(y)
 
@@ -154,9 +155,8 @@ Partial Public Class MTS1
 
 
             Next
-            ' This reads POSshuffle1, not the parameter, and x holds every pass joined, as in
-            ' Shuffle.
-            For Each y As String In POSshuffle1
+            ' x holds every pass joined, as in Shuffle.
+            For Each y As String In shuffleArray
 
                 Console.WriteLine(y)
 
@@ -202,6 +202,7 @@ Partial Public Class MTS1
             seqactive = True
             ' Mtrials counts every line in the file, since each line becomes one trial row.
             Mtrials = lines
+            lbltrials1.Content = lines
             ' This keeps only the text after the last backslash; for example, a path ending in
             ' \seq\a.csv shows "a.csv".
             lblseqfile.Content = catFile.Substring(catFile.LastIndexOf("\") + 1, catFile.Length - catFile.LastIndexOf("\") - 1)

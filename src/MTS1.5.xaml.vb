@@ -25,6 +25,8 @@ Partial Public Class MTS1
         ring1.EndAngle = 360.0
         RectState = 4
         ResponseWatch.Start()
+        TimeoutWatch.Start()
+        RunTimeout()
     End Sub
 
     Private Async Function DelayTimeout() As Task
@@ -32,7 +34,10 @@ Partial Public Class MTS1
     End Function
 
     Public Async Sub RunTimeout()
+        Dim timeouttrial As Integer = trial
         Await DelayTimeout()
+        ' A choice made in time (RectState 5) or a later trial leaves this timeout spent.
+        If RectState <> 4 Or timeouttrial <> trial Then Exit Sub
         TimeoutWatch.Stop()
         TimeoutWatch.Reset()
         ring2.EndAngle = 360.0
@@ -47,11 +52,12 @@ Partial Public Class MTS1
     End Function
 
     Public Async Sub TrialFinish()
+        QueCurrentTrial = trial
         If forcecorrectflag = False Then
             RecordData()
-            ' Appends the 26 fields, 0 to 25, of this trial as one comma-separated line with a
+            ' Appends the 27 fields, 0 to 26, of this trial as one comma-separated line with a
             ' trailing comma.
-            DataBox.Text = DataBox.Text & tdata(trial, 0) & "," & tdata(trial, 1) & "," & tdata(trial, 2) & "," & tdata(trial, 3) & "," & tdata(trial, 4) & "," & tdata(trial, 5) & "," & tdata(trial, 6) & "," & tdata(trial, 7) & "," & tdata(trial, 8) & "," & tdata(trial, 9) & "," & tdata(trial, 10) & "," & tdata(trial, 11) & "," & tdata(trial, 12) & "," & tdata(trial, 13) & "," & tdata(trial, 14) & "," & tdata(trial, 15) & "," & tdata(trial, 16) & "," & tdata(trial, 17) & "," & tdata(trial, 18) & "," & tdata(trial, 19) & "," & tdata(trial, 20) & "," & tdata(trial, 21) & "," & tdata(trial, 22) & "," & tdata(trial, 23) & "," & tdata(trial, 24) & "," & tdata(trial, 25) & "," & vbNewLine
+            DataBox.Text = DataBox.Text & tdata(trial, 0) & "," & tdata(trial, 1) & "," & tdata(trial, 2) & "," & tdata(trial, 3) & "," & tdata(trial, 4) & "," & tdata(trial, 5) & "," & tdata(trial, 6) & "," & tdata(trial, 7) & "," & tdata(trial, 8) & "," & tdata(trial, 9) & "," & tdata(trial, 10) & "," & tdata(trial, 11) & "," & tdata(trial, 12) & "," & tdata(trial, 13) & "," & tdata(trial, 14) & "," & tdata(trial, 15) & "," & tdata(trial, 16) & "," & tdata(trial, 17) & "," & tdata(trial, 18) & "," & tdata(trial, 19) & "," & tdata(trial, 20) & "," & tdata(trial, 21) & "," & tdata(trial, 22) & "," & tdata(trial, 23) & "," & tdata(trial, 24) & "," & tdata(trial, 25) & "," & tdata(trial, 26) & "," & vbNewLine
         End If
 
         Dim perform As Integer
