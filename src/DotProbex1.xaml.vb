@@ -75,18 +75,21 @@ Public Class DotProbex1
         NUDDotSize.Value = My.Settings.DotProbe_DotSize
 
 
-        dtable.Columns.Add("Tag", GetType(String))
-        dtable.Columns.Add("Filename", GetType(String))
-        dtable1.Columns.Add("Tag", GetType(String))
-        dtable1.Columns.Add("Filename", GetType(String))
+        ' Loaded comes again when the page is shown again; the columns are added only once.
+        If dtable.Columns.Count = 0 Then
+            dtable.Columns.Add("Tag", GetType(String))
+            dtable.Columns.Add("Filename", GetType(String))
+            dtable1.Columns.Add("Tag", GetType(String))
+            dtable1.Columns.Add("Filename", GetType(String))
 
 
-        seqtable.Columns.Add("Trial", GetType(String))
-        seqtable.Columns.Add("Stim 1", GetType(String))
-        seqtable.Columns.Add("Stim 2", GetType(String))
-        seqtable.Columns.Add("Stim 1 Loc", GetType(String))
-        seqtable.Columns.Add("Stim 2 Loc", GetType(String))
-        seqtable.Columns.Add("Dot Loc", GetType(String))
+            seqtable.Columns.Add("Trial", GetType(String))
+            seqtable.Columns.Add("Stim 1", GetType(String))
+            seqtable.Columns.Add("Stim 2", GetType(String))
+            seqtable.Columns.Add("Stim 1 Loc", GetType(String))
+            seqtable.Columns.Add("Stim 2 Loc", GetType(String))
+            seqtable.Columns.Add("Dot Loc", GetType(String))
+        End If
 
 
         If My.Computer.FileSystem.DirectoryExists(My.Settings.DotProbe_SeqFilePath) Then
@@ -97,6 +100,7 @@ Public Class DotProbex1
             For Each pathd As String In Directory.GetFiles(My.Settings.DotProbe_SeqFilePath)
                 cb_MUI.Items.Add(pathd.Substring(pathd.LastIndexOf("\") + 1, pathd.Length - pathd.LastIndexOf("\") - 1))
             Next pathd
+            If My.Settings.DotProbe_CBSelected <> "" Then cb_MUI.SelectedIndex = My.Settings.DotProbe_CBSelected
         Else
             ' The stored path is cleared when its folder no longer exists.
             My.Settings.DotProbe_SeqFilePath = ""
@@ -214,9 +218,6 @@ Public Class DotProbex1
         My.Settings.DotProbe_ITI = NUDITI.Value
         My.Settings.DotProbe_Duration = NUDDuration.Value
 
-        ' The label is read before it is updated, so the stored trial count trails Mtrials by one
-        ' tick.
-        My.Settings.DotProbe_TrialNum = lbltrials1.Content
         lbltrials1.Content = Mtrials
     End Sub
 #End Region
@@ -399,6 +400,8 @@ Public Class DotProbex1
             ' Mtrials changes only after a full load; the timer then copies it into lbltrials1.
             Mtrials = trialNR
             My.Settings.DotProbe_TrialNum = Mtrials
+            ' The task page loads this file (DotProbe's Loaded).
+            My.Settings.DotProbe_SeqFilePathFull = file
         Catch ex As Exception
             MsgBox("Select an Input File")
         End Try
