@@ -263,10 +263,10 @@ Partial Public Class DotProbe
             Catch ex As Exception
             End Try
 
-            ' Needs a string column named "Data" in dtable. Rows whose value is Nothing are left
+            ' Reads the Tag column (101, 102, ...) of dtable. Rows whose value is Nothing are left
             ' out.
             StimTagArray = (From row In dtable
-                                    Let col = row.Field(Of String)("Data")
+                                    Let col = row.Field(Of String)("Tag")
                                     Where col IsNot Nothing
                                     Select col).ToArray
 
@@ -357,7 +357,7 @@ Partial Public Class DotProbe
             ' Replaces StimTagArray with the second set's names. The first set's names remain only
             ' in dtable.
             StimTagArray = (From row In dtable1
-                                    Let col = row.Field(Of String)("Data")
+                                    Let col = row.Field(Of String)("Tag")
                                     Where col IsNot Nothing
                                     Select col).ToArray
 
