@@ -276,7 +276,7 @@ Partial Public Class DotProbe
 
             For Each Str As String In StimTagArray
                 Console.WriteLine(Str)
-                ' rtn1 is never reset in either browse handler, so the text box lists names from
+                ' rtn1 is never reset in either browse handler, so the text box lists tags from
                 ' every folder loaded so far, in load order.
                 rtn1 += (Str & ",")
             Next
@@ -354,7 +354,7 @@ Partial Public Class DotProbe
             End Try
 
 
-            ' Replaces StimTagArray with the second set's names. The first set's names remain only
+            ' Replaces StimTagArray with the second set's tags. The first set's tags remain only
             ' in dtable.
             StimTagArray = (From row In dtable1
                                     Let col = row.Field(Of String)("Tag")
