@@ -5,7 +5,7 @@ Partial Public Class DotProbe
     ''' <summary>
     ''' Restores the DotProbe_* settings DotProbex1 saved: dot size, duration, ITI, the active
     ''' stimulus folders and the sequence file loaded there. In Set mode the queue's trial count
-    ''' applies and the live view opens; the session starts with pauseplay.
+    ''' applies, the live view opens and the session starts; in Open mode pauseplay starts it.
     ''' </summary>
     Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         Application.Current.Properties("gflag") = True
@@ -55,6 +55,8 @@ Partial Public Class DotProbe
             lbltrialsetting.Content = My.Settings.DotProbe_TrialNum
             Mtrials = My.Settings.DotProbe_TrialNum
             LiveView.IsSelected = True
+            ' The queued session starts at once, as TTT3 and the memory page start theirs.
+            pauseplay_Click(Nothing, Nothing)
         End If
 
         timer1.Start()
