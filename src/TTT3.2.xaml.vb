@@ -77,6 +77,58 @@ Partial Public Class TTT3
     ''' 101 by 101 slots, indices 0 to 100.
     ''' </summary>
     Dim results(100, 100) As Object
+    ''' <summary>
+    ''' Date is a value type, so mydate and mytime start at Date.MinValue rather than Nothing, while
+    ''' the String fields declared beside them start as Nothing.
+    ''' </summary>
+    Dim datestring As String
+    Dim mytimestring As String
+    ''' <summary>
+    ''' Both names are String arrays, because the trailing As String applies to every name in the
+    ''' list. Neither array is allocated here, so indexing one before it is assigned throws
+    ''' NullReferenceException.
+    ''' </summary>
+    Dim PBSetarrayshuffle(), PDSetarrayshuffle() As String
+    Dim remainders As String
+    Dim remainders1() As String
+    Dim remaindersF As String
+    Dim remaindersG As String
+    ''' <summary>
+    ''' All three counters are Integer, since the single As clause covers the whole list. The same
+    ''' holds for the three Strings on the next line.
+    ''' </summary>
+    Dim count, count2, count3 As Integer
+    Dim rtn, rtn2, rtn3 As String
+    ''' <summary>
+    ''' These counters start at 0 on each new page instance, so a fresh TTT3 counts trials and turns
+    ''' from zero.
+    ''' </summary>
+    Dim counter As Integer
+    ''' <summary>
+    ''' ImageBrush is Freezable, so one brush can fill many rectangles at once. Changing its
+    ''' ImageSource repaints every shape that uses it, and if the brush has been frozen, the change
+    ''' throws instead.
+    ''' </summary>
+    Dim Row2 As ImageBrush
+    Dim Row3 As ImageBrush
+    Dim Column1 As ImageBrush
+    Dim Column2 As ImageBrush
+    Dim Column3 As ImageBrush
+    Dim Diagonal1 As ImageBrush
+    Dim Diagonal2 As ImageBrush
+    ''' <summary>
+    ''' ITI is an Integer, so any fractional interval taken from the settings control is rounded on
+    ''' assignment.
+    ''' </summary>
+    Dim ITI As Integer
+    ''' <summary>
+    ''' Integer tops out at 2,147,483,647. Assigning a larger Long, such as a Stopwatch tick count,
+    ''' throws OverflowException rather than wrapping around.
+    ''' </summary>
+    Dim CRITIticks As Integer
+    Dim varwin As String
+    Dim datestring1 As String
+    Dim mytimestring1 As String
 
     Public Sub New()
         InitializeComponent()
@@ -86,6 +138,7 @@ Partial Public Class TTT3
     ''' Clears every task flag and gflag, not just the one this page set on load.
     ''' </summary>
     Private Sub window_unloading() Handles Me.Unloaded
+        maintimer.Stop()
         Application.Current.Properties("gflag") = False
         Application.Current.Properties("T1flag") = False
         Application.Current.Properties("T2flag") = False
@@ -96,6 +149,7 @@ Partial Public Class TTT3
     End Sub
 
     Private Sub Window_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
+        Application.Current.Properties("gflag") = True
         ' A queue position outside 1 to 6 sets no task flag.
         Select Case CurrentQuePosition
             Case 1
@@ -111,11 +165,12 @@ Partial Public Class TTT3
             Case 6
                 Application.Current.Properties("T6flag") = True
         End Select
-        ' Both labels show the TTT1 trial setting, even on this page.
+        ' Both labels show the TTT3 trial setting.
         If SessionMode = "Set" Then
 
-            lbltrialsetting.Content = My.Settings.TTT1_TrialNum
-            lbltrials1.Content = My.Settings.TTT1_TrialNum
+            lbltrialsetting.Content = My.Settings.TTT3_TrialNum
+            lbltrials1.Content = My.Settings.TTT3_TrialNum
+            NUDITI.Value = CDbl(My.Settings.TTT3_ITI)
         End If
         If SessionMode = "Open" Then
 

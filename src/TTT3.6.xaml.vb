@@ -143,7 +143,7 @@ Partial Public Class TTT3
         blackout = blackout + 1
         If blackout Mod 2 = 0 Then
             Rectangle1.Visibility = Windows.Visibility.Hidden
-            blackrect.Visibility = Windows.Visibility.Hidden
+            blackrect2.Visibility = Windows.Visibility.Hidden
             goback.Visibility = Windows.Visibility.Hidden
             ' FindResource throws if "pausebrush1" cannot be found from this page, so that
             ' resource key must exist.
@@ -153,17 +153,16 @@ Partial Public Class TTT3
             pausebrush3.Visibility = Windows.Visibility.Visible
             pausebrush4.Visibility = Windows.Visibility.Visible
             pausebrush5.Visibility = Windows.Visibility.Visible
-            ' Resuming restarts the session at trial 1 with counter 0, after setstim has run and
-            ' before the brushes are set.
+            ' Resuming sets counter to 0 after setstim has run and before the brushes are set;
+            ' trial keeps its count, so earlier rows stay.
             setstim()
             counter = 0
-            trial = 1
 
             setbrushes()
         End If
         If blackout Mod 2 <> 0 Then
             Rectangle1.Visibility = Windows.Visibility.Visible
-            blackrect.Visibility = Windows.Visibility.Visible
+            blackrect2.Visibility = Windows.Visibility.Visible
 
             go.Margin = New Thickness(10, 0, 0, 0)
             go.OpacityMask = playbrush

@@ -8,59 +8,6 @@ Imports System.Windows.Shapes
 Partial Public Class TTT3
     Inherits Page
     ''' <summary>
-    ''' Date is a value type, so mydate and mytime start at Date.MinValue rather than Nothing, while
-    ''' the String fields declared beside them start as Nothing.
-    ''' </summary>
-    Dim datestring As String
-    Dim mytimestring As String
-    ''' <summary>
-    ''' Both names are String arrays, because the trailing As String applies to every name in the
-    ''' list. Neither array is allocated here, so indexing one before it is assigned throws
-    ''' NullReferenceException.
-    ''' </summary>
-    Dim PBSetarrayshuffle(), PDSetarrayshuffle() As String
-    Dim remainders As String
-    Dim remainders1() As String
-    Dim remaindersF As String
-    Dim remaindersG As String
-    ''' <summary>
-    ''' All three counters are Integer, since the single As clause covers the whole list. The same
-    ''' holds for the three Strings on the next line.
-    ''' </summary>
-    Dim count, count2, count3 As Integer
-    Dim rtn, rtn2, rtn3 As String
-    ''' <summary>
-    ''' These counters start at 0 on each new page instance, so a fresh TTT3 counts trials and turns
-    ''' from zero.
-    ''' </summary>
-    Dim counter As Integer
-    ''' <summary>
-    ''' ImageBrush is Freezable, so one brush can fill many rectangles at once. Changing its
-    ''' ImageSource repaints every shape that uses it, and if the brush has been frozen, the change
-    ''' throws instead.
-    ''' </summary>
-    Dim Row2 As ImageBrush
-    Dim Row3 As ImageBrush
-    Dim Column1 As ImageBrush
-    Dim Column2 As ImageBrush
-    Dim Column3 As ImageBrush
-    Dim Diagonal1 As ImageBrush
-    Dim Diagonal2 As ImageBrush
-    ''' <summary>
-    ''' ITI is an Integer, so any fractional interval taken from the settings control is rounded on
-    ''' assignment.
-    ''' </summary>
-    Dim ITI As Integer
-    ''' <summary>
-    ''' Integer tops out at 2,147,483,647. Assigning a larger Long, such as a Stopwatch tick count,
-    ''' throws OverflowException rather than wrapping around.
-    ''' </summary>
-    Dim CRITIticks As Integer
-    Dim varwin As String
-    Dim datestring1 As String
-    Dim mytimestring1 As String
-
-    ''' <summary>
     ''' For every WithEvents field below, handlers declared with a Handles clause attach when the
     ''' field is assigned and detach when it is replaced or set to Nothing.
     ''' </summary>

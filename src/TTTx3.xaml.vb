@@ -7,6 +7,7 @@ Partial Public Class TTTx3
 
     Private Sub window_unloading() Handles Me.Unloaded
         timer1.Stop()
+        My.Settings.Save()
         SettingsGrid.Visibility = Visibility.Hidden
     End Sub
 
@@ -30,8 +31,8 @@ Partial Public Class TTTx3
         If tick = 2 Then
             SettingsGrid.Visibility = Visibility.Visible
         End If
-        My.Settings.TTT3_TrialNum = CStr(NUD_Trial_TTT3.Value.Value)
-        My.Settings.TTT3_ITI = CStr(NUD_ITI_TTT3.Value.Value)
+        My.Settings.TTT3_TrialNum = CStr(NUD_Trial_TTT3.Value)
+        My.Settings.TTT3_ITI = CStr(NUD_ITI_TTT3.Value)
     End Sub
 
 End Class
