@@ -35,11 +35,10 @@ Partial Public Class MTS2
     Dim Mtrials As Integer
 
     ''' <summary>
-    ''' Arrays declared without bounds are Nothing until ReDim or assignment; reading Length or
-    ''' indexing them before then throws NullReferenceException.
+    ''' The four sample places (RectFR1-4) and the two sides, shuffled for every trial.
     ''' </summary>
-    Dim POSshuffle() As String
-    Dim POSshuffle1() As String
+    Dim POSshuffle() As String = {"1", "2", "3", "4"}
+    Dim POSshuffle1() As String = {"0", "1"}
     Dim LRRandom As Integer
     Dim RectState As Integer 'checking the incorrect correct
     Dim correctnum As Integer 'keeping track of trials (both correct and incorrect)
@@ -62,7 +61,7 @@ Partial Public Class MTS2
     ''' the field is WithEvents, assigning a new Timer moves Handles-bound handlers to it and
     ''' unhooks the old one, but it does not stop or dispose the previous timer.
     ''' </summary>
-    Dim WithEvents timer1 As Timers.Timer
+    Dim WithEvents timer1 As New Timers.Timer
     Dim tick As Integer
     ''' <summary>
     ''' Each ...ticks counter sits beside the timer of the same name. Fields start at 0 and keep
@@ -80,17 +79,16 @@ Partial Public Class MTS2
     Dim buzzticks As Integer
 
     ''' <summary>
-    ''' Stopwatch fields are Nothing until created with New; calling Start, Stop or reading Elapsed
-    ''' before then throws NullReferenceException.
+    ''' Stopwatch fields are made with the page.
     ''' </summary>
-    Dim TimeoutWatch As Stopwatch
+    Dim TimeoutWatch As New Stopwatch
     Dim CRtimeoutticks As Integer
     Dim DelayWatch As Stopwatch
     Dim CRdelayticks As Integer
-    Dim ITIWatch As Stopwatch
+    Dim ITIWatch As New Stopwatch
     Dim CRITIticks As Integer
-    Dim ResponseWatch As Stopwatch
-    Dim Pausewatch As Stopwatch
+    Dim ResponseWatch As New Stopwatch
+    Dim Pausewatch As New Stopwatch
     Dim RT As Double
 
     Dim mydate As DateTime 'Setting up date variables to use as output
@@ -112,15 +110,15 @@ Partial Public Class MTS2
 
     Dim stimcount As Integer
     Dim stimcount1 As Integer
-    Dim stimarray() As Object 'Array keeping wave data from dialog
+    Dim stimarray(600) As Object 'Array keeping wave data from dialog
     Dim stimarray1() As Object 'Array keeping match stimulus
     Dim StimTagArray() As Object 'Array keeping tags
     ''' <summary>
-    ''' Nothing until a table is created or assigned; reading Rows before then throws.
+    ''' Made with the page; Loaded adds its columns.
     ''' </summary>
-    Dim dtable As DataTable
+    Dim dtable As New DataTable
 
-    Dim seqtable As DataTable 'Datatable of sequence
+    Dim seqtable As New DataTable 'Datatable of sequence
     Dim data_array As String() 'trial sequence
 
     ''' <summary>
@@ -137,9 +135,9 @@ Partial Public Class MTS2
     Dim rtn2 As String
 
     ''' <summary>
-    ''' Two-dimensional array, Nothing until sized; ReDim Preserve can only change the last
-    ''' dimension, so the first bound must be right when it is first sized.
+    ''' Two-dimensional array, one row a trial and columns 0 to 26; ReDim Preserve can only change
+    ''' the last dimension, so the first bound must be right when it is first sized.
     ''' </summary>
-    Dim tdata(,) As Object
+    Dim tdata(600, 26) As Object
 
 End Class
