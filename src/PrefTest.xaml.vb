@@ -43,6 +43,7 @@ Partial Public Class PrefTest4
         DataBox.ScrollToEnd()
         ' Reward only runs when the label content equals 1, compared with VB's loose typing.
         If lblRewardTrial.Content = 1 Then
+            My.Settings.Pelletgo = True
             Try
 
                 ' The sound, the tint and the choice of ITI all branch on lblstimchoice1, not on

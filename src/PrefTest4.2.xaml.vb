@@ -56,7 +56,7 @@ Partial Public Class PrefTest4
 
         End Select
         If SessionMode = "Set" Then
-            lbltrialsetting.Content = My.Settings.Set_OneDot_TrialNum
+            lbltrialsetting.Content = My.Settings.PrefTest4_TrialNum
         End If
         '-----------------------------
 
@@ -261,7 +261,7 @@ Partial Public Class PrefTest4
 
                                 rc = rc + 1
                                 Console.WriteLine(value)
-                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 1, 3) & ","c & Mid(value, 7, 3) & vbNewLine
+                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 4, 3) & ","c & Mid(value, 7, 3) & vbNewLine
                             Next
                             lbltrials1.Content = rc
                             textBox4.Text = rtn2
@@ -325,7 +325,7 @@ Partial Public Class PrefTest4
 
                                 rc = rc + 1
                                 Console.WriteLine(value)
-                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 1, 3) & ","c & Mid(value, 7, 3) & vbNewLine
+                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 4, 3) & ","c & Mid(value, 7, 3) & vbNewLine
                             Next
                             lbltrials1.Content = rc
                             textBox4.Text = rtn2
@@ -387,7 +387,7 @@ Partial Public Class PrefTest4
 
                                 rc = rc + 1
                                 Console.WriteLine(value)
-                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 1, 3) & ","c & Mid(value, 7, 3) & vbNewLine
+                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 4, 3) & ","c & Mid(value, 7, 3) & vbNewLine
                             Next
                             lbltrials1.Content = rc
                             textBox4.Text = rtn2
@@ -450,7 +450,7 @@ Partial Public Class PrefTest4
 
                                 rc = rc + 1
                                 Console.WriteLine(value)
-                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 1, 3) & ","c & Mid(value, 7, 3) & vbNewLine
+                                rtn2 = rtn2 & rc & ","c & Mid(value, 1, 3) & ","c & Mid(value, 4, 3) & ","c & Mid(value, 7, 3) & vbNewLine
                             Next
                             lbltrials1.Content = rc
                             textBox4.Text = rtn2
@@ -491,7 +491,7 @@ Partial Public Class PrefTest4
                 Next
 
                 '*****************select MTL**********************'
-                cb_MUI.SelectedIndex = My.Settings.PrefTest4_CBSelected
+                cb_MUI.SelectedIndex = Val(My.Settings.PrefTest4_CBSelected)
 
 
                 'display selected

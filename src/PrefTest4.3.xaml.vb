@@ -16,7 +16,7 @@ Partial Public Class PrefTest4
     ''' writes the sequence to the text boxes and fills seqtable with one row per trial, putting
     ''' "NA" in unused stimulus slots.
     ''' </summary>
-    Private Sub Auto_Generate()
+    Private Sub Auto_Generate() Handles But_Start.Click
         AorM = "A"
         Try
             With Me
@@ -71,7 +71,7 @@ Partial Public Class PrefTest4
                                 ' Mid is 1-based and returns an empty string when the start is
                                 ' past the end of entry. Shorter entries therefore do not throw
                                 ' here.
-                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 1, 3) & "," & Mid(entry, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 4, 3) & "," & Mid(entry, 7, 3) & vbCrLf
                             Next
                             lbltrials1.Content = cnt
                             textBox4.Text = rtn2
@@ -136,7 +136,7 @@ Partial Public Class PrefTest4
                             For Each entry As String In arrPerm
                                 cnt += 1
                                 System.Console.WriteLine(entry)
-                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 1, 3) & "," & Mid(entry, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 4, 3) & "," & Mid(entry, 7, 3) & vbCrLf
                             Next
                             lbltrials1.Content = cnt
                             textBox4.Text = rtn2
@@ -192,7 +192,7 @@ Partial Public Class PrefTest4
                             For Each entry As String In arrPerm
                                 cnt += 1
                                 System.Console.WriteLine(entry)
-                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 1, 3) & "," & Mid(entry, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 4, 3) & "," & Mid(entry, 7, 3) & vbCrLf
                             Next
                             lbltrials1.Content = cnt
                             textBox4.Text = rtn2
@@ -249,7 +249,7 @@ Partial Public Class PrefTest4
                             For Each entry As String In arrPerm
                                 cnt += 1
                                 System.Console.WriteLine(entry)
-                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 1, 3) & "," & Mid(entry, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & cnt & "," & Mid(entry, 1, 3) & "," & Mid(entry, 4, 3) & "," & Mid(entry, 7, 3) & vbCrLf
                             Next
                             lbltrials1.Content = cnt
                             textBox4.Text = rtn2
@@ -309,32 +309,32 @@ Partial Public Class PrefTest4
         SetLV = False
         Me.lblStimAxx.Content = ""
 
-        Me.lblStimAxx.Content = ""
+        Me.lblStimBxx.Content = ""
 
-        Me.lblStimAxx.Content = ""
+        Me.lblStimCxx.Content = ""
 
-        Me.lblStimAxx.Content = ""
+        Me.lblStimDxx.Content = ""
 
         Dim image1 As New ImageBrush
-        ' All four images are loaded even when fewer are shown, so every path label needs a value
-        ' that New Uri accepts as relative. Nothing in this method catches a failure.
-        image1.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimApath.Content, UriKind.Relative))
+        ' All four images are loaded even when fewer are shown, so every path label needs an
+        ' absolute path that New Uri accepts. Nothing in this method catches a failure.
+        image1.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimApath.Content, UriKind.Absolute))
         RectStimA.Fill = image1
         ' One brush fills both rectangles of a pair, and the XAML places both at the same margin.
         Rect_StimA.Fill = image1
 
         Dim image2 As New ImageBrush
-        image2.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimBpath.Content, UriKind.Relative))
+        image2.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimBpath.Content, UriKind.Absolute))
         RectStimB.Fill = image2
         Rect_StimB.Fill = image2
 
         Dim image3 As New ImageBrush
-        image3.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimCpath.Content, UriKind.Relative))
+        image3.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimCpath.Content, UriKind.Absolute))
         RectStimC.Fill = image3
         Rect_StimC.Fill = image3
 
         Dim image4 As New ImageBrush
-        image4.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimDpath.Content, UriKind.Relative))
+        image4.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimDpath.Content, UriKind.Absolute))
         RectStimD.Fill = image4
         Rect_StimD.Fill = image4
 

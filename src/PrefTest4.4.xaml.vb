@@ -344,6 +344,8 @@ Partial Public Class PrefTest4
         tbLoc1square.Text = ""
         tbLoc1diamond.Text = ""
         lblStimChoice.Content = "-"
+        lblstimchoice1.Content = "-"
+        settrialstim()
         ResponseWatch.Reset()
 
         ' These calls run before the location boxes are read in the Select Case below, and that
@@ -472,22 +474,22 @@ Partial Public Class PrefTest4
         ' show the same image. New brushes and bitmaps are made on every trial, so a path changed
         ' in lblStimApath to lblStimDpath takes effect on the next trial.
         Dim panel_brushstim As New ImageBrush 'Sets stimuli onto rectangles
-        panel_brushstim.ImageSource = New BitmapImage(New Uri(lblStimApath.Content, UriKind.Relative))
+        panel_brushstim.ImageSource = New BitmapImage(New Uri(lblStimApath.Content, UriKind.Absolute))
         RectStimA.Fill = panel_brushstim
         Rect_StimA.Fill = panel_brushstim
 
         Dim panel_brushstimB As New ImageBrush
-        panel_brushstimB.ImageSource = New BitmapImage(New Uri(lblStimBpath.Content, UriKind.Relative))
+        panel_brushstimB.ImageSource = New BitmapImage(New Uri(lblStimBpath.Content, UriKind.Absolute))
         RectStimB.Fill = panel_brushstimB
         Rect_StimB.Fill = panel_brushstimB
 
         Dim panel_brushstimC As New ImageBrush
-        panel_brushstimC.ImageSource = New BitmapImage(New Uri(lblStimCpath.Content, UriKind.Relative))
+        panel_brushstimC.ImageSource = New BitmapImage(New Uri(lblStimCpath.Content, UriKind.Absolute))
         RectStimC.Fill = panel_brushstimC
         Rect_StimC.Fill = panel_brushstimC
 
         Dim panel_brushstimD As New ImageBrush
-        panel_brushstimD.ImageSource = New BitmapImage(New Uri(lblStimDpath.Content, UriKind.Relative))
+        panel_brushstimD.ImageSource = New BitmapImage(New Uri(lblStimDpath.Content, UriKind.Absolute))
         RectStimD.Fill = panel_brushstimD
         Rect_StimD.Fill = panel_brushstimD
 

@@ -70,13 +70,13 @@ Partial Public Class PrefTest4
         lblstimchoice1.Content = "C"
         Select Case stimtouchcount
             Case 1
-                lblStimDxx.Content = "1"
+                lblStimCxx.Content = "1"
             Case 2
-                lblStimDxx.Content = "2"
+                lblStimCxx.Content = "2"
             Case 3
-                lblStimDxx.Content = "3"
+                lblStimCxx.Content = "3"
             Case 4
-                lblStimDxx.Content = "4"
+                lblStimCxx.Content = "4"
         End Select
         checktouch()
         Rect_StimCOut.Visibility = Visibility.Visible
