@@ -620,6 +620,9 @@ Partial Public Class PrefTest4
         Shuffle(POSshuffle)
         Shuffle1(POSshuffle1)
         setgrid()
+        ' The pre-start state (trial 1, blackout 3): the first play press runs setstimuli for trial 1,
+        ' which builds the reinforcement schedule.
+        Clear_Click(Nothing, Nothing)
         If SessionMode = "Set" Then
             ' Set mode opens the third tab, index 2.
             TabControl.SelectedIndex = 2
