@@ -83,11 +83,11 @@ Partial Public Class MenuScreen
             My.Settings.MTS2_Seq = ""
 
             My.Settings.PrefTest4_StimActive = False
-            My.Settings.PrefTest4_SeqPath = ""
+            My.Settings.PrefTest4_SeqFolder = ""
             My.Settings.PrefTest4_Seq = ""
 
             My.Settings.PrefTest5_StimActive = False
-            My.Settings.PrefTest5_SeqPath = ""
+            My.Settings.PrefTest5_SeqFolder = ""
             My.Settings.PrefTest5_Seq = ""
 
 
