@@ -33,7 +33,7 @@ Namespace MahApps.Metro.Controls
         Public Shared ReadOnly ValueProperty As DependencyProperty = DependencyProperty.Register(
             "Value", GetType(Double?), GetType(NumericUpDown),
             New FrameworkPropertyMetadata(Nothing, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault,
-                                          AddressOf OnValueChanged, AddressOf CoerceValue))
+                                          AddressOf OnValueChanged, AddressOf CoerceNumber))
         Public Shared ReadOnly MinimumProperty As DependencyProperty = DependencyProperty.Register(
             "Minimum", GetType(Double), GetType(NumericUpDown), New PropertyMetadata(Double.MinValue, AddressOf OnRangeChanged))
         Public Shared ReadOnly MaximumProperty As DependencyProperty = DependencyProperty.Register(
@@ -86,7 +86,7 @@ Namespace MahApps.Metro.Controls
             End Set
         End Property
 
-        Private Shared Function CoerceValue(d As DependencyObject, v As Object) As Object
+        Private Shared Function CoerceNumber(d As DependencyObject, v As Object) As Object
             Dim n = DirectCast(d, NumericUpDown)
             If v Is Nothing Then Return Nothing
             Return Math.Min(n.Maximum, Math.Max(n.Minimum, CDbl(v)))
