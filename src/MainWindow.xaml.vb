@@ -138,7 +138,8 @@ Partial Public Class PrefTest5
                         'reinforcement every 29th trial
                         If k Mod 29 = 0 = True Then textboxre.Text = textboxre.Text & "1" Else textboxre.Text = textboxre.Text & "0"
                     Case 29
-                        'do nothing
+                        'reinforcement every 30th trial
+                        If k Mod 30 = 0 = True Then textboxre.Text = textboxre.Text & "1" Else textboxre.Text = textboxre.Text & "0"
                     Case 30
                         'reinforcement every 31st trial
                         If k Mod 31 = 0 = True Then textboxre.Text = textboxre.Text & "1" Else textboxre.Text = textboxre.Text & "0"
@@ -209,6 +210,22 @@ Partial Public Class PrefTest5
                 textboxre.Text = ShuffleString(textboxre.Text)
             End If
         End If
+
+        'this trial's stimuli from its row of the sequence table, and whether it is reinforced
+        Dim seqrow As DataRow = seqtable.Rows(trial - 1)
+        lblStimA.Content = seqrow(1)
+        lblStimB.Content = seqrow(2)
+        lblStimC.Content = seqrow(3)
+        lblStimD.Content = seqrow(4)
+        lblLVStimA.Content = seqrow(1)
+        lblLVStimB.Content = seqrow(2)
+        lblLVStimC.Content = seqrow(3)
+        lblLVStimD.Content = seqrow(4)
+        lblStimApath.Content = stimfile(seqrow(1))
+        lblStimBpath.Content = stimfile(seqrow(2))
+        lblStimCpath.Content = stimfile(seqrow(3))
+        lblStimDpath.Content = stimfile(seqrow(4))
+        lblRewardTrial.Content = Mid(textboxre.Text, trial, 1)
 
         'reset RectState and stimulus locations
         RectState = 1
@@ -349,21 +366,21 @@ Partial Public Class PrefTest5
         Next
 
         'load pictures from disk addresses
-        PictureBrush1.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimApath.Content, UriKind.Relative))
+        PictureBrush1.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimApath.Content, UriKind.Absolute))
         ' one brush fills both RectStimA and Rect_StimA, so the two show the same picture for the
         ' trial.
         RectStimA.Fill = PictureBrush1
         Rect_StimA.Fill = PictureBrush1
 
-        PictureBrush2.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimBpath.Content, UriKind.Relative))
+        PictureBrush2.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimBpath.Content, UriKind.Absolute))
         RectStimB.Fill = PictureBrush2
         Rect_StimB.Fill = PictureBrush2
 
-        PictureBrush3.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimCpath.Content, UriKind.Relative))
+        PictureBrush3.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimCpath.Content, UriKind.Absolute))
         RectStimC.Fill = PictureBrush3
         Rect_StimC.Fill = PictureBrush3
 
-        PictureBrush4.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimDpath.Content, UriKind.Relative))
+        PictureBrush4.ImageSource = New System.Windows.Media.Imaging.BitmapImage(New Uri(lblStimDpath.Content, UriKind.Absolute))
         RectStimD.Fill = PictureBrush4
         Rect_StimD.Fill = PictureBrush4
 

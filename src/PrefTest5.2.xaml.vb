@@ -58,7 +58,7 @@ Partial Public Class PrefTest5
 
         'adjust gui elements to sessionmode
         If SessionMode = "Set" Then
-            lbltrialsetting.Content = My.Settings.Set_OneDot_TrialNum
+            lbltrialsetting.Content = My.Settings.PrefTest5_TrialNum
         End If
 
         NUDITI.Value = My.Settings.PrefTest5_ITI
@@ -596,6 +596,13 @@ Partial Public Class PrefTest5
         mytimestring = Format(mytime, "HH-mm-ss")
         datestring = datestring.Replace("/", "-")
         lbldbtimestring.Content = datestring + "@" + mytimestring
+        lblDateTimeString.Content = lbldbtimestring.Content
+
+        ' The session starts as Clear leaves it, so the first play sets up and shows trial 1; a
+        ' queued session starts at once.
+        trial = 1
+        blackout = 3
+        If SessionMode = "Set" And seqactive = True Then pauseplaygo()
     End Sub
 
 End Class

@@ -432,28 +432,28 @@ Partial Public Class PrefTest5
         stimtouchcount = 0
         SetLV = False
         lblStimAxx.Content = ""
-        lblStimAxx.Content = ""
-        lblStimAxx.Content = ""
-        lblStimAxx.Content = ""
+        lblStimBxx.Content = ""
+        lblStimCxx.Content = ""
+        lblStimDxx.Content = ""
 
         Dim newISA As New ImageBrush()
-        ' The path label is read as a relative URI, so it must hold a path relative to the
-        ' application base. All four images are loaded on every trial, even when fewer are shown,
+        ' The path label is read as an absolute URI, the picture's full path in the chosen
+        ' folder. All four images are loaded on every trial, even when fewer are shown,
         ' so every path label needs a value that forms a URI.
-        newISA.ImageSource = New BitmapImage(New Uri(lblStimApath.Content, UriKind.Relative)) 'Loads a Stim image to display
+        newISA.ImageSource = New BitmapImage(New Uri(lblStimApath.Content, UriKind.Absolute)) 'Loads a Stim image to display
         ' The same brush fills both rectangles of a pair, so both always show the same image.
         RectStimA.Fill = newISA
         Rect_StimA.Fill = newISA
         Dim newISB As New ImageBrush()
-        newISB.ImageSource = New BitmapImage(New Uri(lblStimBpath.Content, UriKind.Relative)) 'Loads a Stim image to display
+        newISB.ImageSource = New BitmapImage(New Uri(lblStimBpath.Content, UriKind.Absolute)) 'Loads a Stim image to display
         RectStimB.Fill = newISB
         Rect_StimB.Fill = newISB
         Dim newISC As New ImageBrush()
-        newISC.ImageSource = New BitmapImage(New Uri(lblStimCpath.Content, UriKind.Relative)) 'Loads a Stim image to display
+        newISC.ImageSource = New BitmapImage(New Uri(lblStimCpath.Content, UriKind.Absolute)) 'Loads a Stim image to display
         RectStimC.Fill = newISC
         Rect_StimC.Fill = newISC
         Dim newISD As New ImageBrush()
-        newISD.ImageSource = New BitmapImage(New Uri(lblStimDpath.Content, UriKind.Relative)) 'Loads a Stim image to display
+        newISD.ImageSource = New BitmapImage(New Uri(lblStimDpath.Content, UriKind.Absolute)) 'Loads a Stim image to display
         RectStimD.Fill = newISD
         Rect_StimD.Fill = newISD
 
@@ -507,11 +507,11 @@ Partial Public Class PrefTest5
     End Sub
 
     ''' <summary>
-    ''' All four stimuli share one handler, so the count records total touches, not which stimulus
-    ''' was touched. Hidden rectangles are not hit-tested in WPF, so only the stimuli visible in
+    ''' Each stimulus handler calls this first, so the count records total touches, not which
+    ''' stimulus was touched. Hidden rectangles are not hit-tested in WPF, so only the stimuli visible in
     ''' this trial can raise it.
     ''' </summary>
-    Private Sub stimclick() Handles RectStimA.MouseDown, RectStimB.MouseDown, RectStimC.MouseDown, RectStimD.MouseDown
+    Private Sub stimclick()
         ' FindResource throws if no resource named CHpush is reachable from this page.
         Me.BeginStoryboard(Me.FindResource("CHpush"))
         stimtouchcount = stimtouchcount + 1

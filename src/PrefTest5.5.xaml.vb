@@ -17,6 +17,7 @@ Partial Public Class PrefTest5
     ''' register a second touch in this trial.
     ''' </summary>
     Private Sub StimA_Click() Handles RectStimA.MouseDown
+        stimclick()
         RectStimA.Visibility = Visibility.Hidden
         ' Background mode returns at once, so the latency read below is not delayed by the sound.
         ' The path is relative to the working directory.
@@ -59,6 +60,7 @@ Partial Public Class PrefTest5
     End Sub
 
     Private Sub StimB_Click() Handles RectStimB.MouseDown
+        stimclick()
         RectStimB.Visibility = Visibility.Hidden
         My.Computer.Audio.Play("Stimuli/Click.Wav", AudioPlayMode.Background)
 
@@ -91,6 +93,7 @@ Partial Public Class PrefTest5
     End Sub
 
     Private Sub StimC_Click() Handles RectStimC.MouseDown
+        stimclick()
         RectStimC.Visibility = Visibility.Hidden
         My.Computer.Audio.Play("Stimuli/Click.Wav", AudioPlayMode.Background)
 
@@ -123,6 +126,7 @@ Partial Public Class PrefTest5
     End Sub
 
     Private Sub StimD_Click() Handles RectStimD.MouseDown
+        stimclick()
         RectStimD.Visibility = Visibility.Hidden
         My.Computer.Audio.Play("Stimuli/Click.Wav", AudioPlayMode.Background)
 

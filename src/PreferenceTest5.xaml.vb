@@ -48,6 +48,7 @@ Partial Public Class PrefTest5
             feedticks = 0
             ' A 1 ms interval makes the ITI timer fire almost at once after feeding ends.
             ITItimer.Interval = 1
+            ITIFlag = True
             ITItimer.Start()
             ITIWatch.Start()
         End If
@@ -57,38 +58,6 @@ Partial Public Class PrefTest5
     Private Sub subject_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles subject.SelectionChanged
         ' resets the trialnum
         trial = 1
-    End Sub
-
-    Private Sub Button_Click(sender As Object, e As RoutedEventArgs)
-        Dim exportfile = New Microsoft.Win32.SaveFileDialog()
-        exportfile.Filter = "txt files (*.txt)|*.txt"
-        exportfile.FilterIndex = 2
-        exportfile.RestoreDirectory = True
-        exportfile.FileName = "DotTask_" & lblDateTimeString.Content
-        'Display save file dialog box 
-        Dim saved As Boolean? = exportfile.ShowDialog()
-        ' Cancelling the dialog writes nothing. WriteAllText replaces any existing file with the
-        ' same name.
-        If saved.GetValueOrDefault() AndAlso exportfile.FileName <> "" Then
-            System.IO.File.WriteAllText(exportfile.FileName, DataBox.Text)
-        End If
-        checksave = True
-    End Sub
-   
-    Private Sub Button_Click_1(sender As Object, e As RoutedEventArgs)
-        Rectangle1.Visibility = Windows.Visibility.Visible
-        goback.Visibility = Windows.Visibility.Visible
-        go.Margin = New Thickness(10, 0, 0, 0)
-        go.OpacityMask = playbrush
-        pausebrush2.Visibility = Windows.Visibility.Hidden
-        pausebrush3.Visibility = Windows.Visibility.Hidden
-
-        ResponseWatch.Stop()
-        ResponseWatch.Reset()
-        DataBox.Text = ""
-        trial = 1
-        ' 3 is odd, so Force_Click does nothing until blackout becomes even again.
-        blackout = 3
     End Sub
 
     Private Sub HomeKey_Click(sender As Object, e As RoutedEventArgs) Handles HomeKey.Click
@@ -103,7 +72,7 @@ Partial Public Class PrefTest5
         NavigationService.Navigate(New Uri("MenuScreen.xaml", UriKind.Relative))
     End Sub
 
-    Private Sub controlscreeneffect_tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub controlscreeneffect_tick(ByVal sender As Object, ByVal e As EventArgs) Handles controlscreengo.Elapsed
 
         ' System.Timers.Timer raises its events on a worker thread. WPF elements can only be
         ' changed on the UI thread, so the work is passed to the Dispatcher.
@@ -171,6 +140,8 @@ Partial Public Class PrefTest5
         exportfile.FileName = "AdvPrefOrd_" & lblDateTimeString.Content
         'Display save file dialog box 
         Dim saved As Boolean? = exportfile.ShowDialog()
+        ' Cancelling the dialog writes nothing. WriteAllText replaces any existing file with the
+        ' same name.
         If saved.GetValueOrDefault() AndAlso exportfile.FileName <> "" Then
             System.IO.File.WriteAllText(exportfile.FileName, DataBox.Text)
         End If
@@ -189,6 +160,7 @@ Partial Public Class PrefTest5
         ResponseWatch.Reset()
         DataBox.Text = ""
         trial = 1
+        ' 3 is odd, so Force_Click does nothing until blackout becomes even again.
         blackout = 3
     End Sub
 
