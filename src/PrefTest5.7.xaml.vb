@@ -38,6 +38,7 @@ Partial Public Class PrefTest5
     'updates the trial readout; in Open mode the session runs the loaded sequence's trials
     Private Sub maintimer()
         lbltrialnum.Content = trial
+        lblDateTimeString.Content = Format(Now, "MM-dd-yyyy@HH-mm-ss")
         If ResponseWatch.IsRunning Then lblRT.Content = ResponseWatch.ElapsedMilliseconds
         If SessionMode = "Set" Then
             QueCurrentTrial = trial

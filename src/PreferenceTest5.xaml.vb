@@ -33,6 +33,7 @@ Partial Public Class PrefTest5
             forcecorrectflag = False
             DataBox.ScrollToEnd()
             If lblRewardTrial.Content = 1 Then
+                My.Settings.Pelletgo = True
                 ' A missing or unplayable sound file is ignored, so the sequence still reaches the
                 ' ITI.
                 Try
