@@ -508,8 +508,8 @@ Partial Public Class PrefTest5
 
     ''' <summary>
     ''' Each stimulus handler calls this first, so the count records total touches, not which
-    ''' stimulus was touched. Hidden rectangles are not hit-tested in WPF, so only the stimuli visible in
-    ''' this trial can raise it.
+    ''' stimulus was touched. Hidden rectangles are not hit-tested in WPF, so only the stimuli
+    ''' visible in this trial can raise it.
     ''' </summary>
     Private Sub stimclick()
         ' FindResource throws if no resource named CHpush is reachable from this page.
