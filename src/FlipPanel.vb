@@ -1,5 +1,3 @@
-Imports System.Windows.Media.Animation
-
 ''' <summary>
 ''' A card with two faces: it shows Front while FrontVisible is True and Back otherwise, turning
 ''' over (narrowing to its edge and widening again) in SpinTime seconds when FrontVisible changes.
@@ -69,11 +67,11 @@ Public Class FlipPanel
     ''' </summary>
     Private Sub TurnOver()
         Dim half As New Duration(TimeSpan.FromSeconds(SpinTime / 2))
-        Dim narrow As New DoubleAnimation(1, 0, half)
+        Dim narrow As New Animation.DoubleAnimation(1, 0, half)
         AddHandler narrow.Completed,
             Sub(sender, e)
                 ShowFace()
-                Turn.BeginAnimation(ScaleTransform.ScaleXProperty, New DoubleAnimation(0, 1, half))
+                Turn.BeginAnimation(ScaleTransform.ScaleXProperty, New Animation.DoubleAnimation(0, 1, half))
             End Sub
         Turn.BeginAnimation(ScaleTransform.ScaleXProperty, narrow)
     End Sub

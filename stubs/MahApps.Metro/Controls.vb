@@ -1,10 +1,5 @@
 ' Stand-in for the MahApps.Metro controls ApeTouch uses (ToggleSwitch, NumericUpDown), written
 ' from the project's own calls; the real library is not served by the registries here.
-Imports System.Globalization
-Imports System.Windows
-Imports System.Windows.Controls
-Imports System.Windows.Controls.Primitives
-Imports System.Windows.Markup
 
 <Assembly: XmlnsDefinition("http://metro.mahapps.com/winfx/xaml/controls", "MahApps.Metro.Controls")>
 

@@ -1,9 +1,5 @@
 ' Stand-in for the Arc shape of the Microsoft.Expression.Drawing library (Blend SDK), written
 ' from ApeTouch's own use; the real library is not served by the registries here.
-Imports System.Windows
-Imports System.Windows.Markup
-Imports System.Windows.Media
-Imports System.Windows.Shapes
 
 <Assembly: XmlnsDefinition("http://schemas.microsoft.com/expression/2010/drawing", "Microsoft.Expression.Shapes")>
 
