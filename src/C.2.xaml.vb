@@ -445,42 +445,42 @@ Partial Public Class c
         Dim cell As Integer = CInt(CType(sender, Rectangle).Tag)
         ' A marked cell, or a touch while the trial ends, counts for nothing.
         If sonictime OrElse x(cell).Name <> "x" & cell Then Exit Sub
-        Dim moves As Integer = 9 - freecells().Split(","c).Length
-        markcell(cell, "zy")
+        Dim moves As Integer = 9 - FreeCells(x).Split(","c).Length
+        MarkCell(x, y, cell, "zy")
         Select Case moves
             Case 0
                 lblFirstHit.Content = cell
-                fillboard("FH", "")
-                PHSetarrayshuffle = freecells().Split(","c)
-                fillboard("PH", "+")
+                FillBoard(Me, x, "FH", "")
+                PHSetarrayshuffle = FreeCells(x).Split(","c)
+                FillBoard(Me, x, "PH", "+")
                 Shuffle(PHSetarrayshuffle)
-                markcell(CInt(PHSet.Content), "zx")
-                fillboard("AH", "")
+                MarkCell(x, y, CInt(PHSet.Content), "zx")
+                FillBoard(Me, x, "AH", "")
                 turn = 1
             Case 2
                 lblSecondHit.Content = cell
-                fillboard("SH", "")
-                remainders = freecells()
+                FillBoard(Me, x, "SH", "")
+                remainders = FreeCells(x)
                 remainders1 = remainders.Split(","c)
-                fillboard("SPH", "+")
+                FillBoard(Me, x, "SPH", "+")
                 Shuffle2(remainders1)
-                markcell(CInt(AlgoResp2.Content), "zx")
-                fillboard("S2PH", "")
+                MarkCell(x, y, CInt(AlgoResp2.Content), "zx")
+                FillBoard(Me, x, "S2PH", "")
                 turn = 2
             Case 4, 6
                 ' The subject's 5th and 7th moves; the computer's 6th and 8th follow one step
                 ' later, so GameLoop shows each on its own board.
                 Dim hit As Label = If(moves = 4, lblThirdHit, lblSeventhHit)
                 hit.Content = cell
-                fillboard(If(moves = 4, "TH", "SVH"), "")
+                FillBoard(Me, x, If(moves = 4, "TH", "SVH"), "")
                 turn = If(moves = 4, 3, 5)
                 If Not gameover() Then
                     NoTouchRect.Visibility = Visibility.Visible
                     Await Delay()
                     Dim answer As Label = If(moves = 4, lblFourthHit, lblEighthHit)
                     answer.Content = nextcell()
-                    markcell(CInt(answer.Content), "zx")
-                    fillboard(If(moves = 4, "FRH", "F2PH"), "")
+                    MarkCell(x, y, CInt(answer.Content), "zx")
+                    FillBoard(Me, x, If(moves = 4, "FRH", "F2PH"), "")
                     turn = turn + 1
                     If Not gameover() Then NoTouchRect.Visibility = Visibility.Hidden
                 End If
@@ -490,22 +490,6 @@ Partial Public Class c
                 gameover()
         End Select
     End Sub
-
-    Private Sub markcell(cell As Integer, owner As String)
-        x(cell).Name = owner
-        y(cell).Fill = If(owner = "zy", Brushes.Orange, Brushes.Blue)
-    End Sub
-
-    ''' <summary>
-    ''' The free cells as "1,4,9".
-    ''' </summary>
-    Private Function freecells() As String
-        Dim free As String = ""
-        For j As Integer = 1 To 9
-            If x(j).Name = "x" & j Then free = free & j & ","
-        Next
-        Return free.TrimEnd(","c)
-    End Function
 
     ''' <summary>
     ''' The first cell of the second shuffle that is still free.
@@ -518,33 +502,19 @@ Partial Public Class c
     End Function
 
     ''' <summary>
-    ''' Writes the board into the scratch labels prefix1-9: O for the subject, X for the computer,
-    ''' freemark for a free cell.
-    ''' </summary>
-    Private Sub fillboard(prefix As String, freemark As String)
-        For j As Integer = 1 To 9
-            Dim mark As String = freemark
-            If x(j).Name = "zy" Then mark = "O"
-            If x(j).Name = "zx" Then mark = "X"
-            CType(FindName(prefix & j), Label).Content = mark
-        Next
-    End Sub
-
-    ''' <summary>
     ''' Ends the trial when a line is full (lblWinSet takes its cells, lblOutcome and varwin the
     ''' winner) or no cell is free (a draw).
     ''' </summary>
     Private Function gameover() As Boolean
-        For Each line As String In {"123", "456", "789", "147", "258", "369", "159", "357"}
-            For Each owner As String In {"zy", "zx"}
-                If x(CInt(Mid(line, 1, 1))).Name = owner AndAlso x(CInt(Mid(line, 2, 1))).Name = owner AndAlso x(CInt(Mid(line, 3, 1))).Name = owner Then
-                    lblWinSet.Content = line
-                    varwin = If(owner = "zy", "Ywon", "compwon")
-                    lblOutcome.Content = If(owner = "zy", "Win", "Loss")
-                End If
-            Next
+        For Each line As String In BoardLines
+            Dim owner As String = LineOwner(x, line)
+            If owner <> "" Then
+                lblWinSet.Content = line
+                varwin = If(owner = "zy", "Ywon", "compwon")
+                lblOutcome.Content = If(owner = "zy", "Win", "Loss")
+            End If
         Next
-        If CStr(lblWinSet.Content) = "" AndAlso freecells() <> "" Then Return False
+        If CStr(lblWinSet.Content) = "" AndAlso FreeCells(x) <> "" Then Return False
         If CStr(lblWinSet.Content) = "" Then lblOutcome.Content = "Draw"
         NoTouchRect.Visibility = Visibility.Visible
         TrialFinish()

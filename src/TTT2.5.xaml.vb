@@ -131,12 +131,6 @@ Partial Public Class TTT2
     End Sub
 
     ''' <summary>
-    ''' The rows, columns and diagonals of the board, with the red picture pair that shows a
-    ''' computer line.
-    ''' </summary>
-    Private ReadOnly lines() As String = {"123", "456", "789", "147", "258", "369", "159", "357"}
-
-    ''' <summary>
     ''' The move engine that setstim attaches to every cell, as in TicTacToe 1. A touch on a free
     ''' cell is the subject's move (orange, x named "zy"); the computer answers in a blue cell named
     ''' "zx": B by Shuffle, D by Shuffle2, F by the preF rule (a cell that blocks the subject's
@@ -148,104 +142,63 @@ Partial Public Class TTT2
         Dim cell As Integer = CInt(CType(sender, Rectangle).Tag)
         ' A marked cell, or a touch while the trial ends, counts for nothing.
         If sonictime OrElse x(cell).Name <> "x" & cell Then Exit Sub
-        Dim moves As Integer = 9 - freecells().Split(","c).Length
-        markcell(cell, "zy")
+        Dim moves As Integer = 9 - FreeCells(x).Split(","c).Length
+        MarkCell(x, y, cell, "zy")
         Select Case moves
             Case 0
                 lblHitA.Content = cell
-                fillboard("A", "")
-                PBSetarrayshuffle = freecells().Split(","c)
-                fillboard("PB", "+")
+                FillBoard(Me, x, "A", "")
+                PBSetarrayshuffle = FreeCells(x).Split(","c)
+                FillBoard(Me, x, "PB", "+")
                 Shuffle(PBSetarrayshuffle)
-                markcell(CInt(LblHitB.Content), "zx")
+                MarkCell(x, y, CInt(LblHitB.Content), "zx")
                 CType(FindName("BBBB" & LblHitB.Content), Label).Background = Brushes.DarkRed
-                fillboard("B", "")
+                FillBoard(Me, x, "B", "")
                 turn = 1
             Case 2
                 lblHitC.Content = cell
-                fillboard("C", "")
-                remainders = freecells()
+                FillBoard(Me, x, "C", "")
+                remainders = FreeCells(x)
                 remainders1 = remainders.Split(","c)
-                fillboard("PD", "+")
+                FillBoard(Me, x, "PD", "+")
                 Shuffle2(remainders1)
-                markcell(CInt(lblHitD.Content), "zx")
+                MarkCell(x, y, CInt(lblHitD.Content), "zx")
                 CType(FindName("DDDD" & lblHitD.Content), Label).Background = Brushes.DarkRed
-                fillboard("D", "")
+                FillBoard(Me, x, "D", "")
                 turn = 2
             Case 4, 6
                 ' The subject's 5th and 7th moves; the computer's 6th and 8th follow one step
                 ' later, so GameLoop shows each on its own board.
                 Dim hit As Label = If(moves = 4, lblHitE, lblHitG)
                 hit.Content = cell
-                fillboard(If(moves = 4, "E", "G"), "")
+                FillBoard(Me, x, If(moves = 4, "E", "G"), "")
                 turn = If(moves = 4, 3, 5)
                 If Not gameover() Then
                     NoTouchRect.Visibility = Visibility.Visible
                     Await Delay()
                     If moves = 4 Then
                         For j As Integer = 1 To 9
-                            CType(FindName("PF" & j), Label).Content = If(blocker(j), "+", "")
+                            CType(FindName("PF" & j), Label).Content = If(Blocker(x, j), "+", "")
                         Next
-                        lblpossiblesF.Content = freecells().Replace(",", "")
+                        lblpossiblesF.Content = FreeCells(x).Replace(",", "")
                         preFcontingencies()
                         CType(FindName("FFFF" & lblHitF.Content), Label).Background = Brushes.DarkRed
                     Else
-                        Dim free() As String = freecells().Split(","c)
+                        Dim free() As String = FreeCells(x).Split(","c)
                         lblHitH.Content = free(GetRandom(0, free.Length))
                     End If
                     Dim answer As Label = If(moves = 4, lblHitF, lblHitH)
-                    markcell(CInt(answer.Content), "zx")
-                    fillboard(If(moves = 4, "F", "H"), "")
+                    MarkCell(x, y, CInt(answer.Content), "zx")
+                    FillBoard(Me, x, If(moves = 4, "F", "H"), "")
                     turn = turn + 1
                     If Not gameover() Then NoTouchRect.Visibility = Visibility.Hidden
                 End If
             Case 8
                 lblHitI.Content = cell
-                fillboard("I", "")
+                FillBoard(Me, x, "I", "")
                 turn = 7
                 gameover()
         End Select
-    End Sub
-
-    Private Sub markcell(cell As Integer, owner As String)
-        x(cell).Name = owner
-        y(cell).Fill = If(owner = "zy", Brushes.Orange, Brushes.Blue)
-    End Sub
-
-    ''' <summary>
-    ''' The free cells as "1,4,9".
-    ''' </summary>
-    Private Function freecells() As String
-        Dim free As String = ""
-        For j As Integer = 1 To 9
-            If x(j).Name = "x" & j Then free = free & j & ","
-        Next
-        Return free.TrimEnd(","c)
-    End Function
-
-    ''' <summary>
-    ''' True for a free cell that completes a line whose other two cells are the subject's.
-    ''' </summary>
-    Private Function blocker(cell As Integer) As Boolean
-        If x(cell).Name <> "x" & cell Then Return False
-        For Each line As String In lines
-            Dim others As String = line.Replace(CStr(cell), "")
-            If others.Length = 2 AndAlso x(CInt(Mid(others, 1, 1))).Name = "zy" AndAlso x(CInt(Mid(others, 2, 1))).Name = "zy" Then Return True
-        Next
-        Return False
-    End Function
-
-    ''' <summary>
-    ''' Writes the board into the scratch labels prefix1-9: O for the subject, X for the computer,
-    ''' freemark for a free cell.
-    ''' </summary>
-    Private Sub fillboard(prefix As String, freemark As String)
-        For j As Integer = 1 To 9
-            Dim mark As String = freemark
-            If x(j).Name = "zy" Then mark = "O"
-            If x(j).Name = "zx" Then mark = "X"
-            CType(FindName(prefix & j), Label).Content = mark
-        Next
     End Sub
 
     ''' <summary>
@@ -257,19 +210,18 @@ Partial Public Class TTT2
         Dim reds() As Rectangle = {RedRR1, RedRR2, RedRR3, RedCC1, RedCC2, RedCC3, RedDD2, RedDD1}
         Dim redOs() As Rectangle = {RedORR1, RedORR2, RedORR3, RedOCC1, RedOCC2, RedOCC3, RedODD2, RedODD1}
         For l As Integer = 0 To 7
-            For Each owner As String In {"zy", "zx"}
-                If x(CInt(Mid(lines(l), 1, 1))).Name = owner AndAlso x(CInt(Mid(lines(l), 2, 1))).Name = owner AndAlso x(CInt(Mid(lines(l), 3, 1))).Name = owner Then
-                    lblWinSet.Content = lines(l)
-                    varwin = If(owner = "zy", "Ywon", "compwon")
-                    lblOutcome.Content = If(owner = "zy", "Win", "Loss")
-                    If owner = "zx" Then
-                        reds(l).Visibility = Visibility.Visible
-                        redOs(l).Visibility = Visibility.Visible
-                    End If
+            Dim owner As String = LineOwner(x, BoardLines(l))
+            If owner <> "" Then
+                lblWinSet.Content = BoardLines(l)
+                varwin = If(owner = "zy", "Ywon", "compwon")
+                lblOutcome.Content = If(owner = "zy", "Win", "Loss")
+                If owner = "zx" Then
+                    reds(l).Visibility = Visibility.Visible
+                    redOs(l).Visibility = Visibility.Visible
                 End If
-            Next
+            End If
         Next
-        If CStr(lblWinSet.Content) = "" AndAlso freecells() <> "" Then Return False
+        If CStr(lblWinSet.Content) = "" AndAlso FreeCells(x) <> "" Then Return False
         If CStr(lblWinSet.Content) = "" Then lblOutcome.Content = "Draw"
         NoTouchRect.Visibility = Visibility.Visible
         TrialFinish()

@@ -129,12 +129,6 @@ Partial Public Class TTT3
 #End Region
 
     ''' <summary>
-    ''' The rows, columns and diagonals of the board, with the red picture pair that shows a
-    ''' computer line.
-    ''' </summary>
-    Private ReadOnly lines() As String = {"123", "456", "789", "147", "258", "369", "159", "357"}
-
-    ''' <summary>
     ''' The move engine that setstim attaches to every cell, as in TicTacToe 2. A touch on a free
     ''' cell is the subject's move (orange, x named "zy"); the computer answers in a blue cell named
     ''' "zx": B by Shuffle, D by the first cell of Shuffle2's order (LblPreD), F and H by the preF
@@ -145,40 +139,40 @@ Partial Public Class TTT3
     Private Async Sub ellipse_hit(sender As Object, e As MouseEventArgs)
         Dim cell As Integer = CInt(CType(sender, Rectangle).Tag)
         ' A marked cell, or a touch while the trial ends, counts for nothing.
-        Dim moves As Integer = 9 - freecells().Split(","c).Length
+        Dim moves As Integer = 9 - FreeCells(x).Split(","c).Length
         ' NoTouchRect here covers the cells only as an arrow, so a touch while the computer is
         ' still to answer (an odd count) is ignored as well.
         If sonictime OrElse x(cell).Name <> "x" & cell OrElse moves Mod 2 = 1 Then Exit Sub
-        markcell(cell, "zy")
+        MarkCell(x, y, cell, "zy")
         Select Case moves
             Case 0
                 lblHitA.Content = cell
-                fillboard("A", "")
-                PBSetarrayshuffle = freecells().Split(","c)
-                fillboard("PB", "+")
+                FillBoard(Me, x, "A", "")
+                PBSetarrayshuffle = FreeCells(x).Split(","c)
+                FillBoard(Me, x, "PB", "+")
                 Shuffle(PBSetarrayshuffle)
-                markcell(CInt(LblHitB.Content), "zx")
+                MarkCell(x, y, CInt(LblHitB.Content), "zx")
                 CType(FindName("BBBB" & LblHitB.Content), Label).Background = Brushes.DarkRed
-                fillboard("B", "")
+                FillBoard(Me, x, "B", "")
                 turn = 1
             Case 2
                 lblHitC.Content = cell
-                fillboard("C", "")
-                remainders = freecells()
+                FillBoard(Me, x, "C", "")
+                remainders = FreeCells(x)
                 remainders1 = remainders.Split(","c)
-                fillboard("PD", "+")
+                FillBoard(Me, x, "PD", "+")
                 Shuffle2(remainders1)
                 lblHitD.Content = Mid(LblPreD.Content, 1, 1)
-                markcell(CInt(lblHitD.Content), "zx")
+                MarkCell(x, y, CInt(lblHitD.Content), "zx")
                 CType(FindName("DDDD" & lblHitD.Content), Label).Background = Brushes.DarkRed
-                fillboard("D", "")
+                FillBoard(Me, x, "D", "")
                 turn = 2
             Case 4, 6
                 ' The subject's 5th and 7th moves; the computer's 6th and 8th follow one step
                 ' later, so GameLoop shows each on its own board.
                 Dim hit As Label = If(moves = 4, lblHitE, lblHitG)
                 hit.Content = cell
-                fillboard(If(moves = 4, "E", "G"), "")
+                FillBoard(Me, x, If(moves = 4, "E", "G"), "")
                 turn = If(moves = 4, 3, 5)
                 If Not gameover() Then
                     NoTouchRect.Visibility = Visibility.Visible
@@ -187,72 +181,32 @@ Partial Public Class TTT3
                     ' (lblblockers...) or else any free cell (lblpossibles...).
                     Dim blockers As String = ""
                     For j As Integer = 1 To 9
-                        CType(FindName(If(moves = 4, "PF", "FPH") & j), Label).Content = If(blocker(j), "+", "")
-                        If blocker(j) Then blockers = blockers & j
+                        Dim blocks As Boolean = Blocker(x, j)
+                        CType(FindName(If(moves = 4, "PF", "FPH") & j), Label).Content = If(blocks, "+", "")
+                        If blocks Then blockers = blockers & j
                     Next
                     If moves = 4 Then
                         lblblockerspreF.Content = blockers
-                        lblpossiblesF.Content = freecells().Replace(",", "")
+                        lblpossiblesF.Content = FreeCells(x).Replace(",", "")
                         preFcontingencies()
                     Else
                         lblblockerspreH.Content = blockers
-                        lblpossiblesH.Content = freecells().Replace(",", "")
+                        lblpossiblesH.Content = FreeCells(x).Replace(",", "")
                         preHcontingencies()
                     End If
                     CType(FindName(If(moves = 4, "FFFF", "HHHH") & If(moves = 4, lblHitF, lblHitH).Content), Label).Background = Brushes.DarkRed
                     Dim answer As Label = If(moves = 4, lblHitF, lblHitH)
-                    markcell(CInt(answer.Content), "zx")
-                    fillboard(If(moves = 4, "F", "H"), "")
+                    MarkCell(x, y, CInt(answer.Content), "zx")
+                    FillBoard(Me, x, If(moves = 4, "F", "H"), "")
                     turn = turn + 1
                     If Not gameover() Then NoTouchRect.Visibility = Visibility.Hidden
                 End If
             Case 8
                 lblHitI.Content = cell
-                fillboard("I", "")
+                FillBoard(Me, x, "I", "")
                 turn = 7
                 gameover()
         End Select
-    End Sub
-
-    Private Sub markcell(cell As Integer, owner As String)
-        x(cell).Name = owner
-        y(cell).Fill = If(owner = "zy", Brushes.Orange, Brushes.Blue)
-    End Sub
-
-    ''' <summary>
-    ''' The free cells as "1,4,9".
-    ''' </summary>
-    Private Function freecells() As String
-        Dim free As String = ""
-        For j As Integer = 1 To 9
-            If x(j).Name = "x" & j Then free = free & j & ","
-        Next
-        Return free.TrimEnd(","c)
-    End Function
-
-    ''' <summary>
-    ''' True for a free cell that completes a line whose other two cells are the subject's.
-    ''' </summary>
-    Private Function blocker(cell As Integer) As Boolean
-        If x(cell).Name <> "x" & cell Then Return False
-        For Each line As String In lines
-            Dim others As String = line.Replace(CStr(cell), "")
-            If others.Length = 2 AndAlso x(CInt(Mid(others, 1, 1))).Name = "zy" AndAlso x(CInt(Mid(others, 2, 1))).Name = "zy" Then Return True
-        Next
-        Return False
-    End Function
-
-    ''' <summary>
-    ''' Writes the board into the scratch labels prefix1-9: O for the subject, X for the computer,
-    ''' freemark for a free cell.
-    ''' </summary>
-    Private Sub fillboard(prefix As String, freemark As String)
-        For j As Integer = 1 To 9
-            Dim mark As String = freemark
-            If x(j).Name = "zy" Then mark = "O"
-            If x(j).Name = "zx" Then mark = "X"
-            CType(FindName(prefix & j), Label).Content = mark
-        Next
     End Sub
 
     ''' <summary>
@@ -264,19 +218,18 @@ Partial Public Class TTT3
         Dim reds() As Rectangle = {RedRR1, RedRR2, RedRR3, RedCC1, RedCC2, RedCC3, RedDD2, RedDD1}
         Dim redOs() As Rectangle = {RedORR1, RedORR2, RedORR3, RedOCC1, RedOCC2, RedOCC3, RedODD2, RedODD1}
         For l As Integer = 0 To 7
-            For Each owner As String In {"zy", "zx"}
-                If x(CInt(Mid(lines(l), 1, 1))).Name = owner AndAlso x(CInt(Mid(lines(l), 2, 1))).Name = owner AndAlso x(CInt(Mid(lines(l), 3, 1))).Name = owner Then
-                    lblWinSet.Content = lines(l)
-                    varwin = If(owner = "zy", "Ywon", "compwon")
-                    lblOutcome.Content = If(owner = "zy", "Win", "Loss")
-                    If owner = "zx" Then
-                        reds(l).Visibility = Visibility.Visible
-                        redOs(l).Visibility = Visibility.Visible
-                    End If
+            Dim owner As String = LineOwner(x, BoardLines(l))
+            If owner <> "" Then
+                lblWinSet.Content = BoardLines(l)
+                varwin = If(owner = "zy", "Ywon", "compwon")
+                lblOutcome.Content = If(owner = "zy", "Win", "Loss")
+                If owner = "zx" Then
+                    reds(l).Visibility = Visibility.Visible
+                    redOs(l).Visibility = Visibility.Visible
                 End If
-            Next
+            End If
         Next
-        If CStr(lblWinSet.Content) = "" AndAlso freecells() <> "" Then Return False
+        If CStr(lblWinSet.Content) = "" AndAlso FreeCells(x) <> "" Then Return False
         If CStr(lblWinSet.Content) = "" Then lblOutcome.Content = "Draw"
         NoTouchRect.Visibility = Visibility.Visible
         TrialFinish()
