@@ -12,9 +12,9 @@ Partial Public Class PrefTest4
     End Sub
 
     ''' <summary>
-    ''' Runs once per tick: fills the trial labels from the controls and the watches, ends a
-    ''' trial whose time limit has passed and keeps the subject screen's background outside the
-    ''' ITI. The sequence row's labels are set by setstimuli, once a trial.
+    ''' Runs once per tick: fills the trial labels from the controls, the watches and the
+    ''' sequence row of this trial, ends a trial whose time limit has passed and keeps the
+    ''' subject screen's background outside the ITI.
     ''' </summary>
     Private Sub maintimer()
         lblSubject.Content = subject.Text
@@ -27,6 +27,7 @@ Partial Public Class PrefTest4
         lblITIcounter.Content = ITIWatch.ElapsedMilliseconds
         lblDateTimeString.Content = Format(Now, "MM-dd-yyyy") & "@" & Format(Now, "HH-mm-ss")
         If trial > 0 Then lblRewardTrial.Content = Val(Mid(textboxre.Text, trial, 1))
+        settrialstim()
 
         If ResponseWatch.IsRunning Then lblRT.Content = ResponseWatch.ElapsedMilliseconds
         lblMTLcounter.Content = Math.Floor(ResponseWatch.Elapsed.TotalSeconds)
