@@ -185,32 +185,7 @@ Partial Public Class DotTask
         Dim row() As String = {lblDateTimeString.Content, lblcompid.Content, lblTask.Content, lblSubject.Content,
             trial, size, ITI, lbltouched.Content, lblRT.Content, PIV_Experimenter, PIV_Location, PIV_Crowdsize,
             PIV_CrowdActivity, PIV_Weather, PIV_Temperature, My.Settings.Sound0Name}
-        Dim tdata(,) As String = Nothing
-        Select Case quepos
-            Case 1
-                Que1TimeStamp = lbldbtimestring.Content
-                tdata = T1Data
-            Case 2
-                Que2TimeStamp = lbldbtimestring.Content
-                tdata = T2Data
-            Case 3
-                Que3TimeStamp = lbldbtimestring.Content
-                tdata = T3Data
-            Case 4
-                Que4TimeStamp = lbldbtimestring.Content
-                tdata = T4Data
-            Case 5
-                Que5TimeStamp = lbldbtimestring.Content
-                tdata = T5Data
-            Case 6
-                Que6TimeStamp = lbldbtimestring.Content
-                tdata = T6Data
-        End Select
-        If tdata IsNot Nothing Then
-            For c = 0 To row.Length - 1
-                tdata(trial, c) = row(c)
-            Next
-        End If
+        StoreQueueRow(quepos, trial, row, lbldbtimestring.Content)
         DataBox.AppendText(String.Join(",", row) & vbNewLine)
         DataBox.ScrollToEnd()
     End Sub

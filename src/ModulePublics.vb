@@ -101,6 +101,40 @@ Module ModulePublics
     Public sndcnt As Integer = 0
 
     ''' <summary>
+    ''' Stores a finished trial's row in the data table of queue slot position (T1Data..T6Data,
+    ''' columns from 0) and stamps that slot's Que1TimeStamp..Que6TimeStamp, which the data viewer
+    ''' reads. A position outside 1 to 6 stores nothing.
+    ''' </summary>
+    Public Sub StoreQueueRow(position As Integer, trial As Integer, row() As String, timestamp As String)
+        Dim table(,) As String = Nothing
+        Select Case position
+            Case 1
+                Que1TimeStamp = timestamp
+                table = T1Data
+            Case 2
+                Que2TimeStamp = timestamp
+                table = T2Data
+            Case 3
+                Que3TimeStamp = timestamp
+                table = T3Data
+            Case 4
+                Que4TimeStamp = timestamp
+                table = T4Data
+            Case 5
+                Que5TimeStamp = timestamp
+                table = T5Data
+            Case 6
+                Que6TimeStamp = timestamp
+                table = T6Data
+        End Select
+        If table IsNot Nothing Then
+            For column = 0 To row.Length - 1
+                table(trial, column) = row(column)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
     ''' One generator for the whole program, so calls in quick succession do not repeat a seed.
     ''' </summary>
     Private ReadOnly RandomSource As New Random()

@@ -636,32 +636,7 @@ generatecircleloc:
         DataBox.AppendText(String.Join(",", row) & vbNewLine)
         DataBox.ScrollToEnd()
 
-        Dim table(,) As String = Nothing
-        Select Case CurrentQuePosition
-            Case 1
-                Que1TimeStamp = lblDateTimeString.Content
-                table = T1Data
-            Case 2
-                Que2TimeStamp = lblDateTimeString.Content
-                table = T2Data
-            Case 3
-                Que3TimeStamp = lblDateTimeString.Content
-                table = T3Data
-            Case 4
-                Que4TimeStamp = lblDateTimeString.Content
-                table = T4Data
-            Case 5
-                Que5TimeStamp = lblDateTimeString.Content
-                table = T5Data
-            Case 6
-                Que6TimeStamp = lblDateTimeString.Content
-                table = T6Data
-        End Select
-        If table IsNot Nothing Then
-            For c = 0 To row.Length - 1
-                table(trial, c) = row(c)
-            Next
-        End If
+        StoreQueueRow(CurrentQuePosition, trial, row, lblDateTimeString.Content)
     End Sub
 
 End Class

@@ -237,32 +237,7 @@ Partial Public Class PrefTest3
             lblX1Coor.Content, lblY1Coor.Content, lblX2Coor.Content, lblY2Coor.Content, lblITI.Content, lblarrangement.Content, lblback.Content}
         DataBox.Text = DataBox.Text & String.Join(",", row) & vbCrLf
         DataBox.ScrollToEnd()
-        Dim T(,) As String = Nothing
-        Select Case CurrentQuePosition
-            Case 1
-                Que1TimeStamp = lbldbtimestring.Content
-                T = T1Data
-            Case 2
-                Que2TimeStamp = lbldbtimestring.Content
-                T = T2Data
-            Case 3
-                Que3TimeStamp = lbldbtimestring.Content
-                T = T3Data
-            Case 4
-                Que4TimeStamp = lbldbtimestring.Content
-                T = T4Data
-            Case 5
-                Que5TimeStamp = lbldbtimestring.Content
-                T = T5Data
-            Case 6
-                Que6TimeStamp = lbldbtimestring.Content
-                T = T6Data
-        End Select
-        If T IsNot Nothing Then
-            For column = 0 To row.Length - 1
-                T(trial, column) = row(column)
-            Next
-        End If
+        StoreQueueRow(CurrentQuePosition, trial, row, lbldbtimestring.Content)
     End Sub
 
 End Class
