@@ -86,6 +86,7 @@ Public Class StartPage
     Private Sub Startitup() Handles Dot.MouseEnter
         ' Stop before navigating, or the running timer keeps replaying the sound and storyboards.
         starttimer.Stop()
+        ModulePublics.ClearBB = False
 
         NavigationService.Navigate(New Uri("TransitionPage.xaml", UriKind.Relative))
     End Sub

@@ -115,8 +115,6 @@ Namespace MahApps.Metro.Controls
             updating = True
             If Double.TryParse(Text, NumberStyles.Float, If(Culture, CultureInfo.CurrentCulture), d) Then
                 Value = d
-            ElseIf Text.Trim() = "" Then
-                Value = Nothing
             End If
             updating = False
         End Sub
