@@ -10,7 +10,7 @@ Class Dotx5
 
     End Sub
     Private Sub window_loading() Handles Me.Loaded
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
 

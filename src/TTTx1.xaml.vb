@@ -12,7 +12,7 @@ Partial Public Class TTTx1
     End Sub
 
     Private Sub window_loading() Handles Me.Loaded
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
         NUD_Trial_TTT1.Value = CDbl(My.Settings.TTT1_TrialNum)
@@ -26,7 +26,7 @@ Partial Public Class TTTx1
 
     Private Sub maintimer()
         tick += 1
-        ' The first load leaves tick at 1, so the grid appears on the first tick.
+        ' Loaded leaves tick at 1, so the grid appears on the first tick.
         If tick = 2 Then
             SettingsGrid.Visibility = Visibility.Visible
         End If

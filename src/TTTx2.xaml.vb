@@ -12,7 +12,7 @@ Partial Public Class TTTx2
     End Sub
 
     Private Sub window_loading() Handles Me.Loaded
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
         NUD_Trial_TTT2.Value = CDbl(My.Settings.TTT2_TrialNum)

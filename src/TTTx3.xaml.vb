@@ -12,7 +12,7 @@ Partial Public Class TTTx3
     End Sub
 
     Private Sub window_loading() Handles Me.Loaded
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
         ' CDbl throws on text that is not numeric.
@@ -27,7 +27,7 @@ Partial Public Class TTTx3
 
     Private Sub maintimer()
         tick += 1
-        ' Shows the grid on the first tick after the first load.
+        ' Shows the grid on the first tick after each load.
         If tick = 2 Then
             SettingsGrid.Visibility = Visibility.Visible
         End If

@@ -21,7 +21,7 @@ Partial Public Class Dotx1
     Private Sub window_loading() Handles MyBase.Loaded
         ' Loaded sets tick to 1. The first timer pass makes it 2, which shows the grid about 10 ms
         ' after load.
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
         NUD_Trial_OneDot.Value = My.Settings.Set_OneDot_TrialNum

@@ -19,7 +19,7 @@ Partial Public Class Dotx2
     End Sub
 
     Private Sub window_loading() Handles MyBase.Loaded
-        tick += 1
+        tick = 1
         timer1.Interval = 10
         timer1.Start()
         NUD_Trial_TwoDot.Value = My.Settings.Set_TwoDot_TrialNum
