@@ -71,6 +71,7 @@ Partial Public Class TTT2
             pausebrush5.Visibility = Visibility.Visible
             ' Stimuli are set again on every resume and counter restarts; trial keeps its count, so
             ' a resumed session goes on recording after the earlier rows.
+            resetlabelboard()
             setstim()
             counter = 0
             setbrushes()

@@ -155,6 +155,7 @@ Partial Public Class TTT3
             pausebrush5.Visibility = Windows.Visibility.Visible
             ' Resuming sets counter to 0 after setstim has run and before the brushes are set;
             ' trial keeps its count, so earlier rows stay.
+            resetlabelboard()
             setstim()
             counter = 0
 

@@ -43,6 +43,7 @@ Partial Public Class c
             pausebrush3.Visibility = Visibility.Visible
             pausebrush4.Visibility = Visibility.Visible
             pausebrush5.Visibility = Visibility.Visible
+            resetlabelboard()
             setstim()
             'set counter to zero(different counter used for pausing)
             counter = 0
@@ -248,6 +249,7 @@ Partial Public Class c
         S2PH8.Content = ""
         S2PH9.Content = ""
         lblEighthHit.Content = ""
+        lblNInthHit.Content = ""
         LblAlgo2.Content = ""
         lblblock.Content = ""
         ' Only the joined string is cleared here; remainders1 keeps its entries, so Shuffle2 still
