@@ -94,6 +94,7 @@ Public Class DotProbex1
 
         If My.Computer.FileSystem.DirectoryExists(My.Settings.DotProbe_SeqFilePath) Then
             SeqPath.Text = My.Settings.DotProbe_SeqFilePath
+            cb_MUI.Items.Clear()
 
             ' Each item keeps only the text after the last backslash, e.g. "C:\seq\run1.csv"
             ' becomes "run1.csv".
@@ -109,6 +110,7 @@ Public Class DotProbex1
 
         If My.Computer.FileSystem.DirectoryExists(My.Settings.DotProbe_Stim1FilePath) Then
             Dim sourceDirectory = My.Settings.DotProbe_Stim1FilePath
+            stimcount = 0
 
             Try
 
@@ -158,6 +160,7 @@ Public Class DotProbex1
 
         If My.Computer.FileSystem.DirectoryExists(My.Settings.DotProbe_Stim2FilePath) Then
             Dim sourceDirectory1 = My.Settings.DotProbe_Stim2FilePath
+            stimcount1 = 0
 
             Try
 

@@ -52,6 +52,7 @@ Class MTSx1
 
         If My.Computer.FileSystem.DirectoryExists(My.Settings.MTS1_SeqFolder) = True Then
             SeqPath.Text = My.Settings.MTS1_SeqFolder
+            cb_MUI.Items.Clear()
             Dim seqfiles() As String
             seqfiles = Directory.GetFiles(My.Settings.MTS1_SeqFolder)
             For Each file As String In seqfiles
@@ -68,6 +69,7 @@ Class MTSx1
         If My.Computer.FileSystem.DirectoryExists(My.Settings.MTS1_StimPath) = True Then
             Dim filepath As String
             filepath = My.Settings.MTS1_StimPath
+            stimcount = 0
             Try
                 Dim filenames() As String
                 filenames = Directory.GetFiles(filepath)
@@ -120,6 +122,9 @@ Class MTSx1
 
 
             AorM = "A"
+            textBox2.Text = ""
+            rtn = ""
+            rtn2 = ""
             If StimTagArray.Length < 17 Then
 
 

@@ -56,6 +56,7 @@ Class MTSx2
         'Sequence Folder
         If My.Computer.FileSystem.DirectoryExists(My.Settings.MTS2_SeqFolder) Then
             SeqPath.Text = My.Settings.MTS2_SeqFolder
+            cb_MUI.Items.Clear()
             Dim aryFi() = IO.Directory.GetFiles(My.Settings.MTS2_SeqFolder)
             Dim fi As String
             For Each fi In aryFi
@@ -71,6 +72,7 @@ Class MTSx2
         'Set File Path
         If My.Computer.FileSystem.DirectoryExists(My.Settings.MTS2_StimPath) Then
             Dim j As String = My.Settings.MTS2_StimPath
+            stimcount = 0
 
             'Get the files in the specified folder and add them to the array and listbox
             Try
@@ -126,6 +128,9 @@ Class MTSx2
         ' "AG" makes every load build a fresh shuffle, not restore the previous order.
         If My.Settings.MTS2_Seq = "AG" Then
             AorM = "A"
+            textBox2.Text = ""
+            rtn = ""
+            rtn2 = ""
             ' This is the same 16-stimulus limit as Auto_Generate, but at load time no message is
             ' shown and the grid stays empty.
             If StimTagArray.Length < 17 Then

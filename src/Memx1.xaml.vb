@@ -34,28 +34,30 @@ Partial Public Class Memx1
         cb_CardNum.SelectedIndex = My.Settings.m1_CardNum
 
         lblstimfolderpath.Content = My.Settings.m1
-        Try
-            ' A missing or unreadable folder throws here. The empty catch then leaves every list
-            ' empty, and the saved names below select nothing.
-            For Each filename As String In System.IO.Directory.GetFiles(lblstimfolderpath.Content)
-                ' The test is case-sensitive and looks anywhere in the full path, not just at the
-                ' end. So "cat.JPG" is skipped, and any path containing "bmp" passes.
-                If filename.Contains(".jpg") Or filename.Contains(".jpeg") Or filename.Contains(".png") Or filename.Contains("bmp") Then
-                    ' Keeps only the part after the last backslash. For "C:\stim\cat.png" the last
-                    ' "\" is at 7, so Substring(8, 15 - 7 - 1) gives "cat.png".
-                    cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimB.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimC.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimD.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimE.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimF.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimG.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_StimH.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                    cb_CardBack.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
-                End If
-            Next
-        Catch ex As Exception
-        End Try
+        If cb_StimA.Items.Count = 0 Then
+            Try
+                ' A missing or unreadable folder throws here. The empty catch then leaves every list
+                ' empty, and the saved names below select nothing.
+                For Each filename As String In System.IO.Directory.GetFiles(lblstimfolderpath.Content)
+                    ' The test is case-sensitive and looks anywhere in the full path, not just at the
+                    ' end. So "cat.JPG" is skipped, and any path containing "bmp" passes.
+                    If filename.Contains(".jpg") Or filename.Contains(".jpeg") Or filename.Contains(".png") Or filename.Contains("bmp") Then
+                        ' Keeps only the part after the last backslash. For "C:\stim\cat.png" the last
+                        ' "\" is at 7, so Substring(8, 15 - 7 - 1) gives "cat.png".
+                        cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimB.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimC.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimD.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimE.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimF.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimG.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_StimH.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                        cb_CardBack.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
+                    End If
+                Next
+            Catch ex As Exception
+            End Try
+        End If
 
         ' This must run after the lists are filled, because a name not in the list selects
         ' nothing. Each assignment fires SelectionChanged, which loads the thumbnail and writes

@@ -38,8 +38,10 @@ Class PrefTestx4
         soundCtxt.Text = My.Settings.PrefTest_SoundC
         soundDtxt.Text = My.Settings.PrefTest_SoundD
 
-        dtable.Columns.Add("Tag", GetType(String))
-        dtable.Columns.Add("Filename", GetType(String))
+        If dtable.Columns.Count = 0 Then
+            dtable.Columns.Add("Tag", GetType(String))
+            dtable.Columns.Add("Filename", GetType(String))
+        End If
         If My.Computer.FileSystem.DirectoryExists(My.Settings.PrefTest4_StimPath) Then
             loadstim(My.Settings.PrefTest4_StimPath)
             My.Settings.PrefTest4_StimActive = True
@@ -67,7 +69,6 @@ Class PrefTestx4
         My.Settings.PrefTest4_Dist = cb_ReinforcementType.SelectedIndex
         My.Settings.PrefTest4_Placement = cb_Placement.SelectedIndex
         My.Settings.PrefTest4_BackColor = cb_Background.SelectedIndex
-        My.Settings.PrefTest4_AGStimNum = cb_StimNumber.SelectedIndex
         My.Settings.PrefTest4_TrialNum = Val(lbltrials1.Content)
 
         My.Settings.PrefTest_ITIColorBox = checkbox_ITIColor.IsChecked
@@ -156,6 +157,7 @@ Class PrefTestx4
                 trials = trials * (stimcount - i + 1) / i
             Next
             lbltrials1.Content = trials
+            My.Settings.PrefTest4_AGStimNum = cb_StimNumber.SelectedIndex
             My.Settings.PrefTest4_Seq = "AG"
             RB2.IsChecked = True
         End If

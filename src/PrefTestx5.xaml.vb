@@ -28,6 +28,7 @@ Class PrefTestx5
         End If
         If My.Computer.FileSystem.DirectoryExists(My.Settings.PrefTest5_SeqFolder) Then
             SeqPath.Text = My.Settings.PrefTest5_SeqFolder
+            cb_MUI.Items.Clear()
             For Each file As String In IO.Directory.GetFiles(SeqPath.Text)
                 cb_MUI.Items.Add(file.Substring(file.LastIndexOf("\") + 1))
             Next

@@ -67,29 +67,31 @@ Public Class Set2PrefProsocial
 
         ' An empty or missing saved folder makes GetFiles throw. The empty Catch then leaves all
         ' eight image lists empty, and the page still loads.
-        Try
-            files = IO.Directory.GetFiles(lblpt3folderpath.Content)
-            For Each sFile As String In files
-                ' String.Contains is case-sensitive, so names such as "PIC.JPG" are not listed.
-                ' The bmp test has no leading dot.
-                If sFile.Contains(".jpg") Or sFile.Contains(".jpeg") Or sFile.Contains(".png") Or sFile.Contains("bmp") Then
+        If cb_pt3_A1.Items.Count = 0 Then
+            Try
+                files = IO.Directory.GetFiles(lblpt3folderpath.Content)
+                For Each sFile As String In files
+                    ' String.Contains is case-sensitive, so names such as "PIC.JPG" are not listed.
+                    ' The bmp test has no leading dot.
+                    If sFile.Contains(".jpg") Or sFile.Contains(".jpeg") Or sFile.Contains(".png") Or sFile.Contains("bmp") Then
 
-                    ' Keeps only the part after the last backslash. For "C:\img\cat.png"
-                    ' LastIndexOf gives 6 and the length is 14, so Substring(7, 7) yields
-                    ' "cat.png". The same name is added to all eight slots.
-                    cb_pt3_A1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_A2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_A3.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_A4.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        ' Keeps only the part after the last backslash. For "C:\img\cat.png"
+                        ' LastIndexOf gives 6 and the length is 14, so Substring(7, 7) yields
+                        ' "cat.png". The same name is added to all eight slots.
+                        cb_pt3_A1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_A2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_A3.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_A4.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
 
-                    cb_pt3_B1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_B2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_B3.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                    cb_pt3_B4.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
-                End If
-            Next
-        Catch ex As Exception
-        End Try
+                        cb_pt3_B1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_B2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_B3.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                        cb_pt3_B4.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
+                    End If
+                Next
+            Catch ex As Exception
+            End Try
+        End If
 
         ' This must follow the list fill, because SelectedItem only takes a value that is already
         ' in Items. A saved name not found in the folder leaves the slot unselected.

@@ -21,7 +21,7 @@ Public Class set1test
     Private Sub window_loading() Handles Me.Loaded
         Dim layout As String = layouts(Asc(My.Settings.prefFC_stateindex) - Asc("A"))
         lblpt1folderpath.Content = My.Settings.pt1_foldername
-        fillpictures()
+        If cb_pt1_A1.Items.Count = 0 Then fillpictures()
 
         cb_pt1_A1.SelectedItem = My.Settings.pt1_A1
         cb_pt1_A2.SelectedItem = My.Settings.pt1_A2

@@ -21,7 +21,7 @@ Public Class set2PFOrder
     Private Sub window_loading() Handles Me.Loaded
         Dim layout As String = layouts(Asc(My.Settings.pt2_stateindex) - Asc("A"))
         lblpt2folderpath.Content = My.Settings.pt2_foldername
-        fillpictures()
+        If cb_pt2_A1.Items.Count = 0 Then fillpictures()
 
         cb_pt2_A1.SelectedItem = My.Settings.pt2_A1
         cb_pt2_A2.SelectedItem = My.Settings.pt2_A2
