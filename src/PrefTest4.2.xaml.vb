@@ -475,6 +475,7 @@ Partial Public Class PrefTest4
                     End Select
                     ' RB2 and AorM = "A" mark the sequence as generated. The file branch sets RB1
                     ' and "M" instead.
+                    lblseqfile.Content = "Auto Generated"
                     RB2.IsChecked = True
                     seqactive = True
                 End If
@@ -537,6 +538,7 @@ Partial Public Class PrefTest4
                 seqactive = True
                 AorM = "M"
                 RB1.IsChecked = True
+                lblseqfile.Content = item.Substring(item.LastIndexOf("\") + 1, item.Length - item.LastIndexOf("\") - 1)
                 lbltrials1.Content = numberOfLines
                 Mtrials = numberOfLines
                 SeqDataGrid.MinColumnWidth = 56
@@ -552,7 +554,7 @@ Partial Public Class PrefTest4
 
         miniview1.Fill = New VisualBrush(HumanScreen)
         miniview2.Fill = New VisualBrush(Application.Current.MainWindow.FindName("EndScreenRect"))
-        Rectangle1.Visibility = Windows.Visibility.Visible 'black rectangle at the bottom
+        Rectangle1.Visibility = Windows.Visibility.Visible 'black cover over the subject screen
 
         timer1.Start() 'NOTE: need to start timer when returning to the page
 
@@ -620,8 +622,8 @@ Partial Public Class PrefTest4
         Shuffle(POSshuffle)
         Shuffle1(POSshuffle1)
         setgrid()
-        ' The pre-start state (trial 1, blackout 3): the first play press runs setstimuli for trial 1,
-        ' which builds the reinforcement schedule.
+        ' The pre-start state (trial 1, blackout 3): the first play (pressed, or in Set mode the one
+        ' at the end of Loaded) runs setstimuli for trial 1, which builds the reinforcement schedule.
         Clear_Click(Nothing, Nothing)
         If SessionMode = "Set" Then
             ' Set mode opens the third tab, index 2.
@@ -636,6 +638,8 @@ Partial Public Class PrefTest4
         ' is "/", the replace gives a label of the form MM-dd-yyyy@HH-mm-ss.
         datestring = datestring.Replace("/", "-")
         lbldbtimestring.Content = datestring & "@" & mytimestring
+        lblDateTimeString.Content = lbldbtimestring.Content
+        If SessionMode = "Set" And seqactive = True Then pauseplaygo()
 
 
     End Sub

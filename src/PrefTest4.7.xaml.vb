@@ -91,6 +91,8 @@ Partial Public Class PrefTest4
             RectStimB.Visibility = Visibility.Hidden
             RectStimC.Visibility = Visibility.Hidden
             RectStimD.Visibility = Visibility.Hidden
+            ' Stopped as a touch stops it, so maintimer's time limit does not end this trial again.
+            ResponseWatch.Stop()
             ' Appends a line such as "      force correct, 5 , 1234" with the trial number and the
             ' current RT label, then a CRLF.
             DataBox.Text += "      force correct, " & lbltrialnum.Content & " , " & lblRT.Content & vbCrLf

@@ -31,8 +31,9 @@ Partial Public Class PrefTest4
 
         If ResponseWatch.IsRunning Then lblRT.Content = ResponseWatch.ElapsedMilliseconds
         lblMTLcounter.Content = Math.Floor(ResponseWatch.Elapsed.TotalSeconds)
-        ' "None" turns the time limit off. A trial that runs out ends with no choice ("-").
-        If lblMTL.Content <> "None" Then
+        ' "None" turns the time limit off. It counts only while ResponseWatch runs, so a trial
+        ' already ended is not ended again. A trial that runs out ends with no choice ("-").
+        If lblMTL.Content <> "None" And ResponseWatch.IsRunning Then
             If lblMTLcounter.Content >= lblMTL.Content Then
                 ResponseWatch.Stop()
                 ResponseWatch.Reset()
@@ -122,6 +123,10 @@ Partial Public Class PrefTest4
         For Each f As String In System.IO.Directory.GetFiles(fbd.SelectedPath)
             cb_MUI.Items.Add(System.IO.Path.GetFileName(f))
         Next
+    End Sub
+
+    Private Sub DolData_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles DolData.SelectionChanged
+
     End Sub
 
     Private Sub subject_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles subject.SelectionChanged

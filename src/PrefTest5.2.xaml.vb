@@ -221,7 +221,7 @@ Partial Public Class PrefTest5
                             For Each sg As String In arr
                                 a += 1
                                 Console.WriteLine(sg)
-                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 1, 3) & "," & Mid(sg, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 4, 3) & "," & Mid(sg, 7, 3) & vbCrLf
                             Next
 
                             lbltrials1.Content = a
@@ -286,7 +286,7 @@ Partial Public Class PrefTest5
                             For Each sg As String In arr
                                 a += 1
                                 Console.WriteLine(sg)
-                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 1, 3) & "," & Mid(sg, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 4, 3) & "," & Mid(sg, 7, 3) & vbCrLf
                             Next
 
                             lbltrials1.Content = a
@@ -347,7 +347,7 @@ Partial Public Class PrefTest5
                             For Each sg As String In arr
                                 a += 1
                                 Console.WriteLine(sg)
-                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 1, 3) & "," & Mid(sg, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 4, 3) & "," & Mid(sg, 7, 3) & vbCrLf
                             Next
 
                             lbltrials1.Content = a
@@ -410,7 +410,7 @@ Partial Public Class PrefTest5
                             For Each sg As String In arr
                                 a += 1
                                 Console.WriteLine(sg)
-                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 1, 3) & "," & Mid(sg, 7, 3) & vbCrLf
+                                rtn2 = rtn2 & a & "," & Mid(sg, 1, 3) & "," & Mid(sg, 4, 3) & "," & Mid(sg, 7, 3) & vbCrLf
                             Next
 
                             lbltrials1.Content = a

@@ -163,7 +163,7 @@ Partial Public Class PrefTest5
                         For Each line As String In x
                             i = i + 1
                             Console.WriteLine(line)
-                            rtn2 = rtn2 & i & "," & Mid(line, 1, 3) & "," & Mid(line, 1, 3) & "," & Mid(line, 7, 3) & vbCrLf
+                            rtn2 = rtn2 & i & "," & Mid(line, 1, 3) & "," & Mid(line, 4, 3) & "," & Mid(line, 7, 3) & vbCrLf
                         Next
 
                         lbltrials1.Content = i
@@ -234,7 +234,7 @@ Partial Public Class PrefTest5
                         For Each line As String In y
                             seqlinecounter = seqlinecounter + 1
                             Console.WriteLine(line)
-                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 1, 3) & "," & Mid(line, 7, 3) & vbCrLf
+                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 4, 3) & "," & Mid(line, 7, 3) & vbCrLf
                         Next
 
                         lbltrials1.Content = seqlinecounter
@@ -303,7 +303,7 @@ Partial Public Class PrefTest5
                         For Each line As String In y
                             seqlinecounter = seqlinecounter + 1
                             Console.WriteLine(line)
-                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 1, 3) & "," & Mid(line, 7, 3) & vbCrLf
+                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 4, 3) & "," & Mid(line, 7, 3) & vbCrLf
                         Next
 
                         lbltrials1.Content = seqlinecounter
@@ -374,7 +374,7 @@ Partial Public Class PrefTest5
                         For Each line As String In y
                             seqlinecounter = seqlinecounter + 1
                             Console.WriteLine(line)
-                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 1, 3) & "," & Mid(line, 7, 3) & vbCrLf
+                            rtn2 = rtn2 & seqlinecounter & "," & Mid(line, 1, 3) & "," & Mid(line, 4, 3) & "," & Mid(line, 7, 3) & vbCrLf
                         Next
 
                         lbltrials1.Content = seqlinecounter

@@ -40,6 +40,11 @@ Partial Public Class PrefTest5
         lbltrialnum.Content = trial
         lblDateTimeString.Content = Format(Now, "MM-dd-yyyy@HH-mm-ss")
         If ResponseWatch.IsRunning Then lblRT.Content = ResponseWatch.ElapsedMilliseconds
+        ' "None" turns the time limit off. It counts only while ResponseWatch runs; a trial that
+        ' runs out ends as the last touch ends it, with the touches it has.
+        If lblMTL.Content <> "None" And ResponseWatch.IsRunning Then
+            If ResponseWatch.Elapsed.TotalSeconds >= lblMTL.Content Then checktouch()
+        End If
         If SessionMode = "Set" Then
             QueCurrentTrial = trial
         Else
