@@ -170,6 +170,8 @@ Partial Public Class PrefTest5
         ' Forcing is allowed only while blackout is even.
         If blackout Mod 2 = 0 Then
             forcecorrectflag = True
+            ' Stopped as checktouch stops it, so maintimer's time limit does not end this trial again.
+            ResponseWatch.Stop()
             RectStimA.Visibility = Windows.Visibility.Hidden
             RectStimB.Visibility = Windows.Visibility.Hidden
             RectStimC.Visibility = Windows.Visibility.Hidden
