@@ -217,6 +217,7 @@ Partial Public Class DotProbe
             Dim datapath As String
             Dim dialog As New System.Windows.Forms.FolderBrowserDialog()
             Dim result As System.Windows.Forms.DialogResult = dialog.ShowDialog()
+            If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             datapath = dialog.SelectedPath
 
 
@@ -227,9 +228,8 @@ Partial Public Class DotProbe
 
 
             Try
-                ' If this throws, for example on an empty path after the dialog is cancelled, the
-                ' catch below skips the Clear. dtable then keeps its previous rows, and the later
-                ' steps still run on them.
+                ' If this throws, for example on an unreadable folder, the catch below skips the
+                ' Clear. dtable then keeps its previous rows, and the handler stops there.
                 stimDiR = Directory.GetFiles(datapath)
 
                 For Each thisdir In stimDiR
@@ -261,6 +261,8 @@ Partial Public Class DotProbe
                 DolData.Columns(1).Width = 127
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             ' Reads the Tag column (101, 102, ...) of dtable. Rows whose value is Nothing are left
@@ -316,6 +318,7 @@ Partial Public Class DotProbe
             Dim datapath As String
             Dim dialog As New System.Windows.Forms.FolderBrowserDialog()
             Dim result As System.Windows.Forms.DialogResult = dialog.ShowDialog()
+            If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             datapath = dialog.SelectedPath
 
 
@@ -351,6 +354,8 @@ Partial Public Class DotProbe
                 DolData1.Columns(0).Width = 30
                 DolData1.Columns(1).Width = 127
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
 
@@ -393,6 +398,7 @@ Partial Public Class DotProbe
             Dim datapath As String
             Dim dialog As New System.Windows.Forms.FolderBrowserDialog()
             Dim result As System.Windows.Forms.DialogResult = dialog.ShowDialog()
+            If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             datapath = dialog.SelectedPath
             ' The path is shown and stored before the folder is read, so it is kept even when the
             ' listing below fails.
@@ -401,12 +407,13 @@ Partial Public Class DotProbe
             Dim MUIDirectoryList() As String
             MUIDirectoryList = Directory.GetFiles(datapath)
 
+            cb_MUI.Items.Clear()
             For Each sDir As String In MUIDirectoryList
-                ' Items are appended without clearing, so loading again adds the names a second
-                ' time.
+                ' The list is cleared first, so it holds only the names from this folder.
                 cb_MUI.Items.Add(sDir.Substring(sDir.LastIndexOf("\") + 1, sDir.Length - sDir.LastIndexOf("\") - 1))
             Next sDir
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
