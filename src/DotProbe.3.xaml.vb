@@ -38,7 +38,7 @@ Partial Public Class DotProbe
                 Dim ar As Array = seq
                 Dim rnd As New Random
                 For i As Integer = 0 To ar.Length - 1
-                    Dim j As Integer = rnd.Next(0, ar.Length - 1)
+                    Dim j As Integer = rnd.Next(i, ar.Length)
                     Dim tmp2 = ar(i)
                     ar(i) = ar(j)
                     ar(j) = tmp2
@@ -90,9 +90,8 @@ Partial Public Class DotProbe
                 MsgBox("Too Many Stimuli For AutoGeneration (Limit 16)")
             End If
         Catch ex As Exception
-            ' This message appears only when a sequence was already marked active; otherwise the
-            ' error passes silently.
-            If seqactive = True Then MsgBox("Stimuli Set Needed")
+            ' This message appears whenever generation fails.
+            MsgBox("Stimuli Set Needed")
         End Try
 
     End Sub
@@ -103,9 +102,8 @@ Partial Public Class DotProbe
         Dim allarray As String = ""
         For ii As Integer = 1 To 20
 
-            Dim rnd As New Random
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim j As Integer = rnd.Next(0, shuffleArray.Length - 1)
+                Dim j As Integer = GetRandom(i, shuffleArray.Length)
                 Dim tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(j)
                 shuffleArray(j) = tmp
@@ -122,9 +120,8 @@ Partial Public Class DotProbe
         Dim allarray As String = ""
         For ii As Integer = 1 To 20
 
-            Dim rnd As New Random
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim j As Integer = rnd.Next(0, shuffleArray.Length - 1)
+                Dim j As Integer = GetRandom(i, shuffleArray.Length)
                 Dim tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(j)
                 shuffleArray(j) = tmp
