@@ -343,12 +343,14 @@ Public Class DotProbex1
         Try
             Dim openFolderDialog2 As New System.Windows.Forms.FolderBrowserDialog
             Dim result As System.Windows.Forms.DialogResult = openFolderDialog2.ShowDialog
+            If result <> System.Windows.Forms.DialogResult.OK Then Return
             Dim sourceDirectory1 As String = openFolderDialog2.SelectedPath
 
             SeqPath.Text = sourceDirectory1
 
             My.Settings.DotProbe_SeqFilePath = sourceDirectory1
 
+            cb_MUI.Items.Clear()
             For Each path As String In Directory.GetFiles(sourceDirectory1)
                 cb_MUI.Items.Add(path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1))
             Next path
