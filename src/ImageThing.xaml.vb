@@ -42,8 +42,10 @@ Partial Public Class b
       Dim FolderDialog As New System.Windows.Forms.FolderBrowserDialog
       Dim result As System.Windows.Forms.DialogResult = FolderDialog.ShowDialog()
       Dim stimulusfolder As String = FolderDialog.SelectedPath 'Store the selected folder path to a variable
+      If result <> System.Windows.Forms.DialogResult.OK Then stimulusfolder = My.Settings.m1 'keep the previous folder when no choice is made
+      If String.IsNullOrEmpty(stimulusfolder) Then Exit Sub
       ' Every SelectionChanged handler joins this folder with the chosen file name, so it must be
-      ' stored before the boxes are refilled. It is stored even if the dialog returns no choice.
+      ' stored before the boxes are refilled. Without a choice the previous folder is kept.
       My.Settings.m1 = stimulusfolder
       lblstimfolderpath.Content = stimulusfolder 'Put the stimulus folder to a label so that experimenter can see which folder they've selected. 
 
@@ -51,9 +53,9 @@ Partial Public Class b
       Try
          Dim File As String
          For Each File In System.IO.Directory.GetFiles(stimulusfolder)
-            ' Contains is case-sensitive and tests the whole path, so only lower-case extensions
-            ' are listed, and the last test has no dot.
-            If File.Contains(".jpg") Or File.Contains(".jpeg") Or File.Contains(".png") Or File.Contains("bmp") Then 'if the file is a bitmap fill the combobox with its name
+            ' Only the extension is tested, in lower case, so upper-case extensions are listed too.
+            Dim ext As String = System.IO.Path.GetExtension(File).ToLowerInvariant()
+            If ext = ".jpg" Or ext = ".jpeg" Or ext = ".png" Or ext = ".bmp" Then 'if the file is a bitmap fill the combobox with its name
                ' GetFiles returns full paths, so only the part after the last backslash is kept.
                ' For "C:\stim\cat.png", LastIndexOf gives 7 and the length is 15, so Substring(8,
                ' 7) yields "cat.png". All nine boxes get the same list.
@@ -69,7 +71,8 @@ Partial Public Class b
             End If
          Next File
       Catch ex As Exception
-         'we don't really care about exceptions here
+         'tell the experimenter that the folder could not be read
+         System.Windows.MessageBox.Show(ex.Message)
       End Try
    End Sub
 
