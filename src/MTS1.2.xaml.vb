@@ -307,6 +307,8 @@ Partial Public Class MTS1
             tbStimPath.Text = path
 
 
+            rtn1 = ""
+
             For Each element As String In StimTagArray
                 Console.WriteLine(element)
 
