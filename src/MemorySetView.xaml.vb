@@ -141,12 +141,11 @@ Partial Public Class b
 
         'Loads or Reloads Cards in the Stim Folder
         Try
-            ' GetFiles is not recursive; a missing or invalid folder throws, the exception is
-            ' swallowed, and all nine boxes stay empty.
+            ' GetFiles is not recursive; a missing or invalid folder throws, the error is
+            ' shown, and all nine boxes stay empty.
             For Each Item In IO.Directory.GetFiles(lblstimfolderpath.Content)
-                ' The match is case-sensitive and looks anywhere in the full path, so "PHOTO.JPG"
-                ' is skipped and "bmp" needs no dot.
-                If Item.Contains(".jpg") Or Item.Contains(".jpeg") Or Item.Contains(".png") Or Item.Contains("bmp") Then
+                ' The match ignores case and looks only at the file's extension.
+                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(Item).ToLowerInvariant()) >= 0 Then
                     ' Keeps the text after the last backslash, e.g. "C:\Stim\cat.png" has the last
                     ' "\" at 7 and length 15, giving Substring(8, 7) = "cat.png".
                     cb_StimA.Items.Add(Item.Substring(Item.LastIndexOf("\") + 1, Item.Length - Item.LastIndexOf("\") - 1))
@@ -161,6 +160,7 @@ Partial Public Class b
                 End If
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         ' A saved name not among the items leaves that box with no selection.
         cb_StimA.SelectedItem = My.Settings.m1_StimAPath
