@@ -113,7 +113,7 @@ Partial Public Class MenuScreen
             Case 13 : My.Settings.Location13 = TBoxAddLoc.Text
             Case 14 : My.Settings.Location14 = TBoxAddLoc.Text
             Case 15 : My.Settings.Location15 = TBoxAddLoc.Text
-            Case Is >= 16 : MsgBox("Maximum number of locations (15) has been reached")
+            Case Is >= 16 : My.Settings.G3Count = My.Settings.G3Count - 1 : MsgBox("Maximum number of locations (15) has been reached")
         End Select
         ' This redraw also empties the text box, so the same entry is not left there for a second
         ' click. Save then persists the new slot and count together.
