@@ -193,7 +193,7 @@ Partial Public Class PrefTest5
 
     ''' <summary>
     ''' This permutes the passed array in place; ByRef lets the caller see the swapped order.
-    ''' Rd.Next's upper bound is exclusive, so r ranges over 0 to Length-2. An empty array skips the
+    ''' Rd.Next's upper bound is exclusive, so r ranges over 0 to Length-1. An empty array skips the
     ''' loop.
     ''' </summary>
     Private Sub Shuffle(ByRef shuffleArray As Object())
@@ -204,7 +204,7 @@ Partial Public Class PrefTest5
         ' This outer loop runs exactly once.
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -224,7 +224,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -245,7 +245,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -264,7 +264,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -283,7 +283,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -302,7 +302,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -321,7 +321,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -340,7 +340,7 @@ Partial Public Class PrefTest5
         Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length - 1)
+                r = rd.Next(0, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
