@@ -69,6 +69,7 @@ Partial Public Class PrefTest5
         ' against a page that is no longer shown.
         timer1.Stop()
         feedingtimer.Stop()
+        ITItimer.Stop()
         JustFinished = True
         NavigationService.Navigate(New Uri("MenuScreen.xaml", UriKind.Relative))
     End Sub
