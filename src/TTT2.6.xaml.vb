@@ -130,7 +130,7 @@ Partial Public Class TTT2
             ' Each position in turn is swapped with a randomly drawn one, reordering the array in
             ' place through ByRef.
             For j = 0 To shuffleArray.Length - 1
-                r = o.Next(0, shuffleArray.Length - 1)
+                r = o.Next(0, shuffleArray.Length)
                 temp = shuffleArray(j)
                 shuffleArray(j) = shuffleArray(r)
                 shuffleArray(r) = temp
@@ -157,7 +157,7 @@ Partial Public Class TTT2
             Dim temp As Object
 
             For j = 0 To shuffleArray.Length - 1
-                r = o.Next(0, shuffleArray.Length - 1)
+                r = o.Next(0, shuffleArray.Length)
                 temp = shuffleArray(j)
                 shuffleArray(j) = shuffleArray(r)
                 shuffleArray(r) = temp
@@ -428,6 +428,7 @@ Partial Public Class TTT2
 
     Private Sub killtimers()
         maintimer.Stop()
+        trialtimer.Stop()
 
     End Sub
 
