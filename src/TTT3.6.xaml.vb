@@ -212,7 +212,7 @@ Partial Public Class TTT3
             count = 0
             Dim r As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim randomIndex As Integer = r.Next(0, shuffleArray.Length - 1)
+                Dim randomIndex As Integer = r.Next(i, shuffleArray.Length)
                 Dim backup As Object = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(randomIndex)
                 shuffleArray(randomIndex) = backup
@@ -235,7 +235,7 @@ Partial Public Class TTT3
             count2 = 0
             Dim r As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim randomIndex As Integer = r.Next(0, shuffleArray.Length - 1)
+                Dim randomIndex As Integer = r.Next(i, shuffleArray.Length)
                 Dim backup As Object = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(randomIndex)
                 shuffleArray(randomIndex) = backup
