@@ -190,7 +190,9 @@ Partial Public Class ViewMore
         If cbJ.IsChecked = True Then
             checkcount += 1
         End If
-
+        If cbK.IsChecked = True Then
+            checkcount += 1
+        End If
         If cbL.IsChecked = True Then
             checkcount += 1
         End If
