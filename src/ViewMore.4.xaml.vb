@@ -27,15 +27,15 @@ Partial Public Class ViewMore
             ' ShuffleA has no pause before creating its Random. If it runs in the same tick as
             ' another method that just made one, both draw the same sequence.
             Dim rand As New Random()
-            ' For an empty array the loop body never runs, so rand.Next(0, -1), which would throw
-            ' ArgumentOutOfRangeException, is never reached. For one element, Next(0, 0) returns 0
+            ' For an empty array the loop body never runs, so rand.Next is never
+            ' reached. For one element, Next(0, 1) returns 0
             ' and the element swaps with itself.
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = rand.[Next](0, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
