@@ -28,6 +28,7 @@ Partial Public Class ViewMore
                         My.Computer.Audio.Play("Stimuli/TransitionBeep.Wav", AudioPlayMode.Background)
                         ' Cleared first so a retry after a failed setup does not add counts twice.
                         listBox1.Items.Clear()            'Equal stimulus probabilities
+                        tbMaster.Text = ""
                         If cbA.IsChecked = True And AFlag Then
                             tbMaster.Text &= lblOnsetStimA.Content & vbNewLine
                             listBox1.Items.Add(lblAcount.Content)
