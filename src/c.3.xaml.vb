@@ -104,7 +104,7 @@ Partial Public Class c
             ' The swap is done in place on the caller's array; an empty array skips the loop and
             ' leaves nothing to swap.
             For t = 0 To shuffleArray.Length - 1
-                Dim r = rand.Next(0, shuffleArray.Length - 1)              'Next returns a Int32
+                Dim r = rand.Next(t, shuffleArray.Length)              'Next returns a Int32
                 swapVariable = shuffleArray(t)
                 shuffleArray(t) = shuffleArray(r)
                 shuffleArray(r) = swapVariable
@@ -131,7 +131,7 @@ Partial Public Class c
             Dim swapVariable As Object
             Dim rand As New System.Random()                'default Random
             For t = 0 To shuffleArray.Length - 1
-                Dim r = rand.Next(0, shuffleArray.Length - 1)              'Next returns a Int32
+                Dim r = rand.Next(t, shuffleArray.Length)              'Next returns a Int32
                 swapVariable = shuffleArray(t)
                 shuffleArray(t) = shuffleArray(r)
                 shuffleArray(r) = swapVariable
