@@ -39,11 +39,10 @@ Partial Public Class MTS1
                 ' was in, so only the shuffle decides the sequence.
                 Array.Sort(items)
                 Dim arr As Array = items
-                Dim rnd As New Random()
 
 
                 For i As Integer = 0 To arr.Length - 1
-                    Dim r As Integer = rnd.Next(0, arr.Length - 1)
+                    Dim r As Integer = GetRandom(i, arr.Length)
                     Dim temp As Object
 
 
@@ -113,9 +112,8 @@ Partial Public Class MTS1
         Dim x As String = ""
         Dim z As Integer = 1
         Do
-            Dim random As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim r As Integer = random.Next(0, shuffleArray.Length - 1)
+                Dim r As Integer = GetRandom(i, shuffleArray.Length)
                 Dim temp As Object
 
 
@@ -143,9 +141,8 @@ Partial Public Class MTS1
         Dim x As String = ""
         Dim z As Integer = 1
         Do
-            Dim random As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim r As Integer = random.Next(0, shuffleArray.Length - 1)
+                Dim r As Integer = GetRandom(i, shuffleArray.Length)
                 Dim temp As Object
 
 

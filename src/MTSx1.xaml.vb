@@ -149,16 +149,14 @@ Class MTSx1
                 Dim idx As Integer
                 Dim i1 As Integer
                 Dim len As Integer
-                Dim r As System.Random
                 Dim temp As Object
                 len = aggarray.Length
-                r = New Random
 
                 For idx = 0 To len - 1
 
-                    ' Each position is swapped with a random index from 0 to len - 2, because
-                    ' Random.Next excludes its upper bound.
-                    i1 = r.Next(0, len - 1)
+                    ' Each position is swapped with a random index from idx to len - 1, because
+                    ' GetRandom excludes its upper bound.
+                    i1 = GetRandom(idx, len)
                     temp = aggarray(idx)
                     aggarray(idx) = aggarray(i1)
                     aggarray(i1) = temp
@@ -379,14 +377,12 @@ Class MTSx1
                     Dim idx As Integer
                     Dim i1 As Integer
                     Dim len As Integer
-                    Dim r As System.Random
                     Dim temp As Object
                     len = aggarray.Length
-                    r = New Random
 
                     For idx = 0 To len - 1
 
-                        i1 = r.Next(0, len - 1)
+                        i1 = GetRandom(idx, len)
                         temp = aggarray(idx)
                         aggarray(idx) = aggarray(i1)
                         aggarray(i1) = temp

@@ -159,11 +159,10 @@ Class MTSx2
                 'Shuffle the arrayList
                 Dim Arr As Array = triallist
 
-                Dim Rand As New Random()
                 Dim j As Integer
                 Dim temp As Object
                 For i As Integer = 0 To Arr.Length - 1
-                    j = Rand.Next(0, Arr.Length - 1)
+                    j = GetRandom(i, Arr.Length)
                     temp = Arr(i)
                     Arr(i) = Arr(j)
                     Arr(j) = temp
@@ -395,11 +394,10 @@ Class MTSx2
                     'Shuffle the arrayList
                     Dim Arr As Array = triallist
 
-                    Dim Rand As New Random()
                     Dim j As Integer
                     Dim temp As Object
                     For i As Integer = 0 To Arr.Length - 1
-                        j = Rand.Next(0, Arr.Length - 1)
+                        j = GetRandom(i, Arr.Length)
                         temp = Arr(i)
                         Arr(i) = Arr(j)
                         Arr(j) = temp

@@ -139,12 +139,11 @@ Partial Public Class PrefTest1
 
             Dim newindex, k As Integer
             Dim tempValue As Object
-            Dim rdm As New Random()
 
             'Go through the array as usual, while
             'Randomly changing the current value
             For newindex = 0 To shuffleArray.Length - 1
-                k = rdm.Next(0, shuffleArray.Length - 1)
+                k = GetRandom(newindex, shuffleArray.Length)
                 tempValue = shuffleArray(newindex)
                 shuffleArray(newindex) = shuffleArray(k)
                 shuffleArray(k) = tempValue

@@ -137,9 +137,8 @@ Partial Public Class PrefTest3
         For i = 1 To repeatcount
             Dim newindex, k As Integer
             Dim tempValue As Object
-            Dim rdm As New Random()
             For newindex = 0 To shuffleArray.Length - 1
-                k = rdm.Next(0, shuffleArray.Length - 1)
+                k = GetRandom(newindex, shuffleArray.Length)
                 tempValue = shuffleArray(newindex)
                 shuffleArray(newindex) = shuffleArray(k)
                 shuffleArray(k) = tempValue

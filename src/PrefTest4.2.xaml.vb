@@ -242,11 +242,10 @@ Partial Public Class PrefTest4
                             ' file listing order.
                             Array.Sort(arr)
                             ar = arr
-                            Dim rnd As New Random()
                             Dim temp As Object
                             Dim size As Integer = ar.Length - 1
                             For i As Integer = 0 To size
-                                Dim index As Integer = rnd.[Next](0, ar.Length - 1)
+                                Dim index As Integer = GetRandom(i, ar.Length)
                                 temp = ar(i)
                                 ar(i) = ar(index)
                                 ar(index) = temp
@@ -306,11 +305,10 @@ Partial Public Class PrefTest4
                             Dim ar As Array
                             Array.Sort(arr)
                             ar = arr
-                            Dim rnd As New Random()
                             Dim temp As Object
                             Dim size As Integer = ar.Length - 1
                             For i As Integer = 0 To size
-                                Dim index As Integer = rnd.[Next](0, ar.Length - 1)
+                                Dim index As Integer = GetRandom(i, ar.Length)
                                 temp = ar(i)
                                 ar(i) = ar(index)
                                 ar(index) = temp
@@ -368,11 +366,10 @@ Partial Public Class PrefTest4
                             Dim arr As Array
                             Array.Sort(arr1)
                             arr = arr1
-                            Dim rnd As New Random()
                             Dim temp As Object
                             Dim size As Integer = arr.Length - 1
                             For i As Integer = 0 To size
-                                Dim index As Integer = rnd.[Next](0, arr.Length - 1)
+                                Dim index As Integer = GetRandom(i, arr.Length)
                                 temp = arr(i)
                                 arr(i) = arr(index)
                                 arr(index) = temp
@@ -431,11 +428,10 @@ Partial Public Class PrefTest4
                             Dim arr As Array
                             Array.Sort(arr1)
                             arr = arr1
-                            Dim rnd As New Random()
                             Dim temp As Object
                             Dim size As Integer = arr.Length - 1
                             For i As Integer = 0 To size
-                                Dim index As Integer = rnd.[Next](0, arr.Length - 1)
+                                Dim index As Integer = GetRandom(i, arr.Length)
                                 temp = arr(i)
                                 arr(i) = arr(index)
                                 arr(index) = temp

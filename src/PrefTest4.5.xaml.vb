@@ -270,9 +270,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -296,9 +295,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -320,9 +318,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -344,9 +341,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -368,9 +364,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -392,9 +387,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -416,9 +410,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue
@@ -440,9 +433,8 @@ Partial Public Class PrefTest4
             Dim Lc As Integer
             Dim newPos As Integer
             Dim tmpValue As Object
-            Dim objRandom As New System.Random
             For Lc = 0 To shuffleArray.Length - 1
-                newPos = objRandom.Next(0, shuffleArray.Length - 1)
+                newPos = GetRandom(Lc, shuffleArray.Length)
                 tmpValue = shuffleArray(Lc)
                 shuffleArray(Lc) = shuffleArray(newPos)
                 shuffleArray(newPos) = tmpValue

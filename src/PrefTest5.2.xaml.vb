@@ -203,9 +203,8 @@ Partial Public Class PrefTest5
                             Array.Sort(strar)
                             Dim arr As Array = strar
 
-                            Dim rnd As New Random
                             For i As Integer = 0 To arr.Length - 1
-                                Dim j As Integer = rnd.Next(0, arr.Length - 1)
+                                Dim j As Integer = GetRandom(i, arr.Length)
                                 Dim tmp = arr(i)
                                 arr(i) = arr(j)
                                 arr(j) = tmp
@@ -268,9 +267,8 @@ Partial Public Class PrefTest5
                             Array.Sort(strar)
                             Dim arr As Array = strar
 
-                            Dim rnd As New Random
                             For i As Integer = 0 To arr.Length - 1
-                                Dim j As Integer = rnd.Next(0, arr.Length - 1)
+                                Dim j As Integer = GetRandom(i, arr.Length)
                                 Dim tmp = arr(i)
                                 arr(i) = arr(j)
                                 arr(j) = tmp
@@ -329,9 +327,8 @@ Partial Public Class PrefTest5
                             Array.Sort(strar)
                             Dim arr As Array = strar
 
-                            Dim rnd As New Random
                             For i As Integer = 0 To arr.Length - 1
-                                Dim j As Integer = rnd.Next(0, arr.Length - 1)
+                                Dim j As Integer = GetRandom(i, arr.Length)
                                 Dim tmp = arr(i)
                                 arr(i) = arr(j)
                                 arr(j) = tmp
@@ -392,9 +389,8 @@ Partial Public Class PrefTest5
                             Array.Sort(strar)
                             Dim arr As Array = strar
 
-                            Dim rnd As New Random
                             For i As Integer = 0 To arr.Length - 1
-                                Dim j As Integer = rnd.Next(0, arr.Length - 1)
+                                Dim j As Integer = GetRandom(i, arr.Length)
                                 Dim tmp = arr(i)
                                 arr(i) = arr(j)
                                 arr(j) = tmp

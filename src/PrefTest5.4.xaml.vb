@@ -144,11 +144,10 @@ Partial Public Class PrefTest5
 
                         Dim x As Array
                         x = textBox2Array
-                        Dim r As New Random()
                         Dim q As Integer
 
                         For j = 0 To x.Length - 1
-                            q = r.Next(0, x.Length - 1)
+                            q = GetRandom(j, x.Length)
                             Dim a As Object = x(j)
                             x(j) = x(q)
                             x(q) = a
@@ -215,11 +214,10 @@ Partial Public Class PrefTest5
 
                         Dim y As Array
                         y = textBox3Array
-                        Dim r As New Random()
                         Dim q As Integer
 
                         For j = 0 To y.Length - 1
-                            q = r.Next(0, y.Length - 1)
+                            q = GetRandom(j, y.Length)
                             Dim a As Object = y(j)
                             y(j) = y(q)
                             y(q) = a
@@ -284,11 +282,10 @@ Partial Public Class PrefTest5
 
                         Dim y As Array
                         y = textBox3Array
-                        Dim r As New Random()
                         Dim q As Integer
 
                         For j = 0 To y.Length - 1
-                            q = r.Next(0, y.Length - 1)
+                            q = GetRandom(j, y.Length)
                             Dim a As Object = y(j)
                             y(j) = y(q)
                             y(q) = a
@@ -355,11 +352,10 @@ Partial Public Class PrefTest5
 
                         Dim y As Array
                         y = textBox3Array
-                        Dim r As New Random()
                         Dim q As Integer
 
                         For j = 0 To y.Length - 1
-                            q = r.Next(0, y.Length - 1)
+                            q = GetRandom(j, y.Length)
                             Dim a As Object = y(j)
                             y(j) = y(q)
                             y(q) = a

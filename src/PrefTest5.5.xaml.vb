@@ -193,18 +193,15 @@ Partial Public Class PrefTest5
 
     ''' <summary>
     ''' This permutes the passed array in place; ByRef lets the caller see the swapped order.
-    ''' Rd.Next's upper bound is exclusive, so r ranges over 0 to Length-1. An empty array skips the
+    ''' GetRandom's upper bound is exclusive, so r ranges over i to Length-1. An empty array skips the
     ''' loop.
     ''' </summary>
     Private Sub Shuffle(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        ' Each call builds its own Random seeded from the clock, so calls made within one clock
-        ' tick produce the same swap sequence.
-        Dim rd As New Random
         ' This outer loop runs exactly once.
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -221,10 +218,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle1(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -242,10 +238,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle2(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -261,10 +256,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle3(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -280,10 +274,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle4(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -299,10 +292,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle5(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -318,10 +310,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle6(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp
@@ -337,10 +328,9 @@ Partial Public Class PrefTest5
 
     Private Sub Shuffle7(ByRef shuffleArray As Object())
         Dim tmp As Object, i, r As Integer, TextBoxText1 As String = ""
-        Dim rd As New Random
         For idx As Integer = 1 To 1
             For i = 0 To shuffleArray.Length - 1
-                r = rd.Next(0, shuffleArray.Length)
+                r = GetRandom(i, shuffleArray.Length)
                 tmp = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(r)
                 shuffleArray(r) = tmp

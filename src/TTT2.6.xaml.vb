@@ -124,13 +124,12 @@ Partial Public Class TTT2
             count = 0
             Dim j As Integer
             Dim r As Integer
-            Dim o As New Random
             Dim temp As Object
 
             ' Each position in turn is swapped with a randomly drawn one, reordering the array in
             ' place through ByRef.
             For j = 0 To shuffleArray.Length - 1
-                r = o.Next(0, shuffleArray.Length)
+                r = GetRandom(j, shuffleArray.Length)
                 temp = shuffleArray(j)
                 shuffleArray(j) = shuffleArray(r)
                 shuffleArray(r) = temp
@@ -153,11 +152,10 @@ Partial Public Class TTT2
             count2 = 0
             Dim j As Integer
             Dim r As Integer
-            Dim o As New Random
             Dim temp As Object
 
             For j = 0 To shuffleArray.Length - 1
-                r = o.Next(0, shuffleArray.Length)
+                r = GetRandom(j, shuffleArray.Length)
                 temp = shuffleArray(j)
                 shuffleArray(j) = shuffleArray(r)
                 shuffleArray(r) = temp

@@ -210,9 +210,8 @@ Partial Public Class TTT3
         ' once.
         Do
             count = 0
-            Dim r As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim randomIndex As Integer = r.Next(i, shuffleArray.Length)
+                Dim randomIndex As Integer = GetRandom(i, shuffleArray.Length)
                 Dim backup As Object = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(randomIndex)
                 shuffleArray(randomIndex) = backup
@@ -233,9 +232,8 @@ Partial Public Class TTT3
 
         Do
             count2 = 0
-            Dim r As New Random()
             For i As Integer = 0 To shuffleArray.Length - 1
-                Dim randomIndex As Integer = r.Next(i, shuffleArray.Length)
+                Dim randomIndex As Integer = GetRandom(i, shuffleArray.Length)
                 Dim backup As Object = shuffleArray(i)
                 shuffleArray(i) = shuffleArray(randomIndex)
                 shuffleArray(randomIndex) = backup

@@ -24,18 +24,14 @@ Partial Public Class ViewMore
             ' an accumulation.
             rtn = ""
             ACount = 0
-            ' ShuffleA has no pause before creating its Random. If it runs in the same tick as
-            ' another method that just made one, both draw the same sequence.
-            Dim rand As New Random()
-            ' For an empty array the loop body never runs, so rand.Next is never
-            ' reached. For one element, Next(0, 1) returns 0
-            ' and the element swaps with itself.
+            ' For an empty array the loop body never runs. For one element, GetRandom(0, 1)
+            ' returns 0 and the element swaps with itself.
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -63,17 +59,10 @@ Partial Public Class ViewMore
     End Sub
 
     ''' <summary>
-    ''' Same steps as ShuffleA for arrayB, tbB_Mixed and lblBcount, with a pause first so its Random
-    ''' gets a different seed.
+    ''' Same steps as ShuffleA for arrayB, tbB_Mixed and lblBcount.
     ''' </summary>
     Private Sub ShuffleB(ByRef shuffleArray As [Object]())
 
-        ' New Random() on .NET Framework seeds itself from the system tick count, so instances
-        ' made within the same tick produce the same sequence. This 20 ms pause lets the seed move
-        ' on between back-to-back list shuffles. It also blocks the calling thread. Because the
-        ' method writes to controls, that is the UI thread, so B through T freeze the page for
-        ' about 19 × 20 = 380 ms in one full pass.
-        System.Threading.Thread.Sleep(20)
         ' Here the reset comes before the loop rather than inside it. That gives the same result
         ' as long as the loop runs once.
         rtn = ""
@@ -81,13 +70,12 @@ Partial Public Class ViewMore
 
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -110,18 +98,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleC(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         CCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -144,18 +130,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleD(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         DCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -178,18 +162,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleE(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         ECount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -212,18 +194,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleF(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         FCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -246,18 +226,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleG(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         GCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -280,18 +258,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleH(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         HCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -314,18 +290,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleI(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         ICount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -348,18 +322,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleJ(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         JCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -382,18 +354,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleK(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         KCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -416,18 +386,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleL(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         LCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -450,18 +418,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleM(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         MCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -484,18 +450,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleN(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         NCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -518,18 +482,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleO(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         OCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -552,18 +514,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleP(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         PCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -586,18 +546,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleQ(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         QCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -620,18 +578,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleR(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         RCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -654,18 +610,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleS(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         SCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -688,18 +642,16 @@ Partial Public Class ViewMore
     ''' </summary>
     Private Sub ShuffleT(ByRef shuffleArray As [Object]())
 
-        System.Threading.Thread.Sleep(20)
         rtn = ""
         TCount = 0
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)
@@ -725,14 +677,12 @@ Partial Public Class ViewMore
         rtn = ""
         Dim k As Integer
         For k = 1 To 1 'amount of times thru loop
-            ' ShuffleMaster also has no pause, so the same seeding rule applies to it.
-            Dim rand As New Random()
             Dim index As Integer, index2 As Integer
             'Shuffle all elements in the array. 
             For index = 0 To shuffleArray.Length - 1
 
                 'Generate random indexes. 
-                index2 = rand.[Next](0, shuffleArray.Length - 1)
+                index2 = GetRandom(index, shuffleArray.Length)
 
                 'Swap elements. 
                 Dim temp = shuffleArray(index)

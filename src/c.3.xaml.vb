@@ -98,13 +98,10 @@ Partial Public Class c
             count = 0
             Dim t As Integer
             Dim swapVariable As Object
-            ' A new Random is seeded from the system tick count, so Shuffle and Shuffle2 run back
-            ' to back can get the same seed and make the same swaps.
-            Dim rand As New System.Random()                'default Random
             ' The swap is done in place on the caller's array; an empty array skips the loop and
             ' leaves nothing to swap.
             For t = 0 To shuffleArray.Length - 1
-                Dim r = rand.Next(t, shuffleArray.Length)              'Next returns a Int32
+                Dim r = GetRandom(t, shuffleArray.Length)
                 swapVariable = shuffleArray(t)
                 shuffleArray(t) = shuffleArray(r)
                 shuffleArray(r) = swapVariable
@@ -129,9 +126,8 @@ Partial Public Class c
             count2 = 0
             Dim t As Integer
             Dim swapVariable As Object
-            Dim rand As New System.Random()                'default Random
             For t = 0 To shuffleArray.Length - 1
-                Dim r = rand.Next(t, shuffleArray.Length)              'Next returns a Int32
+                Dim r = GetRandom(t, shuffleArray.Length)
                 swapVariable = shuffleArray(t)
                 shuffleArray(t) = shuffleArray(r)
                 shuffleArray(r) = swapVariable
