@@ -342,10 +342,9 @@ Partial Public Class MenuScreen
                     My.Settings.Subject19 = TBoxAddSub.Text
                 Case 20
                     My.Settings.Subject20 = TBoxAddSub.Text
-                ' In this branch the count has already gone past 20 and is still saved below, so
-                ' it keeps growing with each further click. redrawlist has no case above 20, so
-                ' the list stays at 20 names.
+                ' The count went past 20 above, so it is taken back before it is saved.
                 Case Is >= 21
+                    My.Settings.G1Count = My.Settings.G1Count - 1
                     MsgBox("Maximum number of subjects has been reached")
             End Select
             ' redrawlist also empties the text box, so the focus call below leaves the user on a
@@ -424,9 +423,8 @@ Partial Public Class MenuScreen
                     My.Settings.Experimenter2 = TBoxAddExp.Text
                 Case 3
                     My.Settings.Experimenter3 = TBoxAddExp.Text
-                ' The count has already passed 3 at this point and is still saved, while
-                ' redrawlist2 only reads slots 1 to 3.
                 Case Is >= 4
+                    My.Settings.G2Count = My.Settings.G2Count - 1
                     MsgBox("Maximum number of experimenters (3) has been reached")
             End Select
 

@@ -192,7 +192,7 @@ Partial Public Class MenuScreen
             Case 6 : My.Settings.Crowdsize6 = TBoxAddCrowd.Text
             Case 7 : My.Settings.Crowdsize7 = TBoxAddCrowd.Text
             Case 8 : My.Settings.Crowdsize8 = TBoxAddCrowd.Text
-            Case Is >= 9 : MsgBox("Maximum number of crowdsizes (8) has been reached")
+            Case Is >= 9 : My.Settings.G4Count = My.Settings.G4Count - 1 : MsgBox("Maximum number of crowdsizes (8) has been reached")
         End Select
         ' Redrawing clears TBoxAddCrowd before focus is returned to it.
         redrawlist4()
