@@ -306,6 +306,8 @@ Partial Public Class MTS2
             tbStimPath.Text = path
 
 
+            rtn1 = ""
+
             For Each element As String In StimTagArray
                 Console.WriteLine(element)
 
