@@ -234,6 +234,7 @@ Public Class DotProbex1
 
             Dim openFolderDialog1 As New System.Windows.Forms.FolderBrowserDialog
             Dim result As System.Windows.Forms.DialogResult = openFolderDialog1.ShowDialog
+            If result <> System.Windows.Forms.DialogResult.OK Then Return
             Dim sourceDirectory As String = openFolderDialog1.SelectedPath
 
             Try
@@ -274,7 +275,7 @@ Public Class DotProbex1
             My.Settings.DotProbe_Stim1FilePath = sourceDirectory
 
 
-            ' A cancelled dialog leaves the path empty, which marks this stimulus set inactive.
+            ' An empty path marks this stimulus set inactive.
             If tbStimPath.Text <> "" Then My.Settings.DotProbe_Stim1Active = True
             If tbStimPath.Text = "" Then My.Settings.DotProbe_Stim1Active = False
 
@@ -290,6 +291,7 @@ Public Class DotProbex1
 
             Dim openFolderDialog1 As New System.Windows.Forms.FolderBrowserDialog
             Dim result As System.Windows.Forms.DialogResult = openFolderDialog1.ShowDialog
+            If result <> System.Windows.Forms.DialogResult.OK Then Return
             Dim sourceDirectory As String = openFolderDialog1.SelectedPath
 
             Try

@@ -253,6 +253,7 @@ Partial Public Class MTS1
             Dim fbdialog As New Forms.FolderBrowserDialog
 
             Dim result As Forms.DialogResult = fbdialog.ShowDialog()
+            If result <> Forms.DialogResult.OK Then Exit Sub
 
             Dim file As String
 
@@ -350,6 +351,7 @@ Partial Public Class MTS1
             Dim fbdialog As New Forms.FolderBrowserDialog
 
             Dim result As Forms.DialogResult = fbdialog.ShowDialog()
+            If result <> Forms.DialogResult.OK Then Exit Sub
 
             Dim file As String
 

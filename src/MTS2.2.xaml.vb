@@ -252,6 +252,7 @@ Partial Public Class MTS2
             Dim fbdialog As New Forms.FolderBrowserDialog
 
             Dim result As Forms.DialogResult = fbdialog.ShowDialog()
+            If result <> Forms.DialogResult.OK Then Exit Sub
 
             Dim file As String
 
@@ -349,6 +350,7 @@ Partial Public Class MTS2
             Dim fbdialog As New Forms.FolderBrowserDialog
 
             Dim result As Forms.DialogResult = fbdialog.ShowDialog()
+            If result <> Forms.DialogResult.OK Then Exit Sub
 
             Dim file As String
 

@@ -449,6 +449,7 @@ Class MTSx1
             Dim fb As New System.Windows.Forms.FolderBrowserDialog
             Dim result As System.Windows.Forms.DialogResult
             result = fb.ShowDialog()
+            If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             Dim filepath As String = fb.SelectedPath
             SeqPath.Text = filepath
             My.Settings.MTS1_SeqFolder = filepath

@@ -464,10 +464,9 @@ Class MTSx2
             Dim folderDialog As New Forms.FolderBrowserDialog
 
             Dim result As Forms.DialogResult = folderDialog.ShowDialog()
+            If result <> Forms.DialogResult.OK Then Exit Sub
             Dim selectedPath As String = folderDialog.SelectedPath
 
-            ' The folder is stored even on cancel, when it is empty; GetFiles then throws into the
-            ' Catch with the combo already cleared.
             SeqPath.Text = selectedPath
             My.Settings.MTS2_SeqFolder = selectedPath
             cb_MUI.Items.Clear()

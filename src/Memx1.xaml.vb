@@ -131,6 +131,8 @@ Partial Public Class Memx1
         Dim fbd As New Forms.FolderBrowserDialog
         Dim result As Forms.DialogResult = fbd.ShowDialog()
         Dim filepath As String = fbd.SelectedPath
+        If result <> Forms.DialogResult.OK Then filepath = My.Settings.m1
+        If String.IsNullOrEmpty(filepath) Then Exit Sub
         ' m1 is set before the lists are filled, because the selection handlers build full paths
         ' from it.
         My.Settings.m1 = filepath

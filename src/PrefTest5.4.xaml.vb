@@ -21,12 +21,12 @@ Partial Public Class PrefTest5
         stimcount = 0
         Dim fbd As New System.Windows.Forms.FolderBrowserDialog
         Dim result As System.Windows.Forms.DialogResult = fbd.ShowDialog()
+        If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         Dim stimpath As String = fbd.SelectedPath
         Dim localfilename As String
 
-        ' If the folder dialog is cancelled, SelectedPath is empty and GetFiles throws before
-        ' dtable is cleared. The table then keeps its previous rows, and StimTagArray below is
-        ' rebuilt from them.
+        ' If GetFiles throws, it does so before dtable is cleared. The table then keeps its
+        ' previous rows, and StimTagArray below is rebuilt from them.
         Try
             'Assign each stimulus to a [stimcount] number
             For Each localfilename In System.IO.Directory.GetFiles(stimpath)
@@ -78,18 +78,16 @@ Partial Public Class PrefTest5
     End Sub
 
     Private Sub ButSeqLoad_Click(ByVal sender As Object, ByVal e As RoutedEventArgs) Handles ButSeqLoad.Click 'For Autoseq Selection
-        ' Cancelling the dialog makes GetFiles throw after the list and SeqPath have already been
-        ' cleared, so both end up empty.
+        ' Cancelling the dialog leaves the list and SeqPath as they were.
         Try
-
-            cb_MUI.Items.Clear()
-
 
             Dim fbd As New System.Windows.Forms.FolderBrowserDialog
             Dim result As System.Windows.Forms.DialogResult = fbd.ShowDialog()
+            If result <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             Dim seqfolder As String = fbd.SelectedPath
             Dim localfilename As String
             SeqPath.Text = seqfolder
+            cb_MUI.Items.Clear()
 
             For Each localfilename In System.IO.Directory.GetFiles(seqfolder)
                 cb_MUI.Items.Add(localfilename.Substring(localfilename.LastIndexOf("\") + 1, localfilename.Length - localfilename.LastIndexOf("\") - 1))

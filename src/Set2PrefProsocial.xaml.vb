@@ -1285,11 +1285,13 @@ Public Class Set2PrefProsocial
         rect_pt3_B3.Fill = FindResource("PixelBrushB3")
         rect_pt3_B4.Fill = FindResource("PixelBrushB4")
 
-        ' A Windows Forms dialog is used here. Its DialogResult is not checked, so SelectedPath is
-        ' stored whichever button closed it.
+        ' A Windows Forms dialog is used here. If it is cancelled, the saved folder is kept and
+        ' listed again.
         Dim MainDir As New System.Windows.Forms.FolderBrowserDialog
         Dim result As System.Windows.Forms.DialogResult = MainDir.ShowDialog()
         foldername = MainDir.SelectedPath
+        If result <> System.Windows.Forms.DialogResult.OK Then foldername = My.Settings.pt3_foldername
+        If String.IsNullOrEmpty(foldername) Then Exit Sub
 
         My.Settings.pt3_foldername = foldername
         lblpt3folderpath.Content = My.Settings.pt3_foldername

@@ -83,11 +83,13 @@ Partial Public Class ViewMore
             TCount = 0
 
 
-            ' The returned path is used whichever button closed the dialog. If GetFiles rejects
-            ' it, the inner Catch leaves stimcount at 0 and the empty-folder message shows.
+            ' If the dialog is cancelled, the previous folder is listed again. If GetFiles rejects
+            ' the path, the inner Catch leaves stimcount at 0 and the empty-folder message shows.
             Dim dlg = New System.Windows.Forms.FolderBrowserDialog
             Dim sanswer As System.Windows.Forms.DialogResult = dlg.ShowDialog()
             Dim sfolderpath As String = dlg.SelectedPath
+            If sanswer <> System.Windows.Forms.DialogResult.OK Then sfolderpath = folderpath
+            If String.IsNullOrEmpty(sfolderpath) Then Exit Sub
             folderpath = sfolderpath
             Dim s As String
             ' Failures while reading the folder or filling the table are swallowed here. The steps

@@ -96,7 +96,7 @@ Public Class set1test
 
     Private Sub but_PT1_browse_Click() Handles but_PT1_browse.Click
         Dim MainDir As New System.Windows.Forms.FolderBrowserDialog
-        MainDir.ShowDialog()
+        If MainDir.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         My.Settings.pt1_foldername = MainDir.SelectedPath
         lblpt1folderpath.Content = My.Settings.pt1_foldername
         My.Settings.Save()

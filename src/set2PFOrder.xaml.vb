@@ -96,7 +96,7 @@ Public Class set2PFOrder
 
     Private Sub but_PT2_browse_Click() Handles but_PT2_browse.Click
         Dim MainDir As New System.Windows.Forms.FolderBrowserDialog
-        MainDir.ShowDialog()
+        If MainDir.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         My.Settings.pt2_foldername = MainDir.SelectedPath
         lblpt2folderpath.Content = My.Settings.pt2_foldername
         My.Settings.Save()
