@@ -259,7 +259,8 @@ Public Class DotProbex1
                 DolData.Columns(0).Width = 30
                 DolData.Columns(1).Width = 127
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Return
             End Try
 
             StimTagArray = (From r As DataRow In dtable Select r.Field(Of String)(0)).ToArray
@@ -317,7 +318,8 @@ Public Class DotProbex1
                 DolData1.Columns(0).Width = 30
                 DolData1.Columns(1).Width = 127
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Return
             End Try
 
             StimTagArray = (From r As DataRow In dtable1 Select r.Field(Of String)(0)).ToArray

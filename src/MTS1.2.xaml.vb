@@ -297,7 +297,8 @@ Partial Public Class MTS1
                 DolData.Columns(1).Width = 127
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             ' This reads column 0 (the tags) from whatever dtable now holds, so it must run
@@ -371,7 +372,7 @@ Partial Public Class MTS1
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -462,7 +462,7 @@ Class MTSx1
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

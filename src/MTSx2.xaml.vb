@@ -478,7 +478,7 @@ Class MTSx2
 
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -156,6 +156,7 @@ Partial Public Class Memx1
                 End If
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

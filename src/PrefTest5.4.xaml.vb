@@ -25,8 +25,8 @@ Partial Public Class PrefTest5
         Dim stimpath As String = fbd.SelectedPath
         Dim localfilename As String
 
-        ' If GetFiles throws, it does so before dtable is cleared. The table then keeps its
-        ' previous rows, and StimTagArray below is rebuilt from them.
+        ' If GetFiles throws, it does so before dtable is cleared. The error is shown and the
+        ' handler stops, so the previous rows are not reused as if newly loaded.
         Try
             'Assign each stimulus to a [stimcount] number
             For Each localfilename In System.IO.Directory.GetFiles(stimpath)
@@ -58,6 +58,8 @@ Partial Public Class PrefTest5
 
             'Populates with love and lets us have the stim
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
         ' This is rebuilt from the table rather than from stimarray, so its order and count always
@@ -94,6 +96,7 @@ Partial Public Class PrefTest5
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

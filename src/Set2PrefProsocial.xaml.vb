@@ -1302,7 +1302,7 @@ Public Class Set2PrefProsocial
 
         Dim files() As String
 
-        ' An unreadable or empty folder ends the fill silently, leaving the lists empty.
+        ' An unreadable folder ends the fill with a message, leaving the lists empty.
         Try
             files = IO.Directory.GetFiles(foldername)
             Dim sFile As String
@@ -1322,6 +1322,7 @@ Public Class Set2PrefProsocial
                 End If
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -84,7 +84,7 @@ Partial Public Class ViewMore
 
 
             ' If the dialog is cancelled, the previous folder is listed again. If GetFiles rejects
-            ' the path, the inner Catch leaves stimcount at 0 and the empty-folder message shows.
+            ' the path, the inner Catch shows the error and ends the handler.
             Dim dlg = New System.Windows.Forms.FolderBrowserDialog
             Dim sanswer As System.Windows.Forms.DialogResult = dlg.ShowDialog()
             Dim sfolderpath As String = dlg.SelectedPath
@@ -92,8 +92,8 @@ Partial Public Class ViewMore
             If String.IsNullOrEmpty(sfolderpath) Then Exit Sub
             folderpath = sfolderpath
             Dim s As String
-            ' Failures while reading the folder or filling the table are swallowed here. The steps
-            ' below still run with whatever stimcount and table rows exist at that point.
+            ' Failures while reading the folder or filling the table are shown here, and the steps
+            ' below are skipped.
             Try
                 ' Select directory 
                 'determine file path
@@ -127,7 +127,8 @@ Partial Public Class ViewMore
                 DolData.Columns(1).Width = 127
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             ' Execution continues after the message, so the group steps below run over whatever
