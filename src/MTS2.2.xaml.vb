@@ -361,11 +361,12 @@ Partial Public Class MTS2
 
             SeqPath.Text = path
 
+            cb_MUI.Items.Clear()
             Dim aryFi As String() = IO.Directory.GetFiles(path)
 
             For Each file In aryFi
 
-                ' Items are appended to the existing list, not replacing it.
+                ' The list is cleared first, so it holds only the names from this folder.
                 cb_MUI.Items.Add(file.Substring(file.LastIndexOf("\") + 1, file.Length - file.LastIndexOf("\") - 1))
 
             Next
