@@ -39,9 +39,8 @@ Partial Public Class Memx1
                 ' A missing or unreadable folder throws here. The empty catch then leaves every list
                 ' empty, and the saved names below select nothing.
                 For Each filename As String In System.IO.Directory.GetFiles(lblstimfolderpath.Content)
-                    ' The test is case-sensitive and looks anywhere in the full path, not just at the
-                    ' end. So "cat.JPG" is skipped, and any path containing "bmp" passes.
-                    If filename.Contains(".jpg") Or filename.Contains(".jpeg") Or filename.Contains(".png") Or filename.Contains("bmp") Then
+                    ' The test ignores case and looks only at the file's extension.
+                    If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(filename).ToLowerInvariant()) >= 0 Then
                         ' Keeps only the part after the last backslash. For "C:\stim\cat.png" the last
                         ' "\" is at 7, so Substring(8, 15 - 7 - 1) gives "cat.png".
                         cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
@@ -143,7 +142,7 @@ Partial Public Class Memx1
             Dim filename As String
             filearray = System.IO.Directory.GetFiles(filepath)
             For Each filename In filearray
-                If filename.Contains(".jpg") Or filename.Contains(".jpeg") Or filename.Contains(".png") Or filename.Contains("bmp") Then
+                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(filename).ToLowerInvariant()) >= 0 Then
                     cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
                     cb_StimB.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
                     cb_StimC.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))

@@ -19,9 +19,8 @@ Partial Public Class PrefTest1
             Dim dirinfo() As String = Directory.GetFiles(lblpt1folderpath.Content)
 
             For Each File As String In dirinfo
-                ' This is a case-sensitive substring test on the full path, not an extension
-                ' check.
-                If File.Contains(".jpg") Or File.Contains(".jpeg") Or File.Contains(".png") Or (File.Contains("bmp")) Then
+                ' The test ignores case and looks only at the file's extension.
+                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(File).ToLowerInvariant()) >= 0 Then
 
                     ' This keeps only the text after the last backslash. For "C:\img\cat.png", the
                     ' backslash is at 6, so it takes 14-6-1 = 7 characters from 7 and gives

@@ -71,9 +71,8 @@ Public Class Set2PrefProsocial
             Try
                 files = IO.Directory.GetFiles(lblpt3folderpath.Content)
                 For Each sFile As String In files
-                    ' String.Contains is case-sensitive, so names such as "PIC.JPG" are not listed.
-                    ' The bmp test has no leading dot.
-                    If sFile.Contains(".jpg") Or sFile.Contains(".jpeg") Or sFile.Contains(".png") Or sFile.Contains("bmp") Then
+                    ' The test ignores case and looks only at the file's extension.
+                    If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(sFile).ToLowerInvariant()) >= 0 Then
 
                         ' Keeps only the part after the last backslash. For "C:\img\cat.png"
                         ' LastIndexOf gives 6 and the length is 14, so Substring(7, 7) yields
@@ -1307,7 +1306,7 @@ Public Class Set2PrefProsocial
             files = IO.Directory.GetFiles(foldername)
             Dim sFile As String
             For Each sFile In files
-                If sFile.Contains(".jpg") Or sFile.Contains(".jpeg") Or sFile.Contains(".png") Or sFile.Contains("bmp") Then
+                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(sFile).ToLowerInvariant()) >= 0 Then
 
                     cb_pt3_A1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
                     cb_pt3_A2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
