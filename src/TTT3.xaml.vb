@@ -1,334 +1,322 @@
-Imports System.IO.Ports
-Imports Phidget22
+Imports System
+Imports System.Data.SqlClient
+Imports System.DateTime
+Imports System.IO.StringReader
 Imports System.Threading
-Imports System.Windows.Threading
+Imports System.Timers
+Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Media
 Imports System.Windows.Shapes
+Imports System.Windows.Threading
+
 Partial Public Class TTT3
-    Inherits Page
+    Inherits System.Windows.Controls.Page
+
+    Dim mydate As Date = Now
+    Dim TimeString As String = DateTime.Now.ToShortTimeString
+    Dim mytime As Date = Now
+    Dim turn As Integer = 0
+    Friend WithEvents maintimer As New System.Timers.Timer         'The Event that will run and help run the game.
+    Dim triallength As New Stopwatch
+    Dim sonictime As Boolean = False
+
     ''' <summary>
-    ''' For every WithEvents field below, handlers declared with a Handles clause attach when the
-    ''' field is assigned and detach when it is replaced or set to Nothing.
+    ''' VB bounds are inclusive, so each array holds 16 slots, 0 to 15.
     ''' </summary>
-    Friend WithEvents Page2 As ApeTouch.TTT3
-    Friend WithEvents WholeGrid As System.Windows.Controls.Grid
-    Friend WithEvents MoveBoard As System.Windows.Controls.Grid
-    Friend WithEvents lblPosX As System.Windows.Controls.Label
-    Friend WithEvents lblPosY As System.Windows.Controls.Label
-    Friend WithEvents lblPosXSc As System.Windows.Controls.Label
-    Friend WithEvents lblPosYSc As System.Windows.Controls.Label
-    Friend WithEvents lblPosXF As System.Windows.Controls.Label
-    Friend WithEvents lblPosYF As System.Windows.Controls.Label
-    Friend WithEvents Hits As System.Windows.Controls.Canvas
-    Friend WithEvents BackGrid4 As System.Windows.Controls.Grid
-    Friend WithEvents mlblHit1 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit2 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit3 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit4 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit5 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit6 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit7 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit8 As System.Windows.Controls.Label
-    Friend WithEvents mlblHit9 As System.Windows.Controls.Label
-    Friend WithEvents A1 As System.Windows.Controls.Label
-    Friend WithEvents A2 As System.Windows.Controls.Label
-    Friend WithEvents A3 As System.Windows.Controls.Label
-    Friend WithEvents A4 As System.Windows.Controls.Label
-    Friend WithEvents A5 As System.Windows.Controls.Label
-    Friend WithEvents A6 As System.Windows.Controls.Label
-    Friend WithEvents A7 As System.Windows.Controls.Label
-    Friend WithEvents A8 As System.Windows.Controls.Label
-    Friend WithEvents A9 As System.Windows.Controls.Label
-    Friend WithEvents lblHitA As System.Windows.Controls.Label
-    Friend WithEvents PB1 As System.Windows.Controls.Label
-    Friend WithEvents PB2 As System.Windows.Controls.Label
-    Friend WithEvents PB3 As System.Windows.Controls.Label
-    Friend WithEvents PB4 As System.Windows.Controls.Label
-    Friend WithEvents PB5 As System.Windows.Controls.Label
-    Friend WithEvents PB6 As System.Windows.Controls.Label
-    Friend WithEvents PB7 As System.Windows.Controls.Label
-    Friend WithEvents PB8 As System.Windows.Controls.Label
-    Friend WithEvents PB9 As System.Windows.Controls.Label
-    Friend WithEvents lblPreB As System.Windows.Controls.Label
-    Friend WithEvents B1 As System.Windows.Controls.Label
-    Friend WithEvents B2 As System.Windows.Controls.Label
-    Friend WithEvents B3 As System.Windows.Controls.Label
-    Friend WithEvents B4 As System.Windows.Controls.Label
-    Friend WithEvents B5 As System.Windows.Controls.Label
-    Friend WithEvents B6 As System.Windows.Controls.Label
-    Friend WithEvents B7 As System.Windows.Controls.Label
-    Friend WithEvents B8 As System.Windows.Controls.Label
-    Friend WithEvents B9 As System.Windows.Controls.Label
-    Friend WithEvents LblHitB As System.Windows.Controls.Label
-    Friend WithEvents C1 As System.Windows.Controls.Label
-    Friend WithEvents C2 As System.Windows.Controls.Label
-    Friend WithEvents C3 As System.Windows.Controls.Label
-    Friend WithEvents C4 As System.Windows.Controls.Label
-    Friend WithEvents C5 As System.Windows.Controls.Label
-    Friend WithEvents C6 As System.Windows.Controls.Label
-    Friend WithEvents C7 As System.Windows.Controls.Label
-    Friend WithEvents C8 As System.Windows.Controls.Label
-    Friend WithEvents C9 As System.Windows.Controls.Label
-    Friend WithEvents lblHitC As System.Windows.Controls.Label
-    Friend WithEvents PD1 As System.Windows.Controls.Label
-    Friend WithEvents PD2 As System.Windows.Controls.Label
-    Friend WithEvents PD3 As System.Windows.Controls.Label
-    Friend WithEvents PD4 As System.Windows.Controls.Label
-    Friend WithEvents PD5 As System.Windows.Controls.Label
-    Friend WithEvents PD6 As System.Windows.Controls.Label
-    Friend WithEvents PD7 As System.Windows.Controls.Label
-    Friend WithEvents PD8 As System.Windows.Controls.Label
-    Friend WithEvents PD9 As System.Windows.Controls.Label
-    Friend WithEvents LblPreD As System.Windows.Controls.Label
-    Friend WithEvents lblblock3 As System.Windows.Controls.Label
-    Friend WithEvents D1 As System.Windows.Controls.Label
-    Friend WithEvents D2 As System.Windows.Controls.Label
-    Friend WithEvents D3 As System.Windows.Controls.Label
-    Friend WithEvents D4 As System.Windows.Controls.Label
-    Friend WithEvents D5 As System.Windows.Controls.Label
-    Friend WithEvents D6 As System.Windows.Controls.Label
-    Friend WithEvents D7 As System.Windows.Controls.Label
-    Friend WithEvents D8 As System.Windows.Controls.Label
-    Friend WithEvents D9 As System.Windows.Controls.Label
-    Friend WithEvents lblHitD As System.Windows.Controls.Label
-    Friend WithEvents E1 As System.Windows.Controls.Label
-    Friend WithEvents E2 As System.Windows.Controls.Label
-    Friend WithEvents E3 As System.Windows.Controls.Label
-    Friend WithEvents E4 As System.Windows.Controls.Label
-    Friend WithEvents E5 As System.Windows.Controls.Label
-    Friend WithEvents E6 As System.Windows.Controls.Label
-    Friend WithEvents E7 As System.Windows.Controls.Label
-    Friend WithEvents E8 As System.Windows.Controls.Label
-    Friend WithEvents E9 As System.Windows.Controls.Label
-    Friend WithEvents lblHitE As System.Windows.Controls.Label
-    Friend WithEvents G4 As System.Windows.Controls.Label
-    Friend WithEvents G5 As System.Windows.Controls.Label
-    Friend WithEvents G6 As System.Windows.Controls.Label
-    Friend WithEvents G7 As System.Windows.Controls.Label
-    Friend WithEvents G8 As System.Windows.Controls.Label
-    Friend WithEvents G9 As System.Windows.Controls.Label
-    Friend WithEvents lblHitG As System.Windows.Controls.Label
-    Friend WithEvents BackGrid As System.Windows.Controls.Grid
-    Friend WithEvents Board1 As System.Windows.Controls.Canvas
-    Friend WithEvents AAA1 As System.Windows.Controls.Label
-    Friend WithEvents AAA2 As System.Windows.Controls.Label
-    Friend WithEvents AAA3 As System.Windows.Controls.Label
-    Friend WithEvents AAA4 As System.Windows.Controls.Label
-    Friend WithEvents AAA5 As System.Windows.Controls.Label
-    Friend WithEvents AAA6 As System.Windows.Controls.Label
-    Friend WithEvents AAA7 As System.Windows.Controls.Label
-    Friend WithEvents AAA8 As System.Windows.Controls.Label
-    Friend WithEvents AAA9 As System.Windows.Controls.Label
-    Friend WithEvents Board2 As System.Windows.Controls.Canvas
-    Friend WithEvents BBBB1 As System.Windows.Controls.Label
-    Friend WithEvents BBBB2 As System.Windows.Controls.Label
-    Friend WithEvents BBBB3 As System.Windows.Controls.Label
-    Friend WithEvents BBBB4 As System.Windows.Controls.Label
-    Friend WithEvents BBBB5 As System.Windows.Controls.Label
-    Friend WithEvents BBBB6 As System.Windows.Controls.Label
-    Friend WithEvents BBBB7 As System.Windows.Controls.Label
-    Friend WithEvents BBBB8 As System.Windows.Controls.Label
-    Friend WithEvents BBBB9 As System.Windows.Controls.Label
-    Friend WithEvents BBB1 As System.Windows.Controls.Label
-    Friend WithEvents BBB2 As System.Windows.Controls.Label
-    Friend WithEvents BBB3 As System.Windows.Controls.Label
-    Friend WithEvents BBB4 As System.Windows.Controls.Label
-    Friend WithEvents BBB5 As System.Windows.Controls.Label
-    Friend WithEvents BBB6 As System.Windows.Controls.Label
-    Friend WithEvents BBB7 As System.Windows.Controls.Label
-    Friend WithEvents BBB8 As System.Windows.Controls.Label
-    Friend WithEvents BBB9 As System.Windows.Controls.Label
-    Friend WithEvents Board3 As System.Windows.Controls.Canvas
-    Friend WithEvents CCC1 As System.Windows.Controls.Label
-    Friend WithEvents CCC2 As System.Windows.Controls.Label
-    Friend WithEvents CCC3 As System.Windows.Controls.Label
-    Friend WithEvents CCC4 As System.Windows.Controls.Label
-    Friend WithEvents CCC5 As System.Windows.Controls.Label
-    Friend WithEvents CCC6 As System.Windows.Controls.Label
-    Friend WithEvents CCC7 As System.Windows.Controls.Label
-    Friend WithEvents CCC8 As System.Windows.Controls.Label
-    Friend WithEvents CCC9 As System.Windows.Controls.Label
-    Friend WithEvents Board4 As System.Windows.Controls.Canvas
-    Friend WithEvents DDDD1 As System.Windows.Controls.Label
-    Friend WithEvents DDDD2 As System.Windows.Controls.Label
-    Friend WithEvents DDDD3 As System.Windows.Controls.Label
-    Friend WithEvents DDDD4 As System.Windows.Controls.Label
-    Friend WithEvents DDDD5 As System.Windows.Controls.Label
-    Friend WithEvents DDDD6 As System.Windows.Controls.Label
-    Friend WithEvents DDDD7 As System.Windows.Controls.Label
-    Friend WithEvents DDDD8 As System.Windows.Controls.Label
-    Friend WithEvents DDDD9 As System.Windows.Controls.Label
-    Friend WithEvents DDD1 As System.Windows.Controls.Label
-    Friend WithEvents DDD2 As System.Windows.Controls.Label
-    Friend WithEvents DDD3 As System.Windows.Controls.Label
-    Friend WithEvents DDD4 As System.Windows.Controls.Label
-    Friend WithEvents DDD5 As System.Windows.Controls.Label
-    Friend WithEvents DDD6 As System.Windows.Controls.Label
-    Friend WithEvents DDD7 As System.Windows.Controls.Label
-    Friend WithEvents DDD8 As System.Windows.Controls.Label
-    Friend WithEvents DDD9 As System.Windows.Controls.Label
-    Friend WithEvents Board5 As System.Windows.Controls.Canvas
-    Friend WithEvents EEE1 As System.Windows.Controls.Label
-    Friend WithEvents EEE2 As System.Windows.Controls.Label
-    Friend WithEvents EEE3 As System.Windows.Controls.Label
-    Friend WithEvents EEE4 As System.Windows.Controls.Label
-    Friend WithEvents EEE5 As System.Windows.Controls.Label
-    Friend WithEvents EEE6 As System.Windows.Controls.Label
-    Friend WithEvents EEE7 As System.Windows.Controls.Label
-    Friend WithEvents EEE8 As System.Windows.Controls.Label
-    Friend WithEvents EEE9 As System.Windows.Controls.Label
-    Friend WithEvents Board6 As System.Windows.Controls.Canvas
-    Friend WithEvents FFFF1 As System.Windows.Controls.Label
-    Friend WithEvents FFFF2 As System.Windows.Controls.Label
-    Friend WithEvents FFFF3 As System.Windows.Controls.Label
-    Friend WithEvents FFFF4 As System.Windows.Controls.Label
-    Friend WithEvents FFFF5 As System.Windows.Controls.Label
-    Friend WithEvents FFFF6 As System.Windows.Controls.Label
-    Friend WithEvents FFFF7 As System.Windows.Controls.Label
-    Friend WithEvents FFFF8 As System.Windows.Controls.Label
-    Friend WithEvents FFFF9 As System.Windows.Controls.Label
-    Friend WithEvents FFF1 As System.Windows.Controls.Label
-    Friend WithEvents FFF2 As System.Windows.Controls.Label
-    Friend WithEvents FFF3 As System.Windows.Controls.Label
-    Friend WithEvents FFF4 As System.Windows.Controls.Label
-    Friend WithEvents FFF5 As System.Windows.Controls.Label
-    Friend WithEvents FFF6 As System.Windows.Controls.Label
-    Friend WithEvents FFF7 As System.Windows.Controls.Label
-    Friend WithEvents FFF8 As System.Windows.Controls.Label
-    Friend WithEvents FFF9 As System.Windows.Controls.Label
-    Friend WithEvents Board7 As System.Windows.Controls.Canvas
-    Friend WithEvents GGG1 As System.Windows.Controls.Label
-    Friend WithEvents GGG2 As System.Windows.Controls.Label
-    Friend WithEvents GGG3 As System.Windows.Controls.Label
-    Friend WithEvents GGG4 As System.Windows.Controls.Label
-    Friend WithEvents GGG5 As System.Windows.Controls.Label
-    Friend WithEvents GGG6 As System.Windows.Controls.Label
-    Friend WithEvents GGG7 As System.Windows.Controls.Label
-    Friend WithEvents GGG8 As System.Windows.Controls.Label
-    Friend WithEvents GGG9 As System.Windows.Controls.Label
-    Friend WithEvents Board8 As System.Windows.Controls.Canvas
-    Friend WithEvents HHHH1 As System.Windows.Controls.Label
-    Friend WithEvents HHHH2 As System.Windows.Controls.Label
-    Friend WithEvents HHHH3 As System.Windows.Controls.Label
-    Friend WithEvents HHHH4 As System.Windows.Controls.Label
-    Friend WithEvents HHHH5 As System.Windows.Controls.Label
-    Friend WithEvents HHHH6 As System.Windows.Controls.Label
-    Friend WithEvents HHHH7 As System.Windows.Controls.Label
-    Friend WithEvents HHHH8 As System.Windows.Controls.Label
-    Friend WithEvents HHHH9 As System.Windows.Controls.Label
-    Friend WithEvents HHH1 As System.Windows.Controls.Label
-    Friend WithEvents HHH2 As System.Windows.Controls.Label
-    Friend WithEvents HHH3 As System.Windows.Controls.Label
-    Friend WithEvents HHH4 As System.Windows.Controls.Label
-    Friend WithEvents HHH5 As System.Windows.Controls.Label
-    Friend WithEvents HHH6 As System.Windows.Controls.Label
-    Friend WithEvents HHH7 As System.Windows.Controls.Label
-    Friend WithEvents HHH8 As System.Windows.Controls.Label
-    Friend WithEvents HHH9 As System.Windows.Controls.Label
-    Friend WithEvents Board9 As System.Windows.Controls.Canvas
-    Friend WithEvents III1 As System.Windows.Controls.Label
-    Friend WithEvents III2 As System.Windows.Controls.Label
-    Friend WithEvents III3 As System.Windows.Controls.Label
-    Friend WithEvents III4 As System.Windows.Controls.Label
-    Friend WithEvents III5 As System.Windows.Controls.Label
-    Friend WithEvents III6 As System.Windows.Controls.Label
-    Friend WithEvents III7 As System.Windows.Controls.Label
-    Friend WithEvents III8 As System.Windows.Controls.Label
-    Friend WithEvents III9 As System.Windows.Controls.Label
-    Friend WithEvents ControlScreeenBackground As System.Windows.Controls.Canvas
-    Friend WithEvents ControlScreen As System.Windows.Controls.Canvas
-    Friend WithEvents Elements As System.Windows.Controls.Grid
-    Friend WithEvents MiniViewer As System.Windows.Controls.Grid
-    Friend WithEvents CHCanvas As System.Windows.Controls.Canvas
-    Friend WithEvents GridCH As System.Windows.Controls.Grid
-    Friend WithEvents RectCH As System.Windows.Shapes.Rectangle
-    Friend WithEvents miniview_border As System.Windows.Controls.Border
-    Friend WithEvents miniview As System.Windows.Shapes.Rectangle
-    Friend WithEvents miniview1 As System.Windows.Controls.Grid
-    Friend WithEvents TopBar As System.Windows.Controls.Grid
-    Friend WithEvents PausPlayControl As System.Windows.Controls.Grid
-    Friend WithEvents pauseplay As System.Windows.Controls.Button
-    Friend WithEvents go As System.Windows.Shapes.Rectangle
-    Friend WithEvents playbrush As System.Windows.Media.VisualBrush
-    Friend WithEvents goback As System.Windows.Shapes.Rectangle
-    Friend WithEvents playbrush2 As System.Windows.Media.VisualBrush
-    Friend WithEvents pausebrush2 As System.Windows.Shapes.Rectangle
-    Friend WithEvents pausebrush3 As System.Windows.Shapes.Rectangle
-    Friend WithEvents pausebrush4 As System.Windows.Shapes.Rectangle
-    Friend WithEvents pausebrush5 As System.Windows.Shapes.Rectangle
-    Friend WithEvents ReturnHomeControl As System.Windows.Controls.Grid
-    Friend WithEvents HomeKey As System.Windows.Controls.Button
-    Friend WithEvents HKBack As System.Windows.Shapes.Rectangle
-    Friend WithEvents HomeKeyBrush As System.Windows.Media.VisualBrush
-    Friend WithEvents homekeyback As System.Windows.Shapes.Rectangle
-    Friend WithEvents HomeKeyBrush2 As System.Windows.Media.VisualBrush
-    Friend WithEvents ReturnHomeControl_Copy As System.Windows.Controls.Grid
-    Friend WithEvents HomeKey1 As System.Windows.Controls.Button
-    Friend WithEvents HKBack1 As System.Windows.Shapes.Rectangle
-    Friend WithEvents HomeKeyBrush1 As System.Windows.Media.VisualBrush
-    Friend WithEvents homekeyback1 As System.Windows.Shapes.Rectangle
-    Friend WithEvents HomeKeyBrush3 As System.Windows.Media.VisualBrush
-    Friend WithEvents bottomcontrols As System.Windows.Controls.Grid
-    Friend WithEvents Parameters As System.Windows.Controls.Grid
-    Friend WithEvents TrialParameters As System.Windows.Controls.Canvas
-    Friend WithEvents BackGrid1 As System.Windows.Controls.Grid
-    Friend WithEvents lblSubject As System.Windows.Controls.Label
-    Friend WithEvents lblTask As System.Windows.Controls.Label
-    Friend WithEvents lblDateTimeString As System.Windows.Controls.Label
-    Friend WithEvents lblcompid As System.Windows.Controls.Label
-    Friend WithEvents lbltrialnum As System.Windows.Controls.Label
-    Friend WithEvents lbltrialsetting As System.Windows.Controls.Label
-    Friend WithEvents lblITIcounter As System.Windows.Controls.Label
-    Friend WithEvents lblITI As System.Windows.Controls.Label
-    Friend WithEvents lblHitCount As System.Windows.Controls.Label
-    Friend WithEvents lblRespLat As System.Windows.Controls.Label
-    Friend WithEvents lblHit1 As System.Windows.Controls.Label
-    Friend WithEvents lblHit2 As System.Windows.Controls.Label
-    Friend WithEvents lblHit3 As System.Windows.Controls.Label
-    Friend WithEvents lblHit4 As System.Windows.Controls.Label
-    Friend WithEvents lblHit5 As System.Windows.Controls.Label
-    Friend WithEvents lblHit6 As System.Windows.Controls.Label
-    Friend WithEvents lblHit7 As System.Windows.Controls.Label
-    Friend WithEvents lblHit8 As System.Windows.Controls.Label
-    Friend WithEvents lblHit9 As System.Windows.Controls.Label
-    Friend WithEvents lblWinSet As System.Windows.Controls.Label
-    Friend WithEvents lblOutcome As System.Windows.Controls.Label
-    Friend WithEvents lblvarwin As System.Windows.Controls.Label
-    Friend WithEvents subject As System.Windows.Controls.ComboBox
-    Friend WithEvents controls As System.Windows.Controls.Grid
-    Friend WithEvents TabControl As System.Windows.Controls.TabControl
-    Friend WithEvents Settings As System.Windows.Controls.TabItem
-    Friend WithEvents MBPanel As System.Windows.Shapes.Rectangle
-    Friend WithEvents lbltrials1 As System.Windows.Controls.Label
+    Dim x(15) As Rectangle
+    Dim y(15) As Rectangle
+    Dim trial As Integer = 1
+    Dim blackout As Integer = 1
+    Dim ttrial As Integer = 0
+    Dim blackrect As New Rectangle
+    Dim turncounter As Integer = 2
+    Dim orangturn As Boolean = True
+    Dim RR1 As New Rectangle
+    Dim RR2 As New Rectangle
+    Dim RR3 As New Rectangle
+    Dim CC1 As New Rectangle
+    Dim CC2 As New Rectangle
+    Dim CC3 As New Rectangle
+    Dim DD1 As New Rectangle
+    Dim DD2 As New Rectangle
+
+    Dim ORR1 As New Rectangle
+    Dim ORR2 As New Rectangle
+    Dim ORR3 As New Rectangle
+    Dim OCC1 As New Rectangle
+    Dim OCC2 As New Rectangle
+    Dim OCC3 As New Rectangle
+    Dim ODD1 As New Rectangle
+    Dim ODD2 As New Rectangle
+
+
+    Dim RedRR1 As New Rectangle
+    Dim RedRR2 As New Rectangle
+    Dim RedRR3 As New Rectangle
+    Dim RedCC1 As New Rectangle
+    Dim RedCC2 As New Rectangle
+    Dim RedCC3 As New Rectangle
+    Dim RedDD1 As New Rectangle
+    Dim RedDD2 As New Rectangle
+
+    Dim RedORR1 As New Rectangle
+    Dim RedORR2 As New Rectangle
+    Dim RedORR3 As New Rectangle
+    Dim RedOCC1 As New Rectangle
+    Dim RedOCC2 As New Rectangle
+    Dim RedOCC3 As New Rectangle
+    Dim RedODD1 As New Rectangle
+    Dim RedODD2 As New Rectangle
+
+    Dim ITIWatch As New Stopwatch
+
+    Dim profilebrush As System.Windows.Media.ImageBrush = New System.Windows.Media.ImageBrush
+    Dim TimeString1 As String = DateTime.Now.ToShortTimeString
     ''' <summary>
-    ''' NumericUpDown.Value is a Nullable(Of Double) and is Nothing while the box is cleared.
-    ''' Converting that to an Integer such as ITI throws InvalidOperationException. CInt rounds a
-    ''' fractional value half to even, so 2.5 becomes 2 and 3.5 becomes 4.
+    ''' 101 by 101 slots, indices 0 to 100.
     ''' </summary>
-    Friend WithEvents NUDITI As MahApps.Metro.Controls.NumericUpDown
-    Friend WithEvents DataBoxCanvas As System.Windows.Controls.Grid
-    Friend WithEvents UpperBar As System.Windows.Controls.Grid
-    Friend WithEvents lbldbsubject As System.Windows.Controls.Label
-    Friend WithEvents lbldbtimestring As System.Windows.Controls.Label
-    Friend WithEvents LowerBar As System.Windows.Controls.Grid
-    Friend WithEvents outerrim As System.Windows.Controls.Border
-    Friend WithEvents buttongrid As System.Windows.Controls.Grid
-    Friend WithEvents TTTDataBox As System.Windows.Controls.TextBox
-    Friend WithEvents RandomVariables As System.Windows.Controls.Grid
-    Friend WithEvents lblblock As System.Windows.Controls.Label
-    Friend WithEvents lblblockerspreF As System.Windows.Controls.Label
-    Friend WithEvents lblpossiblesF As System.Windows.Controls.Label
-    Friend WithEvents lblblockpreF As System.Windows.Controls.Label
-    Friend WithEvents lblblockerspreH As System.Windows.Controls.Label
-    Friend WithEvents lblpossiblesH As System.Windows.Controls.Label
-    Friend WithEvents lblblockpreH As System.Windows.Controls.Label
-    Friend WithEvents OrangScreen As System.Windows.Controls.Grid
-    Friend WithEvents Rectangle1 As System.Windows.Shapes.Rectangle
-    Friend WithEvents grid2 As System.Windows.Controls.Grid
-    Friend WithEvents NoTouchRect As System.Windows.Shapes.Rectangle
-    Friend WithEvents blackrect2 As System.Windows.Shapes.Rectangle
-    Friend WithEvents BackRect1 As System.Windows.Shapes.Rectangle
-    Friend WithEvents Canvasser As System.Windows.Controls.Canvas
-    Friend WithEvents lblturn As System.Windows.Controls.Label
+    Dim results(100, 100) As Object
+    ''' <summary>
+    ''' Date is a value type, so mydate and mytime start at Date.MinValue rather than Nothing, while
+    ''' the String fields declared beside them start as Nothing.
+    ''' </summary>
+    Dim datestring As String
+    Dim mytimestring As String
+    ''' <summary>
+    ''' Both names are String arrays, because the trailing As String applies to every name in the
+    ''' list. Neither array is allocated here, so indexing one before it is assigned throws
+    ''' NullReferenceException.
+    ''' </summary>
+    Dim PBSetarrayshuffle(), PDSetarrayshuffle() As String
+    Dim remainders As String
+    Dim remainders1() As String
+    Dim remaindersF As String
+    Dim remaindersG As String
+    ''' <summary>
+    ''' All three counters are Integer, since the single As clause covers the whole list. The same
+    ''' holds for the three Strings on the next line.
+    ''' </summary>
+    Dim count, count2, count3 As Integer
+    Dim rtn, rtn2, rtn3 As String
+    ''' <summary>
+    ''' These counters start at 0 on each new page instance, so a fresh TTT3 counts trials and turns
+    ''' from zero.
+    ''' </summary>
+    Dim counter As Integer
+    ''' <summary>
+    ''' ImageBrush is Freezable, so one brush can fill many rectangles at once. Changing its
+    ''' ImageSource repaints every shape that uses it, and if the brush has been frozen, the change
+    ''' throws instead.
+    ''' </summary>
+    Dim Row2 As ImageBrush
+    Dim Row3 As ImageBrush
+    Dim Column1 As ImageBrush
+    Dim Column2 As ImageBrush
+    Dim Column3 As ImageBrush
+    Dim Diagonal1 As ImageBrush
+    Dim Diagonal2 As ImageBrush
+    ''' <summary>
+    ''' ITI is an Integer, so any fractional interval taken from the settings control is rounded on
+    ''' assignment.
+    ''' </summary>
+    Dim ITI As Integer
+    ''' <summary>
+    ''' Integer tops out at 2,147,483,647. Assigning a larger Long, such as a Stopwatch tick count,
+    ''' throws OverflowException rather than wrapping around.
+    ''' </summary>
+    Dim CRITIticks As Integer
+    Dim varwin As String
+    Dim datestring1 As String
+    Dim mytimestring1 As String
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <summary>
+    ''' Clears every task flag and gflag, not just the one this page set on load.
+    ''' </summary>
+    Private Sub window_unloading() Handles Me.Unloaded
+        maintimer.Stop()
+        Application.Current.Properties("gflag") = False
+        Application.Current.Properties("T1flag") = False
+        Application.Current.Properties("T2flag") = False
+        Application.Current.Properties("T3flag") = False
+        Application.Current.Properties("T4flag") = False
+        Application.Current.Properties("T5flag") = False
+        Application.Current.Properties("T6flag") = False
+    End Sub
+
+    Private Sub Window_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
+        Application.Current.Properties("gflag") = True
+        ' A queue position outside 1 to 6 sets no task flag.
+        Select Case CurrentQuePosition
+            Case 1
+                Application.Current.Properties("T1flag") = True
+            Case 2
+                Application.Current.Properties("T2flag") = True
+            Case 3
+                Application.Current.Properties("T3flag") = True
+            Case 4
+                Application.Current.Properties("T4flag") = True
+            Case 5
+                Application.Current.Properties("T5flag") = True
+            Case 6
+                Application.Current.Properties("T6flag") = True
+        End Select
+        ' Both labels show the TTT3 trial setting.
+        If SessionMode = "Set" Then
+
+            lbltrialsetting.Content = My.Settings.TTT3_TrialNum
+            lbltrials1.Content = My.Settings.TTT3_TrialNum
+            NUDITI.Value = CDbl(My.Settings.TTT3_ITI)
+        End If
+        If SessionMode = "Open" Then
+
+        End If
+        Rectangle1.Visibility = Windows.Visibility.Visible
+
+        TTTDataBox.Text = ""
+
+        'datacontext
+
+        subject.DataContext = participantlist
+        subject.Text = selectedparticipant
+        lblcompid.Content = System.Net.Dns.GetHostName()
+
+        For c = 0 To 1
+
+            For r = 0 To 14
+
+                Dim blackrect As New Rectangle
+                blackrect.Stroke = Brushes.Transparent
+                blackrect.StrokeThickness = 2
+                ' Odd rows get 0.2 and even rows 0.1, so rows alternate in shade; for example, row
+                ' 3 is 0.2 and row 4 is 0.1.
+                If r Mod 2 <> 0 Then
+                    blackrect.Fill = Brushes.Red
+                    blackrect.Opacity = 0.2
+                Else
+                    blackrect.Fill = Brushes.Red
+                    blackrect.Opacity = 0.1
+                End If
+                BackGrid1.Children.Add(blackrect)
+                Grid.SetColumn(blackrect, c)
+                Grid.SetRow(blackrect, r)
+                ' This runs after the banding above, so it overrides it and row 0 becomes a darker
+                ' black header.
+                If r = 0 Then
+                    blackrect.Fill = Brushes.Black
+                    blackrect.Opacity = 0.3
+
+                End If
+            Next
+
+        Next
+
+        For c = 0 To 1
+            For r = 0 To 4
+                Dim blackrect As New Rectangle
+                blackrect.Stroke = Brushes.Transparent
+
+                blackrect.StrokeThickness = 2
+                If r Mod 2 <> 0 Then
+
+                    blackrect.Fill = Brushes.LightGreen
+
+                    blackrect.Opacity = 0.2
+                Else
+                    blackrect.Fill = Brushes.LightGreen
+                    blackrect.Opacity = 0.1
+                End If
+                Grid.SetColumn(blackrect, c)
+                Grid.SetRow(blackrect, r)
+                If r = 0 Then
+                    blackrect.Fill = Brushes.Black
+                    blackrect.Opacity = 0.3
+                End If
+            Next
+        Next
+
+
+        ' Beige board of 19 columns by 14 rows. Rows 11 to 13 are always 0.2 whatever their
+        ' parity, so row 12 loses its 0.1 band.
+        For XYp = 0 To 18
+            For XYa = 0 To 13
+                Dim blackrect As New Rectangle
+                blackrect.Stroke = Brushes.Transparent
+                blackrect.StrokeThickness = 2
+                If XYa Mod 2 <> 0 Then
+                    blackrect.Fill = Brushes.Beige
+                    blackrect.Opacity = 0.2
+                Else
+                    blackrect.Fill = Brushes.Beige
+                    blackrect.Opacity = 0.1
+                End If
+                BackGrid.Children.Add(blackrect)
+                Grid.SetColumn(blackrect, XYp)
+                Grid.SetRow(blackrect, XYa)
+                If XYa = 0 Then
+                    blackrect.Fill = Brushes.Black
+                    blackrect.Opacity = 0.3
+
+                End If
+                If XYa = 10 Then
+                End If
+                If XYa = 11 Then
+                    blackrect.Fill = Brushes.Beige
+                    blackrect.Opacity = 0.2
+                    blackrect.StrokeThickness = 0.5
+                End If
+                If XYa = 12 Then
+                    blackrect.Fill = Brushes.Beige
+                    blackrect.Opacity = 0.2
+                    blackrect.StrokeThickness = 0.5
+                End If
+                If XYa = 13 Then
+                    blackrect.Fill = Brushes.Beige
+                    blackrect.Opacity = 0.2
+                    blackrect.StrokeThickness = 0.5
+                End If
+            Next
+        Next
+
+        ' The loops declare their own local blackrect, so this adds the class-level rectangle,
+        ' which no step here gives a fill or size. It spans columns 1 and 2 of WholeGrid.
+        WholeGrid.Children.Add(blackrect)
+        Grid.SetColumn(blackrect, 1)
+        Grid.SetColumnSpan(blackrect, 2)
+
+        ' These use the times captured when the page object was created, not when it loaded.
+        ' "HH-mm" gives a 24-hour time with a hyphen, for example "14-05".
+        datestring = Format(mydate, "MM/dd/yyyy")
+        mytimestring = Format(mytime, "HH-mm")
+        ' VisualBrush paints OrangScreen live, so miniview1 keeps mirroring its later changes.
+        miniview1.Background = New VisualBrush(OrangScreen)
+        pauseplay.Focus.Equals(True)
+        MBPanel.Fill = New VisualBrush(MoveBoard)
+
+        ' Interval is set after Start, so the first tick uses the 100 ms default and setting
+        ' Interval then restarts the count at 10 ms.
+        maintimer.Start()
+        maintimer.Interval = 10
+        ' In "Set" mode this runs only after the timer is already started, so game ticks may be
+        ' queued before pauseplaysub has run.
+        If SessionMode = "Set" Then
+            pauseplaysub()
+        End If
+    End Sub
+
+    Private Sub maintimer_tick( _
+        sender As Object, _
+        e As System.EventArgs _
+        ) Handles maintimer.Elapsed
+        ' Elapsed runs on a thread-pool thread, so GameLoop is queued onto the page's dispatcher
+        ' because it touches WPF elements. BeginInvoke does not wait, so if a GameLoop pass takes
+        ' longer than the 10 ms interval, calls queue up behind it.
+        Dim del As New Action(AddressOf GameLoop)
+        Me.Dispatcher.BeginInvoke(del, New Object() {})
+    End Sub
+
 End Class

@@ -1,4 +1,0 @@
-Partial Public Class c
-    Inherits System.Windows.Controls.Page
-
-End Class

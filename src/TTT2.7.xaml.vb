@@ -1,6 +1,0 @@
-Imports System.Windows.Controls
-
-Partial Public Class TTT2
-    Inherits Page
-
-End Class

@@ -1,3 +1,0 @@
-Partial Public Class TTT3
-    Inherits System.Windows.Controls.Page
-End Class

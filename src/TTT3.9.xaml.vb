@@ -1,5 +1,0 @@
-Partial Public Class TTT3
-    Inherits System.Windows.Controls.Page
-    Implements System.Windows.Markup.IComponentConnector
-
-End Class
