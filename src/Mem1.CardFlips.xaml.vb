@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Imports System.Windows.Media.Animation
 
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
 #Region "Click Event For Rectangles - Flips Cards Revealed"

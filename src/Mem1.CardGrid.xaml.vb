@@ -4,7 +4,7 @@ Imports System.Windows.Threading
 
 
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
     'Card Assignment

@@ -10,13 +10,13 @@ Imports System.Windows.Controls.Primitives
 Imports System.Windows.Controls
 Imports System.Windows.Shapes
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
 #Region "Build Page"
 
     'Page controls
-    WithEvents Mem1 As b
+    WithEvents Mem1 As Mem1
     ''' <summary>
     ''' Each control here is a WithEvents field, so any Handles clause on it follows the field.
     ''' Assigning a different control rebinds those handlers to it, and assigning Nothing detaches

@@ -10,7 +10,7 @@ Imports System.Windows.Media.Animation
 Imports System.Net.Mail
 Imports System.Threading.Thread
 
-Partial Public Class b
+Partial Public Class Mem1
 
     Inherits System.Windows.Controls.Page
     Implements System.Windows.Markup.IComponentConnector

@@ -9,7 +9,7 @@ Imports System.Security.Principal
 Imports MahApps.Metro
 
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
     Private arrayshuffle() As String

@@ -3,7 +3,7 @@ Imports System.Windows.Media.Imaging
 Imports Phidget22
 Imports Microsoft.Win32
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits Page
 
     Private Sub maintimer()

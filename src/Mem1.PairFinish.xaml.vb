@@ -1,6 +1,6 @@
 Imports System.Data.OleDb
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
 #Region "Forced Correction Loop"

@@ -1,6 +1,6 @@
 Imports System.Windows.Threading
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
 

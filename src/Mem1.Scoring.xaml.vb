@@ -7,7 +7,7 @@ Imports System.Windows.Media
 Imports System.Windows.ResourceDictionary
 
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
 #Region "'Move card from Start to Starting Pan array'"

@@ -2,7 +2,7 @@ Imports MahApps.Metro.Controls
 Imports MahApps.Metro.Controls.Dialogs
 Imports System.Data.SqlClient
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
     '---- PRIVATE METHODS ------------------------

@@ -10,7 +10,7 @@ Imports System.Windows.Input
 Imports System.Windows.Media
 Imports System.Windows.Media.Imaging
 
-Partial Public Class b
+Partial Public Class Mem1
    Inherits System.Windows.Controls.Page
 
    'This handler allows the experiemnter to designate a folder full of bitmaps for interchangeable stimuli. The stimuli will be used to populate stimulus selection comboboxes on this screen.

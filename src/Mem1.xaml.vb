@@ -8,7 +8,7 @@ Imports System.Windows.Shapes
 Imports Phidget22
 
 
-Partial Public Class b
+Partial Public Class Mem1
     Inherits System.Windows.Controls.Page
 
     Private Snds As MultiSounds = New MultiSounds

@@ -5,7 +5,7 @@ Imports System.Windows.Input
 Imports System.Windows.Media
 Imports System.Windows.Shapes
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits Page
 
     ''' <summary>

@@ -13,7 +13,7 @@ Imports ApeTouch.ApeLinker
 
 #End Region 'Imports
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits Page
 
 #Region "Fields"

@@ -6,7 +6,7 @@ Imports System.IO.Ports
 Imports System.Windows.Shapes
 Imports System.Windows.Media
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated>
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
     Implements System.Windows.Markup.IComponentConnector
 

@@ -1,6 +1,6 @@
 Imports System.Windows.Controls
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits Page
 
     Friend WithEvents Board4 As Canvas

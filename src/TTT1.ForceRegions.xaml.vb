@@ -6,7 +6,7 @@ Imports System.Windows.Media.Effects
 Imports System.Windows.Threading
 Imports Phidget22
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
 
 

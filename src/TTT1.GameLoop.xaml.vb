@@ -2,7 +2,7 @@ Imports System.Windows
 Imports System.Windows.Controls
 Imports System.Windows.Media
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits Page
 
     ''' <summary>

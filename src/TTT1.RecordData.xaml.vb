@@ -8,7 +8,7 @@ Imports Microsoft.Win32
 Imports System.Windows.Controls
 Imports System.Windows.Automation
 Imports System.Math
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
 
 #Region "Button navigation"

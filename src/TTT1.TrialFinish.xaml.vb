@@ -8,7 +8,7 @@ Imports MahApps.Metro.Controls
 Imports MahApps.Metro.Controls.Dialogs
 Imports System.Threading.Tasks
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
 
 

@@ -1,4 +1,4 @@
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
     Implements System.Windows.Markup.IComponentConnector
     

@@ -18,7 +18,7 @@ Imports Microsoft.Win32
 
 #End Region 'Imports
 
-Partial Public Class c
+Partial Public Class TTT1
     Inherits System.Windows.Controls.Page
 
 #Region "Fields"
