@@ -409,9 +409,8 @@ Partial Public Class ViewMore
         'mix output array for display
         ShuffleMaster(ArrayMaster)
         ' Indexes 0 to 3 need four entries in tbMaster_Mixed, so at least four groups must be
-        ' both checked and flagged. Each entry ends with a line break, so four entries split into
-        ' five pieces. With fewer, no choices are shown.
-        If tbMaster_Mixed.Text.Split(vbLf).Length < 5 Then Exit Sub
+        ' both checked and flagged. With fewer, no choices are shown.
+        If ArrayMaster.Length < 4 Then Exit Sub
         Dim stim1 As String = tbMaster_Mixed.Text.Split(vbLf)(0)
         lblstim1.Content = stim1
 
