@@ -36,9 +36,8 @@ Partial Public Class DotProbe
                 seq = textBox2.Text.Split(",")
                 Array.Sort(seq)
                 Dim ar As Array = seq
-                Dim rnd As New Random
                 For i As Integer = 0 To ar.Length - 1
-                    Dim j As Integer = rnd.Next(i, ar.Length)
+                    Dim j As Integer = GetRandom(i, ar.Length)
                     Dim tmp2 = ar(i)
                     ar(i) = ar(j)
                     ar(j) = tmp2
