@@ -54,8 +54,7 @@ Partial Public Class Mem1
          Dim File As String
          For Each File In System.IO.Directory.GetFiles(stimulusfolder)
             ' Only the extension is tested, in lower case, so upper-case extensions are listed too.
-            Dim ext As String = System.IO.Path.GetExtension(File).ToLowerInvariant()
-            If ext = ".jpg" Or ext = ".jpeg" Or ext = ".png" Or ext = ".bmp" Then 'if the file is a bitmap fill the combobox with its name
+            If IsPictureFile(File) Then 'if the file is a bitmap fill the combobox with its name
                ' GetFiles returns full paths, so only the part after the last backslash is kept.
                ' For "C:\stim\cat.png", LastIndexOf gives 7 and the length is 15, so Substring(8,
                ' 7) yields "cat.png". All nine boxes get the same list.

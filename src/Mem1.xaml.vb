@@ -145,7 +145,7 @@ Partial Public Class Mem1
             ' shown, and all nine boxes stay empty.
             For Each Item In IO.Directory.GetFiles(lblstimfolderpath.Content)
                 ' The match ignores case and looks only at the file's extension.
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(Item).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(Item) Then
                     ' Keeps the text after the last backslash, e.g. "C:\Stim\cat.png" has the last
                     ' "\" at 7 and length 15, giving Substring(8, 7) = "cat.png".
                     cb_StimA.Items.Add(Item.Substring(Item.LastIndexOf("\") + 1, Item.Length - Item.LastIndexOf("\") - 1))

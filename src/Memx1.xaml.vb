@@ -40,7 +40,7 @@ Partial Public Class Memx1
                 ' empty, and the saved names below select nothing.
                 For Each filename As String In System.IO.Directory.GetFiles(lblstimfolderpath.Content)
                     ' The test ignores case and looks only at the file's extension.
-                    If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(filename).ToLowerInvariant()) >= 0 Then
+                    If IsPictureFile(filename) Then
                         ' Keeps only the part after the last backslash. For "C:\stim\cat.png" the last
                         ' "\" is at 7, so Substring(8, 15 - 7 - 1) gives "cat.png".
                         cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
@@ -142,7 +142,7 @@ Partial Public Class Memx1
             Dim filename As String
             filearray = System.IO.Directory.GetFiles(filepath)
             For Each filename In filearray
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(filename).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(filename) Then
                     cb_StimA.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
                     cb_StimB.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))
                     cb_StimC.Items.Add(filename.Substring(filename.LastIndexOf("\") + 1, filename.Length - filename.LastIndexOf("\") - 1))

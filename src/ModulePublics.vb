@@ -146,4 +146,12 @@ Module ModulePublics
         Return RandomSource.Next(min, maxExclusive)
     End Function
 
+    ''' <summary>
+    ''' True when the file's extension, in any case, is .jpg, .jpeg, .png or .bmp: the pictures the
+    ''' stimulus lists take.
+    ''' </summary>
+    Public Function IsPictureFile(path As String) As Boolean
+        Return Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(path).ToLowerInvariant()) >= 0
+    End Function
+
 End Module

@@ -20,7 +20,7 @@ Partial Public Class PrefTest1
 
             For Each File As String In dirinfo
                 ' The test ignores case and looks only at the file's extension.
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(File).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(File) Then
 
                     ' This keeps only the text after the last backslash. For "C:\img\cat.png", the
                     ' backslash is at 6, so it takes 14-6-1 = 7 characters from 7 and gives

@@ -21,7 +21,7 @@ Partial Public Class PrefTest2
             Dim files As String() = System.IO.Directory.GetFiles(lblpt2folderpath.Content)
             For Each pic As String In files
                 ' The test ignores case and looks only at the file's extension.
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(pic).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(pic) Then
                     ' Keeps only the text after the last backslash, so "x\cat.png" is listed as
                     ' "cat.png"; setdot rebuilds the full path from the folder setting.
                     cb_pt2_A1.Items.Add(pic.Substring(pic.LastIndexOf("\") + 1, pic.Length - pic.LastIndexOf("\") - 1))

@@ -73,7 +73,7 @@ Partial Public Class PrefTest3
         lblpt3folderpath.Content = My.Settings.pt3_foldername
         Try
             For Each File As String In IO.Directory.GetFiles(lblpt3folderpath.Content)
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(File).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(File) Then
                     For Each cb As ComboBox In {cb_pt3_A1, cb_pt3_A2, cb_pt3_A3, cb_pt3_A4, cb_pt3_B1, cb_pt3_B2, cb_pt3_B3, cb_pt3_B4}
                         cb.Items.Add(File.Substring(File.LastIndexOf("\") + 1))
                     Next

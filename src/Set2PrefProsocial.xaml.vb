@@ -72,7 +72,7 @@ Public Class Set2PrefProsocial
                 files = IO.Directory.GetFiles(lblpt3folderpath.Content)
                 For Each sFile As String In files
                     ' The test ignores case and looks only at the file's extension.
-                    If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(sFile).ToLowerInvariant()) >= 0 Then
+                    If IsPictureFile(sFile) Then
 
                         ' Keeps only the part after the last backslash. For "C:\img\cat.png"
                         ' LastIndexOf gives 6 and the length is 14, so Substring(7, 7) yields
@@ -1306,7 +1306,7 @@ Public Class Set2PrefProsocial
             files = IO.Directory.GetFiles(foldername)
             Dim sFile As String
             For Each sFile In files
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(sFile).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(sFile) Then
 
                     cb_pt3_A1.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))
                     cb_pt3_A2.Items.Add(sFile.Substring(sFile.LastIndexOf("\") + 1, sFile.Length - sFile.LastIndexOf("\") - 1))

@@ -84,7 +84,7 @@ Public Class set1test
         Next
         Try
             For Each sFile As String In IO.Directory.GetFiles(My.Settings.pt1_foldername)
-                If Array.IndexOf({".jpg", ".jpeg", ".png", ".bmp"}, IO.Path.GetExtension(sFile).ToLowerInvariant()) >= 0 Then
+                If IsPictureFile(sFile) Then
                     For Each list As ComboBox In lists
                         list.Items.Add(IO.Path.GetFileName(sFile))
                     Next
