@@ -125,7 +125,8 @@ Class MTSx1
             textBox2.Text = ""
             rtn = ""
             rtn2 = ""
-            If StimTagArray.Length < 17 Then
+            ' Without a stimulus folder StimTagArray is unset and nothing is generated.
+            If StimTagArray IsNot Nothing AndAlso StimTagArray.Length < 17 Then
 
 
                 ' Every unordered pair of stimuli gives two trials, one with each stimulus as the
@@ -207,7 +208,8 @@ Class MTSx1
         End If
 
 
-        If My.Settings.MTS1_Seq = "MG" Then
+        ' A missing sequence folder was cleared above, and then nothing is restored.
+        If My.Settings.MTS1_Seq = "MG" AndAlso My.Settings.MTS1_SeqFolder <> "" Then
             SeqPath.Text = My.Settings.MTS1_SeqFolder
             Dim seqfiles() As String
             seqfiles = Directory.GetFiles(My.Settings.MTS1_SeqFolder)

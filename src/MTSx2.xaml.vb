@@ -132,8 +132,9 @@ Class MTSx2
             rtn = ""
             rtn2 = ""
             ' This is the same 16-stimulus limit as Auto_Generate, but at load time no message is
-            ' shown and the grid stays empty.
-            If StimTagArray.Length < 17 Then
+            ' shown and the grid stays empty. Without a stimulus folder StimTagArray is unset and
+            ' nothing is generated.
+            If StimTagArray IsNot Nothing AndAlso StimTagArray.Length < 17 Then
 
                 ' The outer loop runs one pass past the last index, but on that pass the inner
                 ' range is empty, so StimTagArray is never read out of bounds.
@@ -214,8 +215,9 @@ Class MTSx2
 
         End If
 
-        ' Restores the file chosen by But_ManualGo through the saved folder and combo index.
-        If My.Settings.MTS2_Seq = "MG" Then
+        ' Restores the file chosen by But_ManualGo through the saved folder and combo index. A
+        ' missing folder was cleared above, and then nothing is restored.
+        If My.Settings.MTS2_Seq = "MG" AndAlso My.Settings.MTS2_SeqFolder <> "" Then
             SeqPath.Text = My.Settings.MTS2_SeqFolder
             Dim aryFi() = IO.Directory.GetFiles(My.Settings.MTS2_SeqFolder)
             Dim fi As String

@@ -285,7 +285,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES1But_Click(sender As Object, e As RoutedEventArgs) Handles ES1But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        ' Only ES1 restricts the dialog to image files; ES2 to ES12 accept any file.
+        ' Every slot restricts the dialog to image files, which BitmapImage can load.
         stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
@@ -308,6 +308,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES2But_Click(sender As Object, e As RoutedEventArgs) Handles ES2But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -325,6 +326,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES3But_Click(sender As Object, e As RoutedEventArgs) Handles ES3But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -342,6 +344,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES4But_Click(sender As Object, e As RoutedEventArgs) Handles ES4But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -359,6 +362,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES5But_Click(sender As Object, e As RoutedEventArgs) Handles ES5But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -377,6 +381,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES6But_Click(sender As Object, e As RoutedEventArgs) Handles ES6But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -394,6 +399,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES7But_Click(sender As Object, e As RoutedEventArgs) Handles ES7But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -411,6 +417,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES8But_Click(sender As Object, e As RoutedEventArgs) Handles ES8But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -428,6 +435,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES9But_Click(sender As Object, e As RoutedEventArgs) Handles ES9But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -445,6 +453,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES10But_Click(sender As Object, e As RoutedEventArgs) Handles ES10But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -462,6 +471,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES11But_Click(sender As Object, e As RoutedEventArgs) Handles ES11But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -479,6 +489,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES12But_Click(sender As Object, e As RoutedEventArgs) Handles ES12But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
+        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
 
         If (stimFileDialog.ShowDialog() = True) Then
 

@@ -479,10 +479,10 @@ Partial Public Class PrefTest4
 
             '************************** MTL sequence panel
 
-            If My.Settings.PrefTest4_Seq = "MG" Then
+            ' A missing sequence folder loads no file, and seqactive stays False.
+            If My.Settings.PrefTest4_Seq = "MG" AndAlso My.Computer.FileSystem.DirectoryExists(My.Settings.PrefTest4_SeqFolder) Then
                 SeqPath.Text = My.Settings.PrefTest4_SeqFolder
-                ' PrefTest4_SeqFolder must exist here, or GetFiles throws. The saved
-                ' PrefTest4_CBSelected then picks the file at that position in this listing.
+                ' The saved PrefTest4_CBSelected picks the file at that position in this listing.
                 For Each binaryList As String In System.IO.Directory.GetFiles(My.Settings.PrefTest4_SeqFolder) 'read file into listbox
                     cb_MUI.Items.Add(binaryList.Substring(binaryList.LastIndexOf("\") + 1, binaryList.Length - binaryList.LastIndexOf("\") - 1))
                 Next

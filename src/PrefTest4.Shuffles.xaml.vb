@@ -157,7 +157,9 @@ Partial Public Class PrefTest4
                 pausebrush5.Visibility = Visibility.Hidden
                 DataBox.Text = DataBox.Text + "      ITI pause"
 
-                Pausewatch.Start()
+                ' Restarted so each pause is timed from its own start, including after the
+                ' first two resumes, which log no time.
+                Pausewatch.Restart()
             End If
             If blackout Mod 2 = 0 Then 'press pause button again to resume
                 ' ITIWatch is reset rather than restarted, so resuming does not finish the rest of
@@ -224,7 +226,7 @@ Partial Public Class PrefTest4
                 ITIWatch.Reset()
                 DataBox.Text = DataBox.Text + "      pause"
 
-                Pausewatch.Start()
+                Pausewatch.Restart()
 
             End If
             If blackout Mod 2 = 0 Then

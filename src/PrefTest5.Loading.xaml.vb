@@ -437,7 +437,8 @@ Partial Public Class PrefTest5
                     seqactive = True
                 End If
             End If
-            If My.Settings.PrefTest5_Seq = "MG" Then
+            ' A missing sequence folder loads no file, and seqactive stays False.
+            If My.Settings.PrefTest5_Seq = "MG" AndAlso My.Computer.FileSystem.DirectoryExists(My.Settings.PrefTest5_SeqFolder) Then
                 SeqPath.Text = My.Settings.PrefTest5_SeqFolder
                 Dim seqfiles() As String = Directory.GetFiles(My.Settings.PrefTest5_SeqFolder)
                 For Each filename As String In seqfiles

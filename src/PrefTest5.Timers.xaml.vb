@@ -104,7 +104,9 @@ Partial Public Class PrefTest5
                 ResponseWatch.Reset()
                 DataBox.Text = DataBox.Text + "      pause"
             End If
-            Pausewatch.Start()
+            ' Restarted so each pause is timed from its own start, including after the first two
+            ' resumes, which log no time.
+            Pausewatch.Restart()
         Else
             If SessionMode = "Open" And ITIFlag = False Then
                 My.Computer.Audio.Play("Stimuli/TransitionBeep.Wav", AudioPlayMode.Background) 'Start beep

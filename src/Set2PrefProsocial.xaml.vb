@@ -1331,6 +1331,8 @@ Public Class Set2PrefProsocial
     ''' the index lets the choice be found again by name after a reload.
     ''' </summary>
     Private Sub cb_pt3_A1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_A1.SelectionChanged
+        ' Clearing the list leaves no item: the preview and the saved name then stay as they are.
+        If cb_pt3_A1.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         ' The path is rebuilt from the saved folder, so it assumes the list was filled from that
         ' same folder.
@@ -1351,6 +1353,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot A2.
     ''' </summary>
     Private Sub cb_pt3_A2_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_A2.SelectionChanged
+        If cb_pt3_A2.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_A2.SelectedItem
 
@@ -1366,6 +1369,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot A3.
     ''' </summary>
     Private Sub cb_pt3_A3_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_A3.SelectionChanged
+        If cb_pt3_A3.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_A3.SelectedItem
 
@@ -1381,6 +1385,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot A4.
     ''' </summary>
     Private Sub cb_pt3_A4_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_A4.SelectionChanged
+        If cb_pt3_A4.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_A4.SelectedItem
 
@@ -1396,6 +1401,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot B1.
     ''' </summary>
     Private Sub cb_pt3_B1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_B1.SelectionChanged
+        If cb_pt3_B1.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_B1.SelectedItem
 
@@ -1411,6 +1417,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot B2.
     ''' </summary>
     Private Sub cb_pt3_B2_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_B2.SelectionChanged
+        If cb_pt3_B2.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_B2.SelectedItem
 
@@ -1426,6 +1433,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot B3.
     ''' </summary>
     Private Sub cb_pt3_B3_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_B3.SelectionChanged
+        If cb_pt3_B3.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_B3.SelectedItem
 
@@ -1441,6 +1449,7 @@ Public Class Set2PrefProsocial
     ''' Same as the A1 handler, for slot B4.
     ''' </summary>
     Private Sub cb_pt3_B4_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles cb_pt3_B4.SelectionChanged
+        If cb_pt3_B4.SelectedItem Is Nothing Then Exit Sub
         Dim combine As String
         combine = My.Settings.pt3_foldername & "\" & cb_pt3_B4.SelectedItem
 

@@ -81,6 +81,27 @@ Partial Public Class ViewMore
             RCount = 0
             SCount = 0
             TCount = 0
+            ' The letter flags are set by the group steps below, so they are cleared too.
+            AFlag = False
+            BFlag = False
+            CFlag = False
+            DFlag = False
+            EFlag = False
+            FFlag = False
+            GFlag = False
+            HFlag = False
+            IFlag = False
+            JFlag = False
+            KFlag = False
+            LFlag = False
+            MFlag = False
+            NFlag = False
+            OFlag = False
+            PFlag = False
+            QFlag = False
+            RFlag = False
+            SFlag = False
+            TFlag = False
 
 
             ' If the dialog is cancelled, the previous folder is listed again. If GetFiles rejects
@@ -475,105 +496,122 @@ Partial Public Class ViewMore
                 cbA.Visibility = Windows.Visibility.Visible
                 cbA.IsChecked = True
             Else
-                ' Hidden keeps the checkbox's layout space. Hiding does not change IsChecked, so
-                ' the list step below still sees a check left from an earlier pick.
+                ' Hidden keeps the checkbox's layout space. It is unchecked too, so the list step
+                ' below sees no check left from an earlier pick.
                 cbA.Visibility = Windows.Visibility.Hidden
+                cbA.IsChecked = False
             End If
             If BCount >= 2 Then
                 cbB.Visibility = Windows.Visibility.Visible
                 cbB.IsChecked = True
             Else
                 cbB.Visibility = Windows.Visibility.Hidden
+                cbB.IsChecked = False
             End If
             If CCount >= 2 Then
                 cbC.Visibility = Windows.Visibility.Visible
                 cbC.IsChecked = True
             Else
                 cbC.Visibility = Windows.Visibility.Hidden
+                cbC.IsChecked = False
             End If
             If DCount >= 2 Then
                 cbD.Visibility = Windows.Visibility.Visible
                 cbD.IsChecked = True
             Else
                 cbD.Visibility = Windows.Visibility.Hidden
+                cbD.IsChecked = False
             End If
             If ECount >= 2 Then
                 cbE.Visibility = Windows.Visibility.Visible
                 cbE.IsChecked = True
             Else
                 cbE.Visibility = Windows.Visibility.Hidden
+                cbE.IsChecked = False
             End If
             If FCount >= 2 Then
                 cbF.Visibility = Windows.Visibility.Visible
                 cbF.IsChecked = True
             Else
                 cbF.Visibility = Windows.Visibility.Hidden
+                cbF.IsChecked = False
             End If
             If GCount >= 2 Then
                 cbG.Visibility = Windows.Visibility.Visible
                 cbG.IsChecked = True
             Else
                 cbG.Visibility = Windows.Visibility.Hidden
+                cbG.IsChecked = False
             End If
             If HCount >= 2 Then
                 cbH.Visibility = Windows.Visibility.Visible
                 cbH.IsChecked = True
             Else
                 cbH.Visibility = Windows.Visibility.Hidden
+                cbH.IsChecked = False
             End If
             If ICount >= 2 Then
                 cbI.Visibility = Windows.Visibility.Visible
                 cbI.IsChecked = True
             Else
                 cbI.Visibility = Windows.Visibility.Hidden
+                cbI.IsChecked = False
             End If
             If JCount >= 2 Then
                 cbJ.Visibility = Windows.Visibility.Visible
                 cbJ.IsChecked = True
             Else
                 cbJ.Visibility = Windows.Visibility.Hidden
+                cbJ.IsChecked = False
             End If
             If KCount >= 2 Then
                 cbK.Visibility = Windows.Visibility.Visible
                 cbK.IsChecked = True
             Else
                 cbK.Visibility = Windows.Visibility.Hidden
+                cbK.IsChecked = False
             End If
             If LCount >= 2 Then
                 cbL.Visibility = Windows.Visibility.Visible
                 cbL.IsChecked = True
             Else
                 cbL.Visibility = Windows.Visibility.Hidden
+                cbL.IsChecked = False
             End If
             If MCount >= 2 Then
                 cbM.Visibility = Windows.Visibility.Visible
                 cbM.IsChecked = True
             Else
                 cbM.Visibility = Windows.Visibility.Hidden
+                cbM.IsChecked = False
             End If
             If NCount >= 2 Then
                 cbN.Visibility = Windows.Visibility.Visible
                 cbN.IsChecked = True
             Else
                 cbN.Visibility = Windows.Visibility.Hidden
+                cbN.IsChecked = False
             End If
             If OCount >= 2 Then
                 cbO.Visibility = Windows.Visibility.Visible
                 cbO.IsChecked = True
             Else
                 cbO.Visibility = Windows.Visibility.Hidden
+                cbO.IsChecked = False
             End If
             If PCount >= 2 Then
                 cbP.Visibility = Windows.Visibility.Visible
                 cbP.IsChecked = True
             Else
                 cbP.Visibility = Windows.Visibility.Hidden
+                cbP.IsChecked = False
             End If
             If QCount >= 2 Then
                 cbQ.Visibility = Windows.Visibility.Visible
                 cbQ.IsChecked = True
             Else
                 cbQ.Visibility = Windows.Visibility.Hidden
+                cbQ.IsChecked = False
             End If
 
             If RCount >= 2 Then
@@ -582,6 +620,7 @@ Partial Public Class ViewMore
             Else
 
                 cbR.Visibility = Windows.Visibility.Hidden
+                cbR.IsChecked = False
             End If
 
 
@@ -590,12 +629,14 @@ Partial Public Class ViewMore
                 cbS.IsChecked = True
             Else
                 cbS.Visibility = Windows.Visibility.Hidden
+                cbS.IsChecked = False
             End If
             If TCount >= 2 Then
                 cbT.Visibility = Windows.Visibility.Visible
                 cbT.IsChecked = True
             Else
                 cbT.Visibility = Windows.Visibility.Hidden
+                cbT.IsChecked = False
             End If
 
             ' Cleared so the minimum is taken over this pick's groups only.
@@ -696,9 +737,9 @@ Partial Public Class ViewMore
             lblsmall.Content = minimum.ToString
             ' lblsmall.Content holds a String, and the comparison with these Integer cases is made
             ' numerically at run time, so "3" matches Case 3. A minimum of n enables Rb1 through
-            ' Rb(n-1), and 9 enables all eight; for example, a minimum of 5 enables Rb1 to Rb4. A
-            ' minimum below 2 or above 9 matches no case and leaves every button's enabled state
-            ' as it was.
+            ' Rb(n-1), and 9 or more enables all eight; for example, a minimum of 5 enables Rb1 to
+            ' Rb4. A minimum below 2 matches no case and leaves every button's enabled state as it
+            ' was.
             Select Case lblsmall.Content
                 Case 2
                     Rb1.IsEnabled = True
@@ -770,7 +811,7 @@ Partial Public Class ViewMore
                     Rb7.IsEnabled = True
                     Rb8.IsEnabled = False
 
-                Case 9
+                Case Is >= 9
                     Rb1.IsEnabled = True
                     Rb2.IsEnabled = True
                     Rb3.IsEnabled = True
@@ -783,7 +824,7 @@ Partial Public Class ViewMore
             End Select
 
             ' The same run-time string-to-number comparison applies here. Rb1 is checked for any
-            ' minimum of 2 or more, including values above 9 where no case above ran.
+            ' minimum of 2 or more.
             If (lblsmall.Content > 1) Then
                 Rb1.IsChecked = True
             End If
