@@ -141,27 +141,7 @@ Partial Public Class ViewMore
         SCount = 0
         TCount = 0
 
-        AFlag = False
-        BFlag = False
-        CFlag = False
-        DFlag = False
-        EFlag = False
-        FFlag = False
-
-        GFlag = False
-        HFlag = False
-        IFlag = False
-        JFlag = False
-        KFlag = False
-        LFlag = False
-        MFlag = False
-        NFlag = False
-        OFlag = False
-        PFlag = False
-        QFlag = False
-        RFlag = False
-        SFlag = False
-        TFlag = False
+        ClearGroupFlags()
 
         ' These labels must be set after the counters are zeroed, because each one takes its
         ' counter's current value. After a reset each label shows 0.
@@ -349,6 +329,32 @@ Partial Public Class ViewMore
         pausebrush5.Visibility = Visibility.Hidden
 
 
+    End Sub
+
+    ''' <summary>
+    ''' Marks every letter group A to T as having no files, before a reset or a new folder pick.
+    ''' </summary>
+    Private Sub ClearGroupFlags()
+        AFlag = False
+        BFlag = False
+        CFlag = False
+        DFlag = False
+        EFlag = False
+        FFlag = False
+        GFlag = False
+        HFlag = False
+        IFlag = False
+        JFlag = False
+        KFlag = False
+        LFlag = False
+        MFlag = False
+        NFlag = False
+        OFlag = False
+        PFlag = False
+        QFlag = False
+        RFlag = False
+        SFlag = False
+        TFlag = False
     End Sub
 
 End Class

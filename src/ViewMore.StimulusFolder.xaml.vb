@@ -82,26 +82,7 @@ Partial Public Class ViewMore
             SCount = 0
             TCount = 0
             ' The letter flags are set by the group steps below, so they are cleared too.
-            AFlag = False
-            BFlag = False
-            CFlag = False
-            DFlag = False
-            EFlag = False
-            FFlag = False
-            GFlag = False
-            HFlag = False
-            IFlag = False
-            JFlag = False
-            KFlag = False
-            LFlag = False
-            MFlag = False
-            NFlag = False
-            OFlag = False
-            PFlag = False
-            QFlag = False
-            RFlag = False
-            SFlag = False
-            TFlag = False
+            ClearGroupFlags()
 
 
             ' If the dialog is cancelled, the previous folder is listed again. If GetFiles rejects
