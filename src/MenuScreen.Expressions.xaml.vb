@@ -15,7 +15,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES13But_Click(sender As Object, e As RoutedEventArgs) Handles ES13But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         ' ShowDialog returns a nullable Boolean. A cancelled or closed dialog gives False or
         ' Nothing, neither of which equals True, so the label, rectangle and setting keep their
         ' previous values.
@@ -44,7 +44,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES14But_Click(sender As Object, e As RoutedEventArgs) Handles ES14But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES14path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -59,7 +59,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES15But_Click(sender As Object, e As RoutedEventArgs) Handles ES15But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES15path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -74,7 +74,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES16But_Click(sender As Object, e As RoutedEventArgs) Handles ES16But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES16path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -89,7 +89,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES17But_Click(sender As Object, e As RoutedEventArgs) Handles ES17But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES17path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -104,7 +104,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES18But_Click(sender As Object, e As RoutedEventArgs) Handles ES18But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES18path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -119,7 +119,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES19But_Click(sender As Object, e As RoutedEventArgs) Handles ES19But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES19path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)
@@ -134,7 +134,7 @@ Partial Public Class MenuScreen
     End Sub
     Private Sub ES20But_Click(sender As Object, e As RoutedEventArgs) Handles ES20But.Click
         Dim myOpenFileDialog As OpenFileDialog = New OpenFileDialog()
-        myOpenFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        myOpenFileDialog.Filter = ImageFileFilter
         If myOpenFileDialog.ShowDialog() = True Then
             Dim path As String = myOpenFileDialog.FileName
             ES20path_lbl.Content = path.Substring(path.LastIndexOf("\") + 1, path.Length - path.LastIndexOf("\") - 1)

@@ -281,12 +281,17 @@ Partial Public Class MenuScreen
     End Sub
 
     ''' <summary>
+    ''' The file filter of every expression slot's dialog (ES1 to ES20): image files, which
+    ''' BitmapImage can load.
+    ''' </summary>
+    Private Const ImageFileFilter As String = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+
+    ''' <summary>
     ''' Picks stimulus image 1, shows its file name, previews it in ES1Rect and remembers its path.
     ''' </summary>
     Private Sub ES1But_Click(sender As Object, e As RoutedEventArgs) Handles ES1But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        ' Every slot restricts the dialog to image files, which BitmapImage can load.
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -308,7 +313,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES2But_Click(sender As Object, e As RoutedEventArgs) Handles ES2But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -326,7 +331,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES3But_Click(sender As Object, e As RoutedEventArgs) Handles ES3But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -344,7 +349,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES4But_Click(sender As Object, e As RoutedEventArgs) Handles ES4But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -362,7 +367,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES5But_Click(sender As Object, e As RoutedEventArgs) Handles ES5But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -381,7 +386,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES6But_Click(sender As Object, e As RoutedEventArgs) Handles ES6But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -399,7 +404,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES7But_Click(sender As Object, e As RoutedEventArgs) Handles ES7But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -417,7 +422,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES8But_Click(sender As Object, e As RoutedEventArgs) Handles ES8But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -435,7 +440,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES9But_Click(sender As Object, e As RoutedEventArgs) Handles ES9But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -453,7 +458,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES10But_Click(sender As Object, e As RoutedEventArgs) Handles ES10But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -471,7 +476,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES11But_Click(sender As Object, e As RoutedEventArgs) Handles ES11But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
@@ -489,7 +494,7 @@ Partial Public Class MenuScreen
     ''' </summary>
     Private Sub ES12But_Click(sender As Object, e As RoutedEventArgs) Handles ES12But.Click
         Dim stimFileDialog As New Microsoft.Win32.OpenFileDialog
-        stimFileDialog.Filter = "Image files (*.jpg, *.jpeg, *.png) | *.jpg; *.jpeg; *.png"
+        stimFileDialog.Filter = ImageFileFilter
 
         If (stimFileDialog.ShowDialog() = True) Then
 
